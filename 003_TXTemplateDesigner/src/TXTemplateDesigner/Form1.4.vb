@@ -1,0 +1,13 @@
+Option Strict Off
+Option Explicit On
+
+Namespace TXTemplateDesigner
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class
+End Namespace
