@@ -1,0 +1,113 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+/// <summary>
+/// Drives the programs' forms the way a user would: private handlers and fields by name, and modal
+/// dialogs answered by the test.
+/// </summary>
+static class Ui
+{
+    public static T Get<T>(object o, string name)
+    {
+        for (Type t = o.GetType(); t != null; t = t.BaseType)
+        {
+            FieldInfo f = t.GetField(name, BindingFlags.Instance | BindingFlags.Static | BindingFlags.NonPublic | BindingFlags.Public);
+            if (f != null) return (T)f.GetValue(o);
+            PropertyInfo p = t.GetProperty(name, BindingFlags.Instance | BindingFlags.Static | BindingFlags.NonPublic | BindingFlags.Public);
+            if (p != null) return (T)p.GetValue(o);
+        }
+        throw new MissingMemberException(o.GetType().Name, name);
+    }
+
+    public static void Set(object o, string name, object value)
+    {
+        for (Type t = o.GetType(); t != null; t = t.BaseType)
+        {
+            FieldInfo f = t.GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public);
+            if (f != null) { f.SetValue(o, value); return; }
+        }
+        throw new MissingMemberException(o.GetType().Name, name);
+    }
+
+    /// <summary>Calls a handler or method by name, as the form's own wiring would.</summary>
+    public static object Call(object o, string name, params object[] args)
+    {
+        for (Type t = o.GetType(); t != null; t = t.BaseType)
+        {
+            MethodInfo m = t.GetMethods(BindingFlags.Instance | BindingFlags.Static | BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.DeclaredOnly)
+                .FirstOrDefault(x => x.Name == name && x.GetParameters().Length == args.Length);
+            if (m != null)
+            {
+                try { return m.Invoke(m.IsStatic ? null : o, args); }
+                catch (TargetInvocationException e) { throw e.InnerException; }
+            }
+        }
+        throw new MissingMethodException(o.GetType().Name, name);
+    }
+
+    /// <summary>Calls an EventHandler-shaped handler.</summary>
+    public static void Click(object o, string handler)
+    {
+        Call(o, handler, o, EventArgs.Empty);
+    }
+
+    /// <summary>
+    /// Arms an answer for the next form that opens (a modal dialog or message box): once it is
+    /// shown, answer gets it and must close it. Returns the list the answered forms are put in.
+    /// </summary>
+    public static List<Form> Answer(params Action<Form>[] answers)
+    {
+        var answered = new List<Form>();
+        var known = new HashSet<Form>(Application.OpenForms.Cast<Form>());
+        var queue = new Queue<Action<Form>>(answers);
+        var timer = new Timer { Interval = 50 };
+        timer.Tick += delegate
+        {
+            Form f = Application.OpenForms.Cast<Form>().FirstOrDefault(x => !known.Contains(x) && x.Modal && x.Visible);
+            if (f == null) return;
+            known.Add(f);
+            answered.Add(f);
+            Action<Form> answer = queue.Dequeue();
+            if (queue.Count == 0) timer.Stop();
+            answer(f);
+        };
+        timer.Start();
+        return answered;
+    }
+
+    /// <summary>Closes a dialog with the given result.</summary>
+    public static Action<Form> With(DialogResult result)
+    {
+        return f => f.DialogResult = result;
+    }
+
+    /// <summary>Finds a control of the form by its Name.</summary>
+    public static T Find<T>(Control root, string name) where T : Control
+    {
+        return (T)root.Controls.Find(name, true).First();
+    }
+
+    /// <summary>All controls of a type below root, in tab order of the tree.</summary>
+    public static IEnumerable<T> All<T>(Control root) where T : Control
+    {
+        foreach (Control c in root.Controls)
+        {
+            if (c is T) yield return (T)c;
+            foreach (T d in All<T>(c)) yield return d;
+        }
+    }
+
+    /// <summary>Lets the message loop run for a moment.</summary>
+    public static void Pump(int ms = 100)
+    {
+        DateTime end = DateTime.Now.AddMilliseconds(ms);
+        while (DateTime.Now < end) { Application.DoEvents(); System.Threading.Thread.Sleep(10); }
+    }
+}
