@@ -88,6 +88,34 @@ static class Ui
         return f => f.DialogResult = result;
     }
 
+    /// <summary>Presses the dialog's accept button (OK, Print, Save, ...).</summary>
+    public static void Accept(Form f)
+    {
+        ((Button)f.AcceptButton).PerformClick();
+    }
+
+    /// <summary>Types a path into a file dialog and presses Open or Save.</summary>
+    public static Action<Form> FileName(string path)
+    {
+        return f =>
+        {
+            All<ComboBox>(f).First(c => c.DropDownStyle == ComboBoxStyle.DropDown && c.GetType() == typeof(ComboBox)).Text = path;
+            All<Button>(f).First(b => b.Text == "Open" || b.Text == "Save").PerformClick();
+        };
+    }
+
+    /// <summary>Clicks a menu item, as the user does.</summary>
+    public static void Menu(object form, string item)
+    {
+        Get<MenuItem>(form, item).PerformClick();
+    }
+
+    /// <summary>Raises a menu's Popup, as opening it does.</summary>
+    public static void Popup(object form, string item)
+    {
+        Call(Get<MenuItem>(form, item), "OnPopup", EventArgs.Empty);
+    }
+
     /// <summary>Finds a control of the form by its Name.</summary>
     public static T Find<T>(Control root, string name) where T : Control
     {

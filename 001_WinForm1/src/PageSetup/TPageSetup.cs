@@ -8,6 +8,7 @@ using System.Windows.Forms;
 using TXTextControl;
 using Borland.Delphi;
 using Borland.Delphi.Units;
+using ClassReference = Borland.Delphi._TClass;
 
 namespace PageSetup {
 	[TUnitName("PageSetup")]

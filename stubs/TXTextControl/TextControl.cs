@@ -1,0 +1,284 @@
+// Stand-in for the outside word-processing control (namespace TXTextControl). It is a RichTextBox,
+// so typing, selection, clipboard, undo and redo are real; beside the text it keeps the page
+// settings and the text frames, saves all of it in one container file (XML holding the RTF of
+// the text and the model) and prints through System.Drawing.Printing. No layout engine.
+using System;
+using System.Drawing;
+using System.Drawing.Printing;
+using System.IO;
+using System.Windows.Forms;
+using System.Xml;
+
+namespace TXTextControl
+{
+    public class TextControl : RichTextBox
+    {
+        private StatusBar statusBar;
+
+        public TextControl()
+        {
+            PageSize = new Size(850, 1100);
+            PageMargins = new PageMargins(100, 100, 100, 100);
+            TextFrames = new TextFrameCollection(this);
+            Styles = new FormattingStyleCollection();
+            HideSelection = false;
+        }
+
+        /// <summary>The page size in hundredths of an inch.</summary>
+        public Size PageSize { get; set; }
+
+        /// <summary>The page margins in hundredths of an inch.</summary>
+        public PageMargins PageMargins { get; set; }
+
+        public ViewMode ViewMode { get; set; }
+
+        public ButtonBar ButtonBar { get; set; }
+
+        public RulerBar RulerBar { get; set; }
+
+        public StatusBar StatusBar
+        {
+            get { return statusBar; }
+            set
+            {
+                statusBar = value;
+                if (value != null) value.Show(this);
+            }
+        }
+
+        public TextFrameCollection TextFrames { get; private set; }
+
+        public FormattingStyleCollection Styles { get; private set; }
+
+        protected override void OnSelectionChanged(EventArgs e)
+        {
+            base.OnSelectionChanged(e);
+            if (statusBar != null) statusBar.Show(this);
+        }
+
+        /// <summary>Empties the document: its text and its frames.</summary>
+        public void ResetContents()
+        {
+            TextFrames.Clear();
+            Clear();
+            ClearUndo();
+        }
+
+        /// <summary>Asks for a file and loads it.</summary>
+        public void Load()
+        {
+            using (OpenFileDialog dialog = new OpenFileDialog())
+            {
+                dialog.Filter = "Documents (*.tx;*.rtf)|*.tx;*.rtf|All files (*.*)|*.*";
+                if (dialog.ShowDialog() != DialogResult.OK) return;
+                try
+                {
+                    Load(dialog.FileName);
+                }
+                catch (Exception e)
+                {
+                    MessageBox.Show(e.Message, "Load", MessageBoxButtons.OK, MessageBoxIcon.Error);
+                }
+            }
+        }
+
+        /// <summary>Asks for a file name and saves the document there.</summary>
+        public void Save()
+        {
+            using (SaveFileDialog dialog = new SaveFileDialog())
+            {
+                dialog.Filter = "Documents (*.tx)|*.tx|All files (*.*)|*.*";
+                if (dialog.ShowDialog() == DialogResult.OK) Save(dialog.FileName);
+            }
+        }
+
+        /// <summary>Loads a container file, or an RTF file; any other file fails.</summary>
+        public void Load(string path)
+        {
+            string content = File.ReadAllText(path);
+            if (content.StartsWith(@"{\rtf"))
+            {
+                ResetContents();
+                Rtf = content;
+                return;
+            }
+            XmlDocument doc = new XmlDocument();
+            try
+            {
+                doc.LoadXml(content);
+            }
+            catch (XmlException e)
+            {
+                throw new FormatException("The file " + path + " has an unknown format.", e);
+            }
+            XmlElement root = doc.DocumentElement;
+            if (root.Name != "txdocument") throw new FormatException("The file " + path + " has an unknown format.");
+            ResetContents();
+            PageSize = new Size(Int(root, "width"), Int(root, "height"));
+            PageMargins = new PageMargins(Int(root, "left"), Int(root, "top"), Int(root, "right"), Int(root, "bottom"));
+            SetRtf(this, root["text"]);
+            foreach (XmlElement e in root.SelectNodes("frame"))
+            {
+                TextFrame frame = new TextFrame(new Size(Int(e, "width"), Int(e, "height")));
+                frame.BorderWidth = Int(e, "border");
+                SetRtf(frame.Box, e);
+                TextFrames.Add(frame, Int(e, "page"), new Point(Int(e, "x"), Int(e, "y")), TextFrameInsertionMode.Relative);
+            }
+            ClearUndo();
+        }
+
+        /// <summary>Saves the document as a container file.</summary>
+        public void Save(string path)
+        {
+            XmlDocument doc = new XmlDocument();
+            XmlElement root = doc.CreateElement("txdocument");
+            doc.AppendChild(root);
+            Attr(root, "width", PageSize.Width);
+            Attr(root, "height", PageSize.Height);
+            Attr(root, "left", PageMargins.Left);
+            Attr(root, "top", PageMargins.Top);
+            Attr(root, "right", PageMargins.Right);
+            Attr(root, "bottom", PageMargins.Bottom);
+            root.AppendChild(RtfElement(doc, "text", this));
+            foreach (TextFrame frame in TextFrames)
+            {
+                XmlElement e = RtfElement(doc, "frame", frame.Box);
+                Attr(e, "page", frame.Page);
+                Attr(e, "x", frame.Location.X);
+                Attr(e, "y", frame.Location.Y);
+                Attr(e, "width", frame.Size.Width);
+                Attr(e, "height", frame.Size.Height);
+                Attr(e, "border", frame.BorderWidth);
+                root.AppendChild(e);
+            }
+            doc.Save(path);
+        }
+
+        /// <summary>An element holding the box's RTF and the length of its text.</summary>
+        private static XmlElement RtfElement(XmlDocument doc, string name, RichTextBox box)
+        {
+            XmlElement e = doc.CreateElement(name);
+            e.InnerText = box.Rtf;
+            Attr(e, "length", box.TextLength);
+            return e;
+        }
+
+        /// <summary>
+        /// Sets the box's RTF; the paragraph end that Mono's RTF reader adds after the last
+        /// paragraph is taken off again.
+        /// </summary>
+        private static void SetRtf(RichTextBox box, XmlElement e)
+        {
+            box.Rtf = e.InnerText;
+            int length = Int(e, "length");
+            if (box.TextLength > length)
+            {
+                box.Select(length, box.TextLength - length);
+                box.SelectedText = "";
+            }
+        }
+
+        /// <summary>Pastes the clipboard's text at the selection.</summary>
+        public new void Paste()
+        {
+            if (Clipboard.ContainsText()) SelectedText = Clipboard.GetText();
+        }
+
+        private static int Int(XmlElement e, string name)
+        {
+            return int.Parse(e.GetAttribute(name));
+        }
+
+        private static void Attr(XmlElement e, string name, int value)
+        {
+            e.SetAttribute(name, value.ToString());
+        }
+
+        /// <summary>Asks for the printer and prints the document.</summary>
+        public void Print(string docName)
+        {
+            using (PrintDocument document = CreatePrintDocument(docName))
+            using (PrintDialog dialog = new PrintDialog())
+            {
+                dialog.Document = document;
+                dialog.UseEXDialog = true;
+                if (dialog.ShowDialog() == DialogResult.OK) document.Print();
+            }
+        }
+
+        /// <summary>
+        /// The document's pages: the text line by line inside the margins, each frame with its text
+        /// on its page.
+        /// </summary>
+        internal PrintDocument CreatePrintDocument(string docName)
+        {
+            PrintDocument document = new PrintDocument();
+            document.DocumentName = docName;
+            document.DefaultPageSettings.PaperSize = new PaperSize("Document", PageSize.Width, PageSize.Height);
+            document.DefaultPageSettings.Margins = new Margins(PageMargins.Left, PageMargins.Right, PageMargins.Top, PageMargins.Bottom);
+            string[] lines = null;
+            int line = 0, page = 0;
+            document.BeginPrint += delegate { lines = Lines; line = 0; page = 0; };
+            document.PrintPage += delegate(object sender, PrintPageEventArgs e)
+            {
+                page++;
+                Graphics g = e.Graphics;
+                foreach (TextFrame frame in TextFrames)
+                {
+                    if (frame.Page != page) continue;
+                    RectangleF box = new RectangleF(frame.Location.X / 14.4f, frame.Location.Y / 14.4f, frame.Size.Width / 14.4f, frame.Size.Height / 14.4f);
+                    if (frame.BorderWidth > 0) g.DrawRectangle(Pens.Black, box.X, box.Y, box.Width, box.Height);
+                    g.DrawString(frame.Box.Text, frame.Box.Font, Brushes.Black, box);
+                }
+                float y = e.MarginBounds.Top;
+                while (line < lines.Length)
+                {
+                    float height = g.MeasureString(lines[line] + " ", Font, e.MarginBounds.Width).Height;
+                    if (y + height > e.MarginBounds.Bottom && y > e.MarginBounds.Top) break;
+                    g.DrawString(lines[line], Font, Brushes.Black, new RectangleF(e.MarginBounds.Left, y, e.MarginBounds.Width, height));
+                    y += height;
+                    line++;
+                }
+                e.HasMorePages = line < lines.Length || TextFrames.Frames.Exists(f => f.Page > page);
+            };
+            return document;
+        }
+
+        /// <summary>The character format dialog for the selection.</summary>
+        public DialogResult FontDialog()
+        {
+            using (System.Windows.Forms.FontDialog dialog = new System.Windows.Forms.FontDialog())
+            {
+                dialog.ShowColor = true;
+                dialog.Font = SelectionFont ?? Font;
+                dialog.Color = SelectionColor;
+                DialogResult result = dialog.ShowDialog();
+                if (result == DialogResult.OK)
+                {
+                    SelectionFont = dialog.Font;
+                    SelectionColor = dialog.Color;
+                }
+                return result;
+            }
+        }
+
+        /// <summary>The paragraph format dialog for the selected paragraphs.</summary>
+        public DialogResult ParagraphFormatDialog()
+        {
+            return AttributeDialog.Show("Paragraph", new ParagraphFormat(this));
+        }
+
+        /// <summary>The attributes of the frame that holds the input position.</summary>
+        public DialogResult TextFrameAttributesDialog()
+        {
+            TextFrame frame = TextFrames.GetItem();
+            return frame == null ? DialogResult.None : AttributeDialog.Show("Text Frame", frame);
+        }
+
+        /// <summary>Chooses a formatting style, edits it, and applies it to the selection.</summary>
+        public DialogResult FormattingStylesDialog()
+        {
+            return StylesDialog.Show(this);
+        }
+    }
+}
