@@ -43,6 +43,125 @@ namespace TXTextControl
         }
     }
 
+    /// <summary>Which headers and footers the section has.</summary>
+    public class HeaderFooterFormat
+    {
+        private readonly HeaderFooterCollection items;
+
+        internal HeaderFooterFormat(HeaderFooterCollection items)
+        {
+            this.items = items;
+        }
+
+        public bool Header
+        {
+            get { return Has(HeaderFooterType.HeaderBlank); }
+            set { Set(HeaderFooterType.HeaderBlank, value); }
+        }
+
+        public bool Footer
+        {
+            get { return Has(HeaderFooterType.Footer); }
+            set { Set(HeaderFooterType.Footer, value); }
+        }
+
+        public bool FirstPageHeader
+        {
+            get { return Has(HeaderFooterType.HeaderFirstPage); }
+            set { Set(HeaderFooterType.HeaderFirstPage, value); }
+        }
+
+        public bool FirstPageFooter
+        {
+            get { return Has(HeaderFooterType.FooterFirstPage); }
+            set { Set(HeaderFooterType.FooterFirstPage, value); }
+        }
+
+        private bool Has(HeaderFooterType type)
+        {
+            return items.GetItem(type) != null;
+        }
+
+        private void Set(HeaderFooterType type, bool value)
+        {
+            if (value) items.Add(type);
+            else items.Remove(type);
+        }
+    }
+
+    /// <summary>The page size and margins, in hundredths of an inch.</summary>
+    public class PageFormat
+    {
+        private readonly TextControl tx;
+
+        internal PageFormat(TextControl tx)
+        {
+            this.tx = tx;
+        }
+
+        public Size PageSize
+        {
+            get { return tx.PageSize; }
+            set { tx.PageSize = value; }
+        }
+
+        public int LeftMargin
+        {
+            get { return tx.PageMargins.Left; }
+            set { tx.PageMargins.Left = value; }
+        }
+
+        public int TopMargin
+        {
+            get { return tx.PageMargins.Top; }
+            set { tx.PageMargins.Top = value; }
+        }
+
+        public int RightMargin
+        {
+            get { return tx.PageMargins.Right; }
+            set { tx.PageMargins.Right = value; }
+        }
+
+        public int BottomMargin
+        {
+            get { return tx.PageMargins.Bottom; }
+            set { tx.PageMargins.Bottom = value; }
+        }
+    }
+
+    /// <summary>The search dialog: Find Next selects the next match after the selection.</summary>
+    internal static class FindDialog
+    {
+        internal static void Show(TextControl tx)
+        {
+            using (Form dialog = new Form())
+            {
+                TextBox what = new TextBox { Name = "FindWhat", Location = new Point(12, 12), Width = 200, Text = tx.SelectedText };
+                Button next = new Button { Text = "Find Next", Location = new Point(220, 10) };
+                Button close = new Button { Text = "Close", DialogResult = DialogResult.Cancel, Location = new Point(220, 40) };
+                Label status = new Label { Location = new Point(12, 44), Width = 200 };
+                next.Click += delegate
+                {
+                    int at = what.Text.Length == 0 ? -1 : tx.Find(what.Text, tx.SelectionStart + tx.SelectionLength, RichTextBoxFinds.None);
+                    if (at < 0 && what.Text.Length > 0) at = tx.Find(what.Text, 0, RichTextBoxFinds.None);
+                    status.Text = at < 0 ? "Not found." : "";
+                    if (at >= 0) tx.Select(at, what.Text.Length);
+                };
+                dialog.Text = "Find";
+                dialog.FormBorderStyle = FormBorderStyle.FixedDialog;
+                dialog.MinimizeBox = false;
+                dialog.MaximizeBox = false;
+                dialog.ShowInTaskbar = false;
+                dialog.ClientSize = new Size(310, 76);
+                dialog.Controls.AddRange(new Control[] { what, next, close, status });
+                dialog.AcceptButton = next;
+                dialog.CancelButton = close;
+                dialog.ShowDialog();
+            }
+        }
+    }
+
     /// <summary>A named character and paragraph format.</summary>
     public class FormattingStyle
     {

@@ -21,6 +21,7 @@ namespace TXTextControl
             PageMargins = new PageMargins(100, 100, 100, 100);
             TextFrames = new TextFrameCollection(this);
             Styles = new FormattingStyleCollection();
+            HeadersAndFooters = new HeaderFooterCollection(this);
             HideSelection = false;
         }
 
@@ -50,10 +51,52 @@ namespace TXTextControl
 
         public FormattingStyleCollection Styles { get; private set; }
 
+        public HeaderFooterCollection HeadersAndFooters { get; private set; }
+
+        internal HeaderFooter ActiveHeaderFooter { get; set; }
+
+        public event HeaderFooterEventHandler HeaderFooterActivated;
+
+        public event HeaderFooterEventHandler HeaderFooterDeactivated;
+
+        internal void OnHeaderFooterActivated(HeaderFooterEventArgs e)
+        {
+            if (HeaderFooterActivated != null) HeaderFooterActivated(this, e);
+        }
+
+        internal void OnHeaderFooterDeactivated(HeaderFooterEventArgs e)
+        {
+            if (HeaderFooterDeactivated != null) HeaderFooterDeactivated(this, e);
+        }
+
+        /// <summary>Input back in the main text leaves the active header or footer.</summary>
+        protected override void OnGotFocus(EventArgs e)
+        {
+            base.OnGotFocus(e);
+            if (ActiveHeaderFooter != null) ActiveHeaderFooter.Deactivate();
+        }
+
+        public bool CanCopy
+        {
+            get { return SelectionLength > 0; }
+        }
+
+        public bool CanPaste
+        {
+            get { return Clipboard.ContainsText(); }
+        }
+
         protected override void OnSelectionChanged(EventArgs e)
         {
             base.OnSelectionChanged(e);
             if (statusBar != null) statusBar.Show(this);
+        }
+
+        /// <summary>Selects text and raises SelectionChanged, as a selection by the user does.</summary>
+        public new void Select(int start, int length)
+        {
+            base.Select(start, length);
+            OnSelectionChanged(EventArgs.Empty);
         }
 
         /// <summary>Empties the document: its text and its frames.</summary>
@@ -117,6 +160,13 @@ namespace TXTextControl
             PageSize = new Size(Int(root, "width"), Int(root, "height"));
             PageMargins = new PageMargins(Int(root, "left"), Int(root, "top"), Int(root, "right"), Int(root, "bottom"));
             SetRtf(this, root["text"]);
+            HeadersAndFooters.Remove((HeaderFooterType)15);
+            foreach (XmlElement e in root.SelectNodes("headerfooter"))
+            {
+                HeaderFooterType type = (HeaderFooterType)Int(e, "type");
+                HeadersAndFooters.Add(type);
+                SetRtf(HeadersAndFooters.GetItem(type).Box, e);
+            }
             foreach (XmlElement e in root.SelectNodes("frame"))
             {
                 TextFrame frame = new TextFrame(new Size(Int(e, "width"), Int(e, "height")));
@@ -140,6 +190,10 @@ namespace TXTextControl
             Attr(root, "right", PageMargins.Right);
             Attr(root, "bottom", PageMargins.Bottom);
             root.AppendChild(RtfElement(doc, "text", this));
+            foreach (HeaderFooter headerFooter in HeadersAndFooters)
+            {
+                Attr((XmlElement)root.AppendChild(RtfElement(doc, "headerfooter", headerFooter.Box)), "type", (int)headerFooter.Type);
+            }
             foreach (TextFrame frame in TextFrames)
             {
                 XmlElement e = RtfElement(doc, "frame", frame.Box);
@@ -181,7 +235,7 @@ namespace TXTextControl
         /// <summary>Pastes the clipboard's text at the selection.</summary>
         public new void Paste()
         {
-            if (Clipboard.ContainsText()) SelectedText = Clipboard.GetText();
+            Paste(DataFormats.GetFormat(DataFormats.Text));
         }
 
         private static int Int(XmlElement e, string name)
@@ -203,6 +257,17 @@ namespace TXTextControl
                 dialog.Document = document;
                 dialog.UseEXDialog = true;
                 if (dialog.ShowDialog() == DialogResult.OK) document.Print();
+            }
+        }
+
+        /// <summary>Shows the document's pages in a preview window.</summary>
+        public void PrintPreview(string docName)
+        {
+            using (PrintDocument document = CreatePrintDocument(docName))
+            using (PrintPreviewDialog dialog = new PrintPreviewDialog())
+            {
+                dialog.Document = document;
+                dialog.ShowDialog();
             }
         }
 
@@ -273,6 +338,21 @@ namespace TXTextControl
         {
             TextFrame frame = TextFrames.GetItem();
             return frame == null ? DialogResult.None : AttributeDialog.Show("Text Frame", frame);
+        }
+
+        /// <summary>The search dialog: each Find Next selects the next match, from the top again at the end.</summary>
+        public void Find()
+        {
+            FindDialog.Show(this);
+        }
+
+        /// <summary>
+        /// The section's page format (0) or its headers and footers (1): which of the four exist.
+        /// </summary>
+        public DialogResult SectionFormatDialog(int tab)
+        {
+            return tab == 1 ? AttributeDialog.Show("Headers and Footers", new HeaderFooterFormat(HeadersAndFooters))
+                : AttributeDialog.Show("Page", new PageFormat(this));
         }
 
         /// <summary>Chooses a formatting style, edits it, and applies it to the selection.</summary>
