@@ -13,16 +13,28 @@ namespace TXTextControl
     /// <summary>The ruler: a plain strip here.</summary>
     public class RulerBar : Panel
     {
+        public RulerBarAlignment Alignment { get; set; }
     }
 
     /// <summary>Shows the line and column of the attached TextControl's input position.</summary>
     public class StatusBar : Label
     {
+        public StatusBar()
+        {
+            LineText = "Line ";
+            ColumnText = "Column ";
+        }
+
+        public string PageText { get; set; }
+        public string SectionText { get; set; }
+        public string LineText { get; set; }
+        public string ColumnText { get; set; }
+
         internal void Show(TextControl tx)
         {
             int pos = tx.SelectionStart;
             int line = tx.GetLineFromCharIndex(pos);
-            Text = "Line " + (line + 1) + ", Column " + (pos - tx.GetFirstCharIndexFromLine(line) + 1);
+            Text = LineText + (line + 1) + ", " + ColumnText + (pos - tx.GetFirstCharIndexFromLine(line) + 1);
         }
     }
 }

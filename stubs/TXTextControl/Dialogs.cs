@@ -18,7 +18,7 @@ namespace TXTextControl
             this.box = box;
         }
 
-        public HorizontalAlignment Alignment
+        public System.Windows.Forms.HorizontalAlignment Alignment
         {
             get { return box.SelectionAlignment; }
             set { box.SelectionAlignment = value; }
@@ -40,6 +40,48 @@ namespace TXTextControl
         {
             get { return box.SelectionHangingIndent * TextFrame.TwipsPerPixel; }
             set { box.SelectionHangingIndent = value / TextFrame.TwipsPerPixel; }
+        }
+    }
+
+    /// <summary>The tab positions of the selected paragraphs, in twips.</summary>
+    public class TabFormat
+    {
+        private readonly RichTextBox box;
+
+        internal TabFormat(RichTextBox box)
+        {
+            this.box = box;
+        }
+
+        public int[] Positions
+        {
+            get { return box.SelectionTabs.Select(t => t * TextFrame.TwipsPerPixel).ToArray(); }
+            set { box.SelectionTabs = value.Select(t => t / TextFrame.TwipsPerPixel).ToArray(); }
+        }
+    }
+
+    /// <summary>A table's ID and whether the tables show grid lines.</summary>
+    public class TableFormat
+    {
+        private readonly TableCollection tables;
+        private readonly Table table;
+
+        internal TableFormat(TableCollection tables, Table table)
+        {
+            this.tables = tables;
+            this.table = table;
+        }
+
+        public int ID
+        {
+            get { return table.ID; }
+            set { table.ID = value; }
+        }
+
+        public bool GridLines
+        {
+            get { return tables.GridLines; }
+            set { tables.GridLines = value; }
         }
     }
 
@@ -133,14 +175,28 @@ namespace TXTextControl
     /// <summary>The search dialog: Find Next selects the next match after the selection.</summary>
     internal static class FindDialog
     {
-        internal static void Show(TextControl tx)
+        internal static void Show(TextControl tx, bool replace)
         {
             using (Form dialog = new Form())
             {
                 TextBox what = new TextBox { Name = "FindWhat", Location = new Point(12, 12), Width = 200, Text = tx.SelectedText };
+                TextBox with = new TextBox { Name = "ReplaceWith", Location = new Point(12, 72), Width = 200, Visible = replace };
+                Button replaceAll = new Button { Text = "Replace All", Location = new Point(220, 70), Visible = replace };
+                Label status = new Label { Location = new Point(12, 44), Width = 200 };
+                replaceAll.Click += delegate
+                {
+                    int count = 0, at = 0;
+                    while (what.Text.Length > 0 && at < tx.TextLength && (at = tx.Find(what.Text, at, RichTextBoxFinds.None)) >= 0)
+                    {
+                        tx.Select(at, what.Text.Length);
+                        tx.SelectedText = with.Text;
+                        at += with.Text.Length;
+                        count++;
+                    }
+                    status.Text = count + " replaced.";
+                };
                 Button next = new Button { Text = "Find Next", Location = new Point(220, 10) };
                 Button close = new Button { Text = "Close", DialogResult = DialogResult.Cancel, Location = new Point(220, 40) };
-                Label status = new Label { Location = new Point(12, 44), Width = 200 };
                 next.Click += delegate
                 {
                     int at = what.Text.Length == 0 ? -1 : tx.Find(what.Text, tx.SelectionStart + tx.SelectionLength, RichTextBoxFinds.None);
@@ -148,13 +204,13 @@ namespace TXTextControl
                     status.Text = at < 0 ? "Not found." : "";
                     if (at >= 0) tx.Select(at, what.Text.Length);
                 };
-                dialog.Text = "Find";
+                dialog.Text = replace ? "Replace" : "Find";
                 dialog.FormBorderStyle = FormBorderStyle.FixedDialog;
                 dialog.MinimizeBox = false;
                 dialog.MaximizeBox = false;
                 dialog.ShowInTaskbar = false;
-                dialog.ClientSize = new Size(310, 76);
-                dialog.Controls.AddRange(new Control[] { what, next, close, status });
+                dialog.ClientSize = new Size(310, replace ? 106 : 76);
+                dialog.Controls.AddRange(new Control[] { what, next, close, status, with, replaceAll });
                 dialog.AcceptButton = next;
                 dialog.CancelButton = close;
                 dialog.ShowDialog();
@@ -165,7 +221,7 @@ namespace TXTextControl
     /// <summary>A named character and paragraph format.</summary>
     public class FormattingStyle
     {
-        public FormattingStyle(string name, Font font, HorizontalAlignment alignment)
+        public FormattingStyle(string name, Font font, System.Windows.Forms.HorizontalAlignment alignment)
         {
             Name = name;
             Font = font;
@@ -177,7 +233,7 @@ namespace TXTextControl
         public string Name { get; private set; }
         public Font Font { get; set; }
         public Color ForeColor { get; set; }
-        public HorizontalAlignment Alignment { get; set; }
+        public System.Windows.Forms.HorizontalAlignment Alignment { get; set; }
 
         internal void Apply(RichTextBox box)
         {
@@ -196,9 +252,9 @@ namespace TXTextControl
     {
         internal FormattingStyleCollection()
         {
-            Add(new FormattingStyle("[Normal]", new Font("Arial", 10F), HorizontalAlignment.Left));
-            Add(new FormattingStyle("Heading 1", new Font("Arial", 16F, FontStyle.Bold), HorizontalAlignment.Left));
-            Add(new FormattingStyle("Heading 2", new Font("Arial", 13F, FontStyle.Bold), HorizontalAlignment.Left));
+            Add(new FormattingStyle("[Normal]", new Font("Arial", 10F), System.Windows.Forms.HorizontalAlignment.Left));
+            Add(new FormattingStyle("Heading 1", new Font("Arial", 16F, FontStyle.Bold), System.Windows.Forms.HorizontalAlignment.Left));
+            Add(new FormattingStyle("Heading 2", new Font("Arial", 13F, FontStyle.Bold), System.Windows.Forms.HorizontalAlignment.Left));
         }
     }
 

@@ -43,11 +43,19 @@ namespace TXTextControl
             Box.Height = 48;
             Box.Dock = (type & (HeaderFooterType.HeaderBlank | HeaderFooterType.HeaderFirstPage)) != 0 ? DockStyle.Top : DockStyle.Bottom;
             Box.Enter += delegate { if (owner.ActiveHeaderFooter != this) Activate(); };
+            FieldHost host = new FieldHost(owner, Box);
+            ApplicationFields = new ApplicationFieldCollection(host);
+            TextFields = new TextFieldCollection(host);
+            Box.SelectionChanged += delegate { host.InputMoved(); };
         }
 
         public HeaderFooterType Type { get; private set; }
 
         public Selection Selection { get; private set; }
+
+        public ApplicationFieldCollection ApplicationFields { get; private set; }
+
+        public TextFieldCollection TextFields { get; private set; }
 
         /// <summary>Moves the input into this header or footer.</summary>
         public void Activate()

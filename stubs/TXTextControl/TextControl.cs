@@ -22,6 +22,17 @@ namespace TXTextControl
             TextFrames = new TextFrameCollection(this);
             Styles = new FormattingStyleCollection();
             HeadersAndFooters = new HeaderFooterCollection(this);
+            FieldHost main = new FieldHost(this, this);
+            TextFields = new TextFieldCollection(main);
+            ApplicationFields = new ApplicationFieldCollection(main);
+            DocumentTargets = new DocumentTargetCollection(main);
+            Selection = new Selection(this);
+            Images = new ImageCollection(this);
+            Tables = new TableCollection(this, main);
+            ListFormat = new ListFormat(this, main);
+            Selection.ListFormat = ListFormat;
+            Sections = new SectionCollection(this);
+            TextChanged += delegate { if (Changed != null) Changed(this, EventArgs.Empty); };
             HideSelection = false;
         }
 
@@ -52,6 +63,91 @@ namespace TXTextControl
         public FormattingStyleCollection Styles { get; private set; }
 
         public HeaderFooterCollection HeadersAndFooters { get; private set; }
+
+        public TextFieldCollection TextFields { get; private set; }
+
+        public ApplicationFieldCollection ApplicationFields { get; private set; }
+
+        public DocumentTargetCollection DocumentTargets { get; private set; }
+
+        public Selection Selection { get; private set; }
+
+        public ImageCollection Images { get; private set; }
+
+        public TableCollection Tables { get; private set; }
+
+        public ListFormat ListFormat { get; private set; }
+
+        public SectionCollection Sections { get; private set; }
+
+        /// <summary>Raised when the document's text changes.</summary>
+        public event EventHandler Changed;
+
+        public event TextFrameEventHandler TextFrameActivated;
+        public event TextFrameEventHandler TextFrameDeactivated;
+        public event TextFrameEventHandler TextFrameRightClicked;
+
+        internal void RaiseTextFrame(int which, TextFrame frame)
+        {
+            TextFrameEventHandler handler = new[] { TextFrameActivated, TextFrameDeactivated, TextFrameRightClicked }[which];
+            if (handler != null) handler(this, new TextFrameEventArgs(frame));
+        }
+
+        public RulerBar VerticalRulerBar { get; set; }
+
+        /// <summary>Whether the places of document targets are marked; the stand-in marks none.</summary>
+        public bool DocumentTargetMarkers { get; set; }
+
+        public HeaderFooterActivationStyle HeaderFooterActivationStyle { get; set; }
+
+        public HeaderFooterFrameStyle HeaderFooterFrameStyle { get; set; }
+
+        /// <summary>The scroll position; setting it scrolls the input position into view.</summary>
+        public Point ScrollLocation
+        {
+            get { return new Point(-GetPositionFromCharIndex(0).X, -GetPositionFromCharIndex(0).Y); }
+            set { ScrollToCaret(); }
+        }
+
+        /// <summary>The zoom in percent.</summary>
+        public new int ZoomFactor
+        {
+            get { return (int)Math.Round(base.ZoomFactor * 100); }
+            set { base.ZoomFactor = value / 100f; }
+        }
+
+        public event ImageEventHandler ImageRightClicked;
+
+        internal void OnImageRightClicked(ImageEventArgs e)
+        {
+            if (ImageRightClicked != null) ImageRightClicked(this, e);
+        }
+
+        public event TextFieldEventHandler TextFieldCreated;
+        public event TextFieldEventHandler TextFieldDeleted;
+        public event TextFieldEventHandler TextFieldEntered;
+        public event TextFieldEventHandler TextFieldLeft;
+        public event TextFieldEventHandler TextFieldClicked;
+
+        internal void RaiseTextField(FieldEvent which, TextField field)
+        {
+            TextFieldEventHandler handler = new[] { TextFieldCreated, TextFieldDeleted, TextFieldEntered, TextFieldLeft, TextFieldClicked }[(int)which];
+            if (handler != null) handler(this, new TextFieldEventArgs(field));
+        }
+
+        private int lastFieldID;
+
+        internal int NextFieldID()
+        {
+            return ++lastFieldID;
+        }
+
+        /// <summary>The input position: its text position (from 0) and its place on the screen.</summary>
+        public InputPosition InputPosition
+        {
+            get { return new InputPosition(SelectionStart, GetPositionFromCharIndex(SelectionStart)); }
+            set { Select(value.TextPosition, 0); }
+        }
 
         internal HeaderFooter ActiveHeaderFooter { get; set; }
 
@@ -90,6 +186,7 @@ namespace TXTextControl
         {
             base.OnSelectionChanged(e);
             if (statusBar != null) statusBar.Show(this);
+            TextFields.Host.InputMoved();
         }
 
         /// <summary>Selects text and raises SelectionChanged, as a selection by the user does.</summary>
@@ -260,6 +357,24 @@ namespace TXTextControl
             }
         }
 
+        /// <summary>Saves in the given format: plain text for PlainText, else the container file.</summary>
+        public void Save(string path, StreamType type)
+        {
+            if (type == StreamType.PlainText) File.WriteAllText(path, Text);
+            else Save(path);
+        }
+
+        /// <summary>Loads a file of the given format.</summary>
+        public void Load(string path, StreamType type, LoadSettings settings)
+        {
+            if (type == StreamType.PlainText)
+            {
+                ResetContents();
+                Text = File.ReadAllText(path);
+            }
+            else Load(path);
+        }
+
         /// <summary>Shows the document's pages in a preview window.</summary>
         public void PrintPreview(string docName)
         {
@@ -343,7 +458,38 @@ namespace TXTextControl
         /// <summary>The search dialog: each Find Next selects the next match, from the top again at the end.</summary>
         public void Find()
         {
-            FindDialog.Show(this);
+            FindDialog.Show(this, false);
+        }
+
+        /// <summary>The search and replace dialog.</summary>
+        public void Replace()
+        {
+            FindDialog.Show(this, true);
+        }
+
+        /// <summary>The tab positions (twips) of the selected paragraphs.</summary>
+        public DialogResult TabDialog()
+        {
+            return AttributeDialog.Show("Tabs", new TabFormat(this));
+        }
+
+        public DialogResult ListFormatDialog()
+        {
+            return AttributeDialog.Show("Lists", ListFormat);
+        }
+
+        /// <summary>The selected image's size, when an image is selected.</summary>
+        public DialogResult ImageAttributesDialog()
+        {
+            Image image = Images.GetItem();
+            return image == null ? DialogResult.None : AttributeDialog.Show("Image", image);
+        }
+
+        /// <summary>The table of the input position: its ID and the grid lines of all tables.</summary>
+        public DialogResult TableFormatDialog()
+        {
+            Table table = Tables.GetItem();
+            return table == null ? DialogResult.None : AttributeDialog.Show("Table", new TableFormat(Tables, table));
         }
 
         /// <summary>

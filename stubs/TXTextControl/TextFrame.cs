@@ -10,7 +10,8 @@ namespace TXTextControl
 {
     public enum TextFrameInsertionMode
     {
-        Relative
+        Relative,
+        AboveTheText
     }
 
     public class TextFrame
@@ -62,6 +63,30 @@ namespace TXTextControl
 
         [Browsable(false)]
         public Selection Selection { get; private set; }
+
+        [Browsable(false)]
+        public ApplicationFieldCollection ApplicationFields { get; private set; }
+
+        [Browsable(false)]
+        public TextFieldCollection TextFields { get; private set; }
+
+        /// <summary>Moves the input into the frame.</summary>
+        public void Activate()
+        {
+            Box.Focus();
+        }
+
+        internal void Attach(TextControl owner)
+        {
+            if (ApplicationFields != null) return;
+            FieldHost host = new FieldHost(owner, Box);
+            ApplicationFields = new ApplicationFieldCollection(host);
+            TextFields = new TextFieldCollection(host);
+            Box.SelectionChanged += delegate { host.InputMoved(); };
+            Box.Enter += delegate { owner.RaiseTextFrame(0, this); };
+            Box.Leave += delegate { owner.RaiseTextFrame(1, this); };
+            Box.MouseUp += delegate(object sender, MouseEventArgs e) { if (e.Button == MouseButtons.Right) owner.RaiseTextFrame(2, this); };
+        }
     }
 
     public class TextFrameCollection : IEnumerable
@@ -82,6 +107,7 @@ namespace TXTextControl
         /// <summary>Places the frame on the page at location (twips).</summary>
         public bool Add(TextFrame frame, int page, Point location, TextFrameInsertionMode mode)
         {
+            frame.Attach(owner);
             frame.Page = page;
             frame.Location = location;
             frame.Box.Location = new Point(location.X / TextFrame.TwipsPerPixel, location.Y / TextFrame.TwipsPerPixel);
@@ -89,6 +115,13 @@ namespace TXTextControl
             owner.Controls.Add(frame.Box);
             frame.Box.BringToFront();
             return true;
+        }
+
+        /// <summary>Places the frame at the input position (textPosition -1) or at the text position.</summary>
+        public bool Add(TextFrame frame, HorizontalAlignment alignment, int textPosition, TextFrameInsertionMode mode)
+        {
+            Point at = owner.GetPositionFromCharIndex(textPosition < 0 ? owner.SelectionStart : textPosition);
+            return Add(frame, 1, new Point(at.X * TextFrame.TwipsPerPixel, at.Y * TextFrame.TwipsPerPixel), mode);
         }
 
         /// <summary>The frame that holds the input position, or null.</summary>
@@ -112,12 +145,12 @@ namespace TXTextControl
         }
     }
 
-    /// <summary>The selected text of the control or of a text frame.</summary>
+    /// <summary>The selected text of the control, a header or footer, or a text frame.</summary>
     public class Selection
     {
-        private readonly TextBoxBase box;
+        private readonly RichTextBox box;
 
-        internal Selection(TextBoxBase box)
+        internal Selection(RichTextBox box)
         {
             this.box = box;
         }
@@ -127,5 +160,57 @@ namespace TXTextControl
             get { return box.SelectedText; }
             set { box.SelectedText = value; }
         }
+
+        /// <summary>The first selected character, counted from 0.</summary>
+        public int Start
+        {
+            get { return box.SelectionStart; }
+            set { box.Select(value, 0); }
+        }
+
+        public int Length
+        {
+            get { return box.SelectionLength; }
+            set { box.Select(box.SelectionStart, value); }
+        }
+
+        public Color ForeColor
+        {
+            get { return box.SelectionColor; }
+            set { box.SelectionColor = value; }
+        }
+
+        public Color TextBackColor
+        {
+            get { return box.SelectionBackColor; }
+            set { box.SelectionBackColor = value; }
+        }
+
+        /// <summary>The list format of the selected paragraphs (of the main text).</summary>
+        public ListFormat ListFormat { get; internal set; }
+    }
+
+    /// <summary>A text position (from 0) and where it is on the screen.</summary>
+    public class InputPosition
+    {
+        public InputPosition(int textPosition)
+        {
+            TextPosition = textPosition;
+        }
+
+        public InputPosition(int textPosition, TextFieldPosition textFieldPosition)
+            : this(textPosition)
+        {
+        }
+
+        internal InputPosition(int textPosition, Point location)
+            : this(textPosition)
+        {
+            Location = location;
+        }
+
+        public int TextPosition { get; private set; }
+
+        public Point Location { get; private set; }
     }
 }

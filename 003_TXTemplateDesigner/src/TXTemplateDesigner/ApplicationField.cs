@@ -69,8 +69,8 @@ namespace TXTemplateDesigner
                     // FieldCount - 1 is 0 for a single field, which reports Only. With no fields
                     // it is -1, and a field then falls into First, Last or Amidst according to its
                     // index.
-                    int lastIndex = TemplateDesigner.Instance.MergeFieldsView.FieldCount - 1;
-                    int currentIndex = TemplateDesigner.Instance.MergeFieldsView.FieldIndex(this);
+                    int lastIndex = TemplateDesigner.Instance.MailMerge.FieldCount - 1;
+                    int currentIndex = TemplateDesigner.Instance.MailMerge.IndexOf(this);
 
                     if (lastIndex == 0)
                         return FieldPosition.Only;
@@ -120,7 +120,7 @@ namespace TXTemplateDesigner
                 MergeFieldDialog frm = new MergeFieldDialog(this);
 
                 if (frm.ShowDialog() == DialogResult.Yes)
-                    TemplateDesigner.Instance.ActiveDocument.MergeFieldsToUpdate = true;
+                    TemplateDesigner.Instance.TemplateEditor.HasChanged = true;
             }
 
 

@@ -389,23 +389,23 @@ namespace TXTemplateDesigner
 
         private void addDatabaseConnection()
         {
-            dlg_addDatabaseConnection dialog = new dlg_addDatabaseConnection();
+            DatabaseConnectionDialog dialog = new DatabaseConnectionDialog();
             if (dialog.ShowDialog() == DialogResult.OK)
             {
                 foreach (OleDbConnection connection in dbConnections)
                 {
                     // Duplicates are found by exact connection-string equality only. A duplicate
                     // is neither kept nor added to settings.
-                    if (connection.ConnectionString == dialog.myConnection.ConnectionString)
+                    if (connection.ConnectionString == dialog.oleDbConnection.ConnectionString)
                     {
                         MessageBox.Show("Database connection already exists.", "TX Text Control Template Designer", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                         return;
                     }
                 }
-                dbConnections.Add(dialog.myConnection);
+                dbConnections.Add(dialog.oleDbConnection);
                 // The constructor reads this settings collection, so the connection reappears on
                 // the next start.
-                Properties.Settings.Default.RecentDbConnections.Add(dialog.myConnection.ConnectionString);
+                Properties.Settings.Default.RecentDbConnections.Add(dialog.oleDbConnection.ConnectionString);
                 updatePanel();
             }
         }

@@ -4,7 +4,6 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using TXTemplateDesigner.Commands;
-using TXTemplateDesigner.Forms;
 using TXTemplateDesigner.MailMerge;
 
 namespace TXTemplateDesigner

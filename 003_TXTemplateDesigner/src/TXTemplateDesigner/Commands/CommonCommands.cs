@@ -114,7 +114,7 @@ namespace TXTemplateDesigner.Commands
             editor.HideMiniEditor();
             // Field is created with a null argument to the factory and then entered for editing
             // straight away.
-            ApplicationField f = ApplicationFieldFactory.Instance.Create(null);
+            MailMerge.ApplicationField f = ApplicationFieldFactory.Instance.Create(null);
             editor.InsertField(f);
             editor.EnterField(f.TxApplicationField);
         }

@@ -33,7 +33,7 @@ namespace TXTemplateDesigner.Commands
 
             // select number format
             tX.Selection.ListFormat.NumberFormat =
-                TXTextControl.NumberFormat.SmallLetters;
+                TXTextControl.NumberFormat.Letters;
         }
 
         public override void Reverse()

@@ -34,7 +34,7 @@ namespace TXTemplateDesigner.Commands
 
             // select number format
             tX.Selection.ListFormat.NumberFormat =
-                TXTextControl.NumberFormat.Roman;
+                TXTextControl.NumberFormat.CapitalRomanNumbers;
         }
 
         public override void Reverse()

@@ -34,7 +34,7 @@ namespace TXTemplateDesigner.Commands
 
             // select number format
             tX.Selection.ListFormat.NumberFormat = 
-                TXTextControl.NumberFormat.SmallRoman;
+                TXTextControl.NumberFormat.RomanNumbers;
         }
 
         public override void Reverse()

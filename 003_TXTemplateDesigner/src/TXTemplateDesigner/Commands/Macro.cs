@@ -15,7 +15,7 @@ namespace TXTemplateDesigner.Commands
         public Macro() {
             }
 
-        public Macro(Command[] sequence) {
+        public Macro(params Command[] sequence) {
             _lstCommands = new List<Command>(sequence);
             }
 

@@ -18,7 +18,7 @@ namespace TXTemplateDesigner.Commands
 
             // Only a field at its start or amidst moves on; any other position leaves the
             // selection unchanged.
-            if (current.Position == ApplicationField.FieldPosition.Start || current.Position == ApplicationField.FieldPosition.Amidst)
+            if (current.Position == ApplicationField.FieldPosition.First || current.Position == ApplicationField.FieldPosition.Amidst)
             {
                 editor.SelectNext();
                 // Reselects whatever SelectNext moved to, so the field is selected as a whole.

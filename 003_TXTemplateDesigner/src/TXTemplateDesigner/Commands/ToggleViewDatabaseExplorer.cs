@@ -1,5 +1,4 @@
 using System.Windows.Forms;
-using TXTemplateDesigner.Themes;
 
 namespace TXTemplateDesigner.Commands
 {

@@ -1,0 +1,307 @@
+// Stand-in for the outside word-processing control's text fields (namespace TXTextControl): a
+// field is a range of the text of the control, a header or footer, or a text frame. The ranges
+// move with the edits before them; an edit that removes a whole field deletes it. Start is 1-based
+// as in the real control; a DocumentTarget is a point.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Windows.Forms;
+
+namespace TXTextControl
+{
+    public enum ApplicationFieldFormat
+    {
+        None,
+        MSWord,
+        All
+    }
+
+    public enum TextFieldPosition
+    {
+        InsideTextField,
+        OutsideTextField
+    }
+
+    public class TextField
+    {
+        internal FieldHost Host;
+        internal int From;
+        internal int To;
+        private string text = "";
+
+        public TextField()
+        {
+            Editable = true;
+            Deleteable = true;
+        }
+
+        public TextField(string text)
+            : this()
+        {
+            this.text = text ?? "";
+        }
+
+        /// <summary>Whether the control raises the text field events for it.</summary>
+        internal virtual bool Reported
+        {
+            get { return true; }
+        }
+
+        public int ID { get; set; }
+        public string Name { get; set; }
+        public bool Editable { get; set; }
+        public bool Deleteable { get; set; }
+        public bool DoubledInputPosition { get; set; }
+        public bool ShowActivated { get; set; }
+
+        /// <summary>The first character's position, counted from 1.</summary>
+        public int Start
+        {
+            get { return From + 1; }
+        }
+
+        public int Length
+        {
+            get { return To - From; }
+        }
+
+        /// <summary>The field's text in the document; setting it replaces that range.</summary>
+        public string Text
+        {
+            get { return Host == null ? text : Host.Box.Text.Substring(From, To - From); }
+            set
+            {
+                text = value ?? "";
+                if (Host != null) Host.Replace(this, text);
+            }
+        }
+    }
+
+    public class ApplicationField : TextField
+    {
+        public ApplicationField(ApplicationFieldFormat format, string typeName, string text, string[] parameters)
+            : base(text)
+        {
+            TypeName = typeName;
+            Parameters = parameters;
+        }
+
+        public string TypeName { get; private set; }
+        public string[] Parameters { get; set; }
+    }
+
+    public class DocumentTarget : TextField
+    {
+        public DocumentTarget(string targetName)
+        {
+            TargetName = targetName;
+        }
+
+        public string TargetName { get; set; }
+    }
+
+    public class TextFieldEventArgs : EventArgs
+    {
+        internal TextFieldEventArgs(TextField field)
+        {
+            TextField = field;
+        }
+
+        public TextField TextField { get; private set; }
+    }
+
+    public delegate void TextFieldEventHandler(object sender, TextFieldEventArgs e);
+
+    internal enum FieldEvent
+    {
+        Created,
+        Deleted,
+        Entered,
+        Left,
+        Clicked
+    }
+
+    /// <summary>The fields of one text box, kept in document order as its text changes.</summary>
+    internal class FieldHost
+    {
+        internal readonly TextBoxBase Box;
+        internal readonly TextControl Owner;
+        internal readonly List<TextField> Fields = new List<TextField>();
+        private string last;
+        private TextField current;
+
+        internal FieldHost(TextControl owner, TextBoxBase box)
+        {
+            Owner = owner;
+            Box = box;
+            last = box.Text;
+            box.TextChanged += delegate { Edited(); };
+            box.MouseUp += delegate { if (current != null) Owner.RaiseTextField(FieldEvent.Clicked, current); };
+        }
+
+        /// <summary>Puts the field's text at the input position and keeps its range.</summary>
+        internal void Add(TextField field)
+        {
+            int at = Box.SelectionStart;
+            string text = field.Text;
+            Box.SelectionLength = 0;
+            Box.SelectedText = text;
+            field.Host = this;
+            field.From = at;
+            field.To = at + text.Length;
+            if (field.ID == 0) field.ID = Owner.NextFieldID();
+            Insert(field);
+            if (field.Reported) Owner.RaiseTextField(FieldEvent.Created, field);
+        }
+
+        internal void Insert(TextField field)
+        {
+            Fields.Add(field);
+            Fields.Sort((a, b) => a.From != b.From ? a.From.CompareTo(b.From) : (a is DocumentTarget ? 0 : 1) - (b is DocumentTarget ? 0 : 1));
+        }
+
+        /// <summary>Takes the field out of the document, leaving its text.</summary>
+        internal void Remove(TextField field)
+        {
+            if (!Fields.Remove(field)) return;
+            field.Host = null;
+            if (current == field) current = null;
+            if (field.Reported) Owner.RaiseTextField(FieldEvent.Deleted, field);
+        }
+
+        internal void Replace(TextField field, string text)
+        {
+            int from = field.From, to = field.To;
+            Fields.Remove(field);
+            Box.Select(from, to - from);
+            Box.SelectedText = text;
+            field.From = from;
+            field.To = from + text.Length;
+            Insert(field);
+        }
+
+        /// <summary>Moves the ranges by the edit that turned the last text into the new one.</summary>
+        private void Edited()
+        {
+            string now = Box.Text;
+            int p = 0;
+            while (p < last.Length && p < now.Length && last[p] == now[p]) p++;
+            int s = 0;
+            while (s < last.Length - p && s < now.Length - p && last[last.Length - 1 - s] == now[now.Length - 1 - s]) s++;
+            int removed = last.Length - p - s, inserted = now.Length - p - s;
+            last = now;
+            if (removed == 0 && inserted == 0) return;
+            foreach (TextField f in Fields.ToArray())
+            {
+                if (f.To < p || (f.To == p && f.Length > 0)) continue;
+                if (f.From >= p + removed)
+                {
+                    f.From += inserted - removed;
+                    f.To += inserted - removed;
+                }
+                else if (f.Length > 0 && f.From >= p && f.To <= p + removed)
+                {
+                    Remove(f);
+                }
+                else
+                {
+                    f.From = Math.Min(f.From, p + inserted);
+                    f.To = f.To <= p + removed ? p + inserted : f.To + inserted - removed;
+                }
+            }
+        }
+
+        /// <summary>Raises Left and Entered as the input moves out of and into fields.</summary>
+        internal void InputMoved()
+        {
+            int at = Box.SelectionStart;
+            TextField now = Fields.Find(f => f.Reported && f.From < at && at < f.To) ?? Fields.Find(f => f is DocumentTarget && f.From == at);
+            if (now == current) return;
+            TextField old = current;
+            current = now;
+            if (old != null) Owner.RaiseTextField(FieldEvent.Left, old);
+            if (now != null) Owner.RaiseTextField(FieldEvent.Entered, now);
+        }
+
+        /// <summary>The field that holds the input, or null.</summary>
+        internal TextField Current
+        {
+            get { return current; }
+        }
+    }
+
+    /// <summary>The fields of one kind in a text part, in document order.</summary>
+    public class TextFieldCollectionBase<T> : IEnumerable where T : TextField
+    {
+        internal readonly FieldHost Host;
+
+        internal TextFieldCollectionBase(FieldHost host)
+        {
+            Host = host;
+        }
+
+        /// <summary>Whether this collection holds the field.</summary>
+        internal virtual bool Holds(TextField field)
+        {
+            return field is T;
+        }
+
+        public int Count
+        {
+            get { return Host.Fields.FindAll(Holds).Count; }
+        }
+
+        public bool CanAdd
+        {
+            get { return Host.Box.Enabled && !Host.Box.ReadOnly; }
+        }
+
+        public bool Add(T field)
+        {
+            Host.Add(field);
+            return true;
+        }
+
+        public void Remove(T field)
+        {
+            Host.Remove(field);
+        }
+
+        /// <summary>The field that holds the input position, or null.</summary>
+        public T GetItem()
+        {
+            return Host.Current as T;
+        }
+
+        public T GetItem(int id)
+        {
+            return (T)Host.Fields.Find(f => Holds(f) && f.ID == id);
+        }
+
+        public IEnumerator GetEnumerator()
+        {
+            return Host.Fields.FindAll(Holds).GetEnumerator();
+        }
+    }
+
+    public class TextFieldCollection : TextFieldCollectionBase<TextField>
+    {
+        internal TextFieldCollection(FieldHost host) : base(host) { }
+
+        /// <summary>Plain text fields only, not application fields or targets.</summary>
+        internal override bool Holds(TextField field)
+        {
+            return field.GetType() == typeof(TextField);
+        }
+    }
+
+    public class ApplicationFieldCollection : TextFieldCollectionBase<ApplicationField>
+    {
+        internal ApplicationFieldCollection(FieldHost host) : base(host) { }
+    }
+
+    public class DocumentTargetCollection : TextFieldCollectionBase<DocumentTarget>
+    {
+        internal DocumentTargetCollection(FieldHost host) : base(host) { }
+    }
+}
