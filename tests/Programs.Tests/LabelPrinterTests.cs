@@ -188,11 +188,11 @@ public class LabelPrinterTests : IDisposable
 
         Ui.Answer(f =>
         {
-            ((TXTextControl.ParagraphFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Alignment = HorizontalAlignment.Center;
+            ((TXTextControl.ParagraphFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Alignment = System.Windows.Forms.HorizontalAlignment.Center;
             Ui.Accept(f);
         });
         Ui.Menu(form, "mnuFormat_Paragraph");
-        Assert.Equal(HorizontalAlignment.Center, tx.SelectionAlignment);
+        Assert.Equal(System.Windows.Forms.HorizontalAlignment.Center, tx.SelectionAlignment);
 
         Ui.Answer(f =>
         {
