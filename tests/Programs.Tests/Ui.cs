@@ -64,10 +64,12 @@ static class Ui
     /// </summary>
     public static List<Form> Answer(params Action<Form>[] answers)
     {
+        if (armed != null) armed.Stop();
         var answered = new List<Form>();
         var known = new HashSet<Form>(Application.OpenForms.Cast<Form>());
         var queue = new Queue<Action<Form>>(answers);
         var timer = new Timer { Interval = 50 };
+        armed = timer;
         timer.Tick += delegate
         {
             Form f = Application.OpenForms.Cast<Form>().FirstOrDefault(x => !known.Contains(x) && x.Modal && x.Visible);
@@ -81,6 +83,9 @@ static class Ui
         timer.Start();
         return answered;
     }
+
+    /// <summary>The answer waiting for its dialog; a new answer replaces it.</summary>
+    static Timer armed;
 
     /// <summary>Closes a dialog with the given result.</summary>
     public static Action<Form> With(DialogResult result)

@@ -64,7 +64,7 @@ namespace TXTemplateDesigner
             {
                 // Null when no tab is selected, for example after the last tab is closed; every
                 // caller must check before use.
-                if (tabctrlTemplateEditor.SelectedTab == null)
+                if (tabctrlTemplateEditor.TabCount == 0 || tabctrlTemplateEditor.SelectedTab == null)
                     return null;
 
                 // Assumes the editor is the first child of every tab page, as NewTemplate and the
@@ -212,7 +212,7 @@ namespace TXTemplateDesigner
 
         public void Open(string[] pFilenames)
         {
-            // The editor is read once, before the loop. With no tab open nothing is opened.
+            // With no tab open nothing is opened.
             TemplateEditor te = TemplateDesigner.Instance.TemplateEditor;
 
             if (te == null)
@@ -228,6 +228,7 @@ namespace TXTemplateDesigner
                         // The first file goes into the current tab; each later file gets a new tab
                         // first.
                         if ((i > 0)) new CreateNewTemplate().Invoke();
+                        te = TemplateDesigner.Instance.TemplateEditor;
 
                         // A file that fails to open has its tab closed instead of leaving an empty
                         // tab behind.
@@ -431,8 +432,8 @@ namespace TXTemplateDesigner
             TemplateEditor te = TemplateDesigner.Instance.TemplateEditor;
             if (te != null)
             {
-                // At zoom 100, 96 px at 96 dpi give 1440 twips.
-                return (int)Math.Round((px / dpi) * 1440D * TemplateDesigner.Instance.TemplateEditor.TX.ZoomFactor / 100);
+                // At zoom 100, 96 px at 96 dpi give 1440 twips; the zoom is divided out, the inverse of Twips2Pixels.
+                return (int)Math.Round((px / dpi) * 1440D * 100 / TemplateDesigner.Instance.TemplateEditor.TX.ZoomFactor);
             }
             // int.MinValue marks "no editor open", as in Twips2Pixels.
             return int.MinValue;

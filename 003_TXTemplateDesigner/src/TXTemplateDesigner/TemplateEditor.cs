@@ -1051,9 +1051,9 @@ namespace TXTemplateDesigner
         public bool Save()
         {
             bool success;
-            // Only a name containing a backslash is treated as a full path. An empty name, as for
-            // a new file, goes through SaveAs.
-            if (this._strFilename.Contains("\\"))
+            // Only a full path is saved to directly. A bare name, as for a new file, goes through
+            // SaveAs.
+            if (System.IO.Path.IsPathRooted(this._strFilename))
             {
                 try
                 {
@@ -1149,7 +1149,7 @@ namespace TXTemplateDesigner
                 }
                 else if (IsInsideTextFrame)
                 {
-                    appFields = _selectedTextFrame.ApplicationFields;
+                    appFields = SelectedTextFrame.ApplicationFields;
                 }
                 else if (this.tx.ApplicationFields != null)
                 {

@@ -1,0 +1,270 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using TXTextControl;
+using Xunit;
+
+/// <summary>
+/// The C# Template Designer: TemplateDesigner (one instance, as the program has), its menus, the
+/// TemplateEditor of the selected tab and the commands, as the program joins them.
+/// </summary>
+public class DesignerTests : IDisposable
+{
+    static readonly Type DesignerType = typeof(TXTemplateDesigner.MergeBlock).Assembly.GetType("TXTemplateDesigner.TemplateDesigner");
+    readonly Form designer = (Form)DesignerType.GetProperty("Instance").GetValue(null);
+
+    public DesignerTests()
+    {
+        if (!designer.Visible)
+        {
+            designer.Show();
+            Ui.Pump();
+        }
+        CloseAll();
+        Menu("miFile", "miFileNew");
+    }
+
+    public void Dispose()
+    {
+        CloseAll();
+    }
+
+    /// <summary>Closes every tab, answering No to each save prompt.</summary>
+    void CloseAll()
+    {
+        var tabs = Ui.Get<TabControl>(designer, "tabctrlTemplateEditor");
+        while (tabs.TabCount > 0)
+        {
+            if (Ui.Get<bool>(Editor, "HasChanged")) Ui.Answer(f => f.DialogResult = DialogResult.No);
+            Ui.Call(designer, "CloseTemplate");
+            Ui.Pump(20);
+        }
+    }
+
+    /// <summary>Opens the menu (its state is set then) and clicks the item.</summary>
+    void Menu(string menu, string item)
+    {
+        Ui.Call(Ui.Get<ToolStripMenuItem>(designer, menu), "OnDropDownShow", EventArgs.Empty);
+        var mi = Ui.Get<ToolStripMenuItem>(designer, item);
+        Assert.True(mi.Enabled, item + " is disabled");
+        mi.PerformClick();
+        Ui.Pump(20);
+    }
+
+    bool Enabled(string menu, string item)
+    {
+        Ui.Call(Ui.Get<ToolStripMenuItem>(designer, menu), "OnDropDownShow", EventArgs.Empty);
+        return Ui.Get<ToolStripMenuItem>(designer, item).Enabled;
+    }
+
+    object Editor { get { return Ui.Get<object>(designer, "TemplateEditor"); } }
+    TextControl TX { get { return Ui.Get<TextControl>(Editor, "TX"); } }
+    TabControl Tabs { get { return Ui.Get<TabControl>(designer, "tabctrlTemplateEditor"); } }
+
+    static string Temp(string ext)
+    {
+        return Path.Combine(Path.GetTempPath(), "designer-" + Guid.NewGuid().ToString("N") + ext);
+    }
+
+    [Fact]
+    public void Command_line_files_open_each_in_its_own_tab()
+    {
+        string a = Temp(".txd"), b = Temp(".rtf");
+        TX.Text = "first file";
+        TX.Save(a, StreamType.InternalUnicodeFormat);
+        TX.Text = "second file";
+        TX.SaveFile(b);
+        CloseAll();
+        Menu("miFile", "miFileNew");
+        Ui.Call(designer, "Open", (object)new[] { a, b });
+        Assert.Equal(2, Tabs.TabCount);
+        Tabs.SelectedIndex = 0;
+        Assert.Equal("first file", TX.Text);
+        Tabs.SelectedIndex = 1;
+        Assert.Equal("second file", TX.Text.TrimEnd('\n'));
+        File.Delete(a);
+        File.Delete(b);
+    }
+
+    [Fact]
+    public void New_save_as_close_and_open_again()
+    {
+        string file = Temp(".txd");
+        Menu("miFile", "miFileNew");
+        Assert.Equal(2, Tabs.TabCount);
+        TX.Text = "a template";
+        Ui.Answer(f =>
+        {
+            Ui.All<ComboBox>(f).First(c => c.DropDownStyle == ComboBoxStyle.DropDownList).SelectedIndex = 3;
+            Ui.FileName(file)(f);
+        });
+        Menu("miFile", "miFileSaveAs");
+        Assert.True(File.Exists(file));
+        Assert.Equal(file, Ui.Get<string>(Editor, "Filename"));
+
+        TX.Text = "changed";
+        Menu("miFile", "miFileSave");
+        Menu("miFile", "miFileClose");
+        Assert.Equal(1, Tabs.TabCount);
+
+        Ui.Answer(Ui.FileName(file));
+        Menu("miFile", "miFileOpen");
+        Assert.Equal("changed", TX.Text);
+        File.Delete(file);
+    }
+
+    [Fact]
+    public void Close_all_asks_to_save_changed_templates()
+    {
+        Menu("miFile", "miFileNew");
+        TX.Text = "unsaved";
+        Ui.Call(Editor, "set_HasChanged", true);
+        var asked = Ui.Answer(f => f.DialogResult = DialogResult.Cancel);
+        Menu("miFile", "miFileCloseAll");
+        Assert.Single(asked);
+        Assert.Equal(2, Tabs.TabCount);
+    }
+
+    [Fact]
+    public void Zoom_menu_sets_the_zoom()
+    {
+        Menu("miViewZoom", "miViewZoom25");
+        Assert.Equal(25, TX.ZoomFactor);
+        Menu("miViewZoom", "miViewZoom300");
+        Assert.Equal(300, TX.ZoomFactor);
+        Menu("miViewZoom", "miViewZoom100");
+        Assert.Equal(100, TX.ZoomFactor);
+    }
+
+    [Fact]
+    public void Table_insert_rows_columns_split_and_delete()
+    {
+        TX.Text = "before";
+        TX.Select(TX.TextLength, 0);
+        Ui.Answer(f =>
+        {
+            Ui.Find<NumericUpDown>(f, "Rows").Value = 2;
+            Ui.Find<NumericUpDown>(f, "Columns").Value = 3;
+            Ui.Accept(f);
+        });
+        Menu("miTableInsert", "miTableInsertTable");
+        Table table = TX.Tables.GetItem();
+        Assert.NotNull(table);
+        Assert.Equal("\t\t\n\t\t", table.Text);
+        Assert.False(Enabled("miTableInsert", "miTableInsertTable"));
+
+        Menu("miTableInsert", "miTableInsertRowBelow");
+        Menu("miTableInsert", "miTableInsertColumnToTheLeft");
+        Assert.Equal(3, table.Text.Split('\n').Length);
+        Assert.Equal(4, table.Text.Split('\n')[0].Split('\t').Length);
+        Menu("miTableDelete", "miTableDeleteColumns");
+        Menu("miTableDelete", "miTableDeleteRows");
+        Assert.Equal("\t\t\n\t\t", table.Text);
+
+        TX.Select(table.Start - 1, 0);
+        Menu("miTableSplit", "miTableSplitBelow");
+        Assert.Equal(2, TX.Tables.Cast<Table>().Count());
+        Menu("miTableDelete", "miTableDeleteTable");
+        Assert.Single(TX.Tables.Cast<Table>());
+        Assert.StartsWith("before", TX.Text);
+    }
+
+    [Fact]
+    public void List_formats_and_the_menu_items_of_the_current_one()
+    {
+        TX.Text = "one\ntwo";
+        TX.Select(0, 0);
+        Menu("miFormat", "miFormatListsBullets");
+        Assert.Equal(ListType.Bulleted, TX.ListFormat.Type);
+        Assert.False(Enabled("miFormat", "miFormatListsBullets"));
+
+        foreach (var pair in new[] { Tuple.Create("miFormatListsArabic", NumberFormat.ArabicNumbers), Tuple.Create("miFormatListsCapitals", NumberFormat.CapitalLetters),
+            Tuple.Create("miFormatListsLetters", NumberFormat.Letters), Tuple.Create("miFormatListsRoman", NumberFormat.CapitalRomanNumbers), Tuple.Create("miFormatListsSmallRoman", NumberFormat.RomanNumbers) })
+        {
+            Menu("miFormat", pair.Item1);
+            Assert.Equal(ListType.Numbered, TX.ListFormat.Type);
+            Assert.Equal(pair.Item2, TX.ListFormat.NumberFormat);
+            Assert.False(Enabled("miFormat", pair.Item1), pair.Item1);
+        }
+
+        Menu("miFormat", "miFormatListsIncreaseLevel");
+        Assert.Equal(2, TX.ListFormat.Level);
+        Menu("miFormat", "miFormatListsDecreaseLevel");
+        Assert.Equal(1, TX.ListFormat.Level);
+    }
+
+    [Fact]
+    public void Insert_break_offers_three_kinds()
+    {
+        TX.Text = "ab";
+        foreach (var kind in new[] { Tuple.Create(0, "\f"), Tuple.Create(1, "\v"), Tuple.Create(2, "\f") })
+        {
+            TX.Select(1, 0);
+            Ui.Answer(f =>
+            {
+                Ui.All<RadioButton>(f).ElementAt(kind.Item1).Checked = true;
+                Ui.Accept(f);
+            });
+            Menu("miInsert", "miInsertBreak");
+            Assert.Equal("a" + kind.Item2 + "b", TX.Text);
+            TX.Text = "ab";
+        }
+    }
+
+    [Fact]
+    public void Page_setup_and_headers_and_footers_dialogs()
+    {
+        Ui.Answer(f =>
+        {
+            ((PageFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).LeftMargin = 250;
+            Ui.Accept(f);
+        });
+        Menu("miFile", "miFilePageSetup");
+        Assert.Equal(250, TX.PageMargins.Left);
+
+        Ui.Answer(f =>
+        {
+            ((HeaderFooterFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Header = true;
+            Ui.Accept(f);
+        });
+        Menu("miInsert", "miInsertHeadersAndFooters");
+        Assert.NotNull(TX.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank));
+    }
+
+    [Fact]
+    public void Print_lands_as_a_pdf()
+    {
+        string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF");
+        int before = Directory.Exists(pdfs) ? Directory.GetFiles(pdfs).Length : 0;
+        TX.Text = "Printed template";
+        Ui.Answer(Ui.Accept);
+        Menu("miFile", "miFilePrint");
+        for (int i = 0; i < 300 && (!Directory.Exists(pdfs) || Directory.GetFiles(pdfs).Length == before); i++) Ui.Pump(100);
+        Assert.True(Directory.GetFiles(pdfs).Length > before);
+    }
+
+    [Fact]
+    public void Edit_menu_cut_copy_paste_undo_select_all()
+    {
+        TX.Text = "copy me";
+        Menu("miEdit", "miEditSelectAll");
+        Assert.Equal(7, TX.SelectionLength);
+        Menu("miEdit", "miEditCopy");
+        Assert.Equal("copy me", Clipboard.GetText());
+        TX.Select(4, 3);
+        Menu("miEdit", "miEditCut");
+        Assert.Equal("copy", TX.Text);
+        Menu("miEdit", "miEditPaste");
+        Assert.Equal("copyme", TX.Text.Replace(" ", ""));
+    }
+
+    [Fact]
+    public void About_box_is_closed_by_the_user()
+    {
+        Form shown = null;
+        Ui.Answer(f => { shown = f; Ui.Accept(f); });
+        Menu("miHelp", "miHelpAbout");
+        Assert.Equal("About", shown.Text);
+    }
+}
