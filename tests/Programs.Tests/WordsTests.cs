@@ -47,11 +47,11 @@ public class WordsTests : IDisposable
         Assert.True(parent.IsMdiContainer);
         Assert.Equal(new[] { 0, 1 }, Enabled());
 
+        Clipboard.Clear();
         Press(0);
         TextControl tx = Document();
         tx.Text = "some text";
         tx.Select(0, 0);
-        Clipboard.Clear();
         Assert.Equal(new[] { 0, 1, 2, 4, 5, 13 }, Enabled());
 
         tx.Select(0, 4);
