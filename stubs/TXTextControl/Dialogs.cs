@@ -43,20 +43,24 @@ namespace TXTextControl
         }
     }
 
-    /// <summary>The tab positions of the selected paragraphs, in twips.</summary>
+    /// <summary>The document's tab positions, in twips.</summary>
     public class TabFormat
     {
-        private readonly RichTextBox box;
+        private readonly TextControl tx;
 
-        internal TabFormat(RichTextBox box)
+        internal TabFormat(TextControl tx)
         {
-            this.box = box;
+            this.tx = tx;
         }
 
         public int[] Positions
         {
-            get { return box.SelectionTabs.Select(t => t * TextFrame.TwipsPerPixel).ToArray(); }
-            set { box.SelectionTabs = value.Select(t => t / TextFrame.TwipsPerPixel).ToArray(); }
+            get { return tx.TabPositions; }
+            set
+            {
+                tx.TabPositions = value;
+                tx.SelectionTabs = value.Select(t => t / TextFrame.TwipsPerPixel).ToArray();
+            }
         }
     }
 

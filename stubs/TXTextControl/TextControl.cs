@@ -95,6 +95,8 @@ namespace TXTextControl
 
         public RulerBar VerticalRulerBar { get; set; }
 
+        internal int[] TabPositions = new int[0];
+
         /// <summary>Whether the places of document targets are marked; the stand-in marks none.</summary>
         public bool DocumentTargetMarkers { get; set; }
 

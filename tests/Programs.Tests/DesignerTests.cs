@@ -267,4 +267,180 @@ public class DesignerTests : IDisposable
         Menu("miHelp", "miHelpAbout");
         Assert.Equal("About", shown.Text);
     }
+
+    [Fact]
+    public void Undo_and_redo_through_the_edit_menu()
+    {
+        TX.Text = "abc";
+        TX.Select(3, 0);
+        TX.SelectedText = "d";
+        Menu("miEdit", "miEditUndo");
+        Assert.Equal("abc", TX.Text);
+        Menu("miEdit", "miEditRedo");
+        Assert.Equal("abcd", TX.Text);
+    }
+
+    [Fact]
+    public void Find_and_replace()
+    {
+        TX.Text = "one two one";
+        Ui.Answer(f =>
+        {
+            Ui.Find<TextBox>(f, "FindWhat").Text = "one";
+            Ui.Find<TextBox>(f, "ReplaceWith").Text = "three";
+            Ui.All<Button>(f).First(b => b.Text == "Replace All").PerformClick();
+            f.CancelButton.PerformClick();
+        });
+        Menu("miEdit", "miEditFindAndReplace");
+        Assert.Equal("three two three", TX.Text);
+
+        TX.Select(0, 0);
+        Ui.Answer(f =>
+        {
+            Ui.Find<TextBox>(f, "FindWhat").Text = "two";
+            Ui.Accept(f);
+            f.CancelButton.PerformClick();
+        });
+        Menu("miEdit", "miEditFind");
+        Assert.Equal("two", TX.SelectedText);
+    }
+
+    [Fact]
+    public void Insert_image_and_its_attributes()
+    {
+        string png = Temp(".png");
+        new System.Drawing.Bitmap(40, 30).Save(png, System.Drawing.Imaging.ImageFormat.Png);
+        Ui.Answer(Ui.FileName(png));
+        Menu("miInsert", "miInsertImage");
+        Assert.Equal(1, TX.Images.Count);
+        object shown = null;
+        Ui.Answer(f => { shown = Ui.All<PropertyGrid>(f).First().SelectedObject; Ui.Accept(f); });
+        Menu("miFormat", "miFormatImage");
+        Assert.Same(TX.Images.GetItem(), shown);
+        File.Delete(png);
+    }
+
+    [Fact]
+    public void Insert_text_frame_and_its_attributes()
+    {
+        Menu("miInsert", "miInsertTextFrame");
+        Assert.Equal(1, TX.TextFrames.Count);
+        TextFrame frame = TX.TextFrames.Cast<TextFrame>().Single();
+        Assert.Equal(new System.Drawing.Size(2000, 1000), frame.Size);
+        frame.Activate();
+        Ui.Pump();
+        object shown = null;
+        Ui.Answer(f => { shown = Ui.All<PropertyGrid>(f).First().SelectedObject; Ui.Accept(f); });
+        Menu("miFormat", "miFormatTextFrame");
+        Assert.Same(frame, shown);
+    }
+
+    [Fact]
+    public void Format_character_paragraph_tabs_and_styles()
+    {
+        TX.Text = "formatted";
+        TX.SelectAll();
+        Ui.Answer(f =>
+        {
+            Ui.All<CheckBox>(f).First(c => c.Text.StartsWith("Strike")).Checked = true;
+            Ui.Accept(f);
+        });
+        Menu("miFormat", "miFormatCharacter");
+        Assert.True(TX.SelectionFont.Strikeout);
+
+        Ui.Answer(f =>
+        {
+            ((ParagraphFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Alignment = System.Windows.Forms.HorizontalAlignment.Right;
+            Ui.Accept(f);
+        });
+        Menu("miFormat", "miFormatParagraph");
+        Assert.Equal(System.Windows.Forms.HorizontalAlignment.Right, TX.SelectionAlignment);
+
+        Ui.Answer(f =>
+        {
+            ((TabFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Positions = new[] { 1500, 3000 };
+            Ui.Accept(f);
+        });
+        Menu("miFormat", "miFormatTabs");
+        int[] tabs = null;
+        Ui.Answer(f => { tabs = ((TabFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Positions; Ui.Accept(f); });
+        Menu("miFormat", "miFormatTabs");
+        Assert.Equal(new[] { 1500, 3000 }, tabs);
+
+        Ui.Answer(f =>
+        {
+            Ui.All<ListBox>(f).First().SelectedIndex = 2;
+            Ui.Accept(f);
+        });
+        Menu("miFormat", "miFormatStyles");
+        Assert.Equal(13F, TX.SelectionFont.Size);
+    }
+
+    [Fact]
+    public void View_menu_shows_and_hides_the_panels()
+    {
+        Control mailMerge = Ui.Get<Control>(designer, "pnlMailMerge");
+        Control database = Ui.Get<Control>(designer, "pnlDatabaseExplorer");
+        bool before = mailMerge.Visible;
+        Menu("miView", "miViewMailMerge");
+        Assert.NotEqual(before, mailMerge.Visible);
+        Menu("miView", "miViewMailMerge");
+        Assert.Equal(before, mailMerge.Visible);
+        before = database.Visible;
+        Menu("miView", "miViewDatabaseExplorer");
+        Assert.NotEqual(before, database.Visible);
+        Menu("miView", "miViewDatabaseExplorer");
+    }
+
+    [Fact]
+    public void Dropped_files_open_in_tabs()
+    {
+        string file = Temp(".rtf");
+        new RichTextBox { Text = "dropped" }.SaveFile(file);
+        var data = new DataObject(DataFormats.FileDrop, new[] { file, Temp(".exe") });
+        var args = new DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None);
+        Ui.Call(designer, "tabctrlTemplateEditor_DragEnter", Tabs, args);
+        Assert.Equal(DragDropEffects.Copy, args.Effect);
+        // The new, empty template takes the first drop; the next one opens a tab of its own.
+        Ui.Call(designer, "tabctrlTemplateEditor_DragDrop", Tabs, args);
+        Assert.Equal(1, Tabs.TabCount);
+        Assert.Equal("dropped", TX.Text.TrimEnd('\n'));
+        Ui.Call(designer, "tabctrlTemplateEditor_DragDrop", Tabs, args);
+        Assert.Equal(2, Tabs.TabCount);
+        File.Delete(file);
+    }
+
+    [Fact]
+    public void Window_place_is_kept_in_the_settings()
+    {
+        designer.WindowState = FormWindowState.Normal;
+        designer.Location = new System.Drawing.Point(33, 44);
+        designer.Size = new System.Drawing.Size(900, 700);
+        Ui.Call(designer, "TemplateDesigner_FormClosing", designer, new FormClosingEventArgs(CloseReason.UserClosing, false));
+        var settings = (System.Configuration.ApplicationSettingsBase)DesignerType.Assembly.GetType("TXTemplateDesigner.Properties.Settings").GetProperty("Default").GetValue(null);
+        settings.Reload();
+        Assert.Equal(new System.Drawing.Point(33, 44), settings["MainFormLocation"]);
+        Assert.Equal(new System.Drawing.Size(900, 700), settings["MainFormSize"]);
+        Assert.Equal(FormWindowState.Normal, settings["MainFormWindowState"]);
+    }
+
+    [Fact]
+    public void Editor_toolbar_and_context_menu()
+    {
+        TX.Text = "toolbar";
+        TX.Select(0, 4);
+        Ui.Call(Editor, "AdaptGuiState", "cmTemplateEditor");
+        Assert.True(Ui.Get<ToolStripMenuItem>(Editor, "cmiCut").Enabled);
+        Assert.False(Ui.Get<ToolStripMenuItem>(Editor, "cmiFormatTable").Available);
+        Ui.Get<ToolStripMenuItem>(Editor, "cmiCut").PerformClick();
+        Assert.Equal("bar", TX.Text);
+        Ui.Answer(f => { Ui.Accept(f); });
+        Ui.Get<ToolStripButton>(Editor, "tbbInsertTable").PerformClick();
+        Assert.NotNull(TX.Tables.GetItem());
+        Ui.Call(Editor, "AdaptGuiState", "cmTemplateEditor");
+        Assert.True(Ui.Get<ToolStripMenuItem>(Editor, "cmiFormatTable").Available);
+        Assert.True(Ui.Get<ToolStripButton>(Editor, "tbbRemoveTable").Enabled);
+        Ui.Get<ToolStripButton>(Editor, "tbbRemoveTable").PerformClick();
+        Assert.Null(TX.Tables.GetItem());
+    }
 }
