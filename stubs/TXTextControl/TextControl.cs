@@ -144,6 +144,11 @@ namespace TXTextControl
             return ++lastFieldID;
         }
 
+        internal void SeenFieldID(int id)
+        {
+            lastFieldID = Math.Max(lastFieldID, id);
+        }
+
         /// <summary>The input position: its text position (from 0) and its place on the screen.</summary>
         public InputPosition InputPosition
         {
@@ -259,12 +264,14 @@ namespace TXTextControl
             PageSize = new Size(Int(root, "width"), Int(root, "height"));
             PageMargins = new PageMargins(Int(root, "left"), Int(root, "top"), Int(root, "right"), Int(root, "bottom"));
             SetRtf(this, root["text"]);
+            TextFields.Host.Load(root);
             HeadersAndFooters.Remove((HeaderFooterType)15);
             foreach (XmlElement e in root.SelectNodes("headerfooter"))
             {
                 HeaderFooterType type = (HeaderFooterType)Int(e, "type");
                 HeadersAndFooters.Add(type);
                 SetRtf(HeadersAndFooters.GetItem(type).Box, e);
+                HeadersAndFooters.GetItem(type).TextFields.Host.Load(e);
             }
             foreach (XmlElement e in root.SelectNodes("frame"))
             {
@@ -272,6 +279,7 @@ namespace TXTextControl
                 frame.BorderWidth = Int(e, "border");
                 SetRtf(frame.Box, e);
                 TextFrames.Add(frame, Int(e, "page"), new Point(Int(e, "x"), Int(e, "y")), TextFrameInsertionMode.Relative);
+                frame.TextFields.Host.Load(e);
             }
             ClearUndo();
         }
@@ -289,9 +297,12 @@ namespace TXTextControl
             Attr(root, "right", PageMargins.Right);
             Attr(root, "bottom", PageMargins.Bottom);
             root.AppendChild(RtfElement(doc, "text", this));
+            TextFields.Host.Save(root);
             foreach (HeaderFooter headerFooter in HeadersAndFooters)
             {
-                Attr((XmlElement)root.AppendChild(RtfElement(doc, "headerfooter", headerFooter.Box)), "type", (int)headerFooter.Type);
+                XmlElement e = (XmlElement)root.AppendChild(RtfElement(doc, "headerfooter", headerFooter.Box));
+                Attr(e, "type", (int)headerFooter.Type);
+                headerFooter.TextFields.Host.Save(e);
             }
             foreach (TextFrame frame in TextFrames)
             {
@@ -302,6 +313,7 @@ namespace TXTextControl
                 Attr(e, "width", frame.Size.Width);
                 Attr(e, "height", frame.Size.Height);
                 Attr(e, "border", frame.BorderWidth);
+                frame.TextFields.Host.Save(e);
                 root.AppendChild(e);
             }
             doc.Save(path);
@@ -322,7 +334,7 @@ namespace TXTextControl
         /// </summary>
         private static void SetRtf(RichTextBox box, XmlElement e)
         {
-            box.Rtf = e.InnerText;
+            box.Rtf = e.FirstChild.Value;
             int length = Int(e, "length");
             if (box.TextLength > length)
             {

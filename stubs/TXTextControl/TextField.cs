@@ -6,6 +6,7 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Windows.Forms;
+using System.Xml;
 
 namespace TXTextControl
 {
@@ -172,12 +173,18 @@ namespace TXTextControl
         internal void Replace(TextField field, string text)
         {
             int from = field.From, to = field.To;
+            int start = Box.SelectionStart, length = Box.SelectionLength;
             Fields.Remove(field);
             Box.Select(from, to - from);
             Box.SelectedText = text;
             field.From = from;
             field.To = from + text.Length;
             Insert(field);
+            // The input stays where it was, as the real control keeps it.
+            if (start >= to) start += text.Length - (to - from);
+            else if (start > from) start = Math.Min(start, field.To);
+            Box.Select(start, length);
+            InputMoved();
         }
 
         /// <summary>Moves the ranges by the edit that turned the last text into the new one.</summary>
@@ -221,6 +228,72 @@ namespace TXTextControl
             current = now;
             if (old != null) Owner.RaiseTextField(FieldEvent.Left, old);
             if (now != null) Owner.RaiseTextField(FieldEvent.Entered, now);
+        }
+
+        /// <summary>Writes the fields' ranges and attributes as field elements of parent.</summary>
+        internal void Save(XmlElement parent)
+        {
+            foreach (TextField f in Fields)
+            {
+                XmlElement e = (XmlElement)parent.AppendChild(parent.OwnerDocument.CreateElement("field"));
+                e.SetAttribute("kind", f.GetType().Name);
+                e.SetAttribute("range", f.From + " " + f.To + " " + f.ID);
+                e.SetAttribute("flags", string.Join(" ", new[] { f.Editable, f.Deleteable, f.DoubledInputPosition, f.ShowActivated }));
+                if (f.Name != null) e.SetAttribute("name", f.Name);
+                ApplicationField app = f as ApplicationField;
+                if (app != null)
+                {
+                    e.SetAttribute("type", app.TypeName);
+                    foreach (string parameter in app.Parameters ?? new string[0])
+                        e.AppendChild(parent.OwnerDocument.CreateElement("param")).InnerText = parameter;
+                }
+                if (f is DocumentTarget) e.SetAttribute("target", ((DocumentTarget)f).TargetName);
+                ListRange list = f as ListRange;
+                if (list != null) e.SetAttribute("list", string.Join(" ", new object[] { (int)list.Type, (int)list.NumberFormat, list.Level, list.LeftIndent, list.HangingIndent }));
+            }
+        }
+
+        /// <summary>Reads back what Save wrote, after the text.</summary>
+        internal void Load(XmlElement parent)
+        {
+            foreach (XmlElement e in parent.SelectNodes("field"))
+            {
+                TextField f;
+                switch (e.GetAttribute("kind"))
+                {
+                    case "ApplicationField":
+                        List<string> parameters = new List<string>();
+                        foreach (XmlElement p in e.SelectNodes("param")) parameters.Add(p.InnerText);
+                        f = new ApplicationField(ApplicationFieldFormat.MSWord, e.GetAttribute("type"), "", parameters.ToArray());
+                        break;
+                    case "DocumentTarget":
+                        f = new DocumentTarget(e.GetAttribute("target"));
+                        break;
+                    case "Table":
+                        f = new Table { Owner = Owner };
+                        break;
+                    case "ListRange":
+                        int[] l = Array.ConvertAll(e.GetAttribute("list").Split(' '), int.Parse);
+                        f = new ListRange { Type = (ListType)l[0], NumberFormat = (NumberFormat)l[1], Level = l[2], LeftIndent = l[3], HangingIndent = l[4] };
+                        break;
+                    default:
+                        f = new TextField();
+                        break;
+                }
+                int[] range = Array.ConvertAll(e.GetAttribute("range").Split(' '), int.Parse);
+                bool[] flags = Array.ConvertAll(e.GetAttribute("flags").Split(' '), bool.Parse);
+                f.From = range[0];
+                f.To = range[1];
+                f.ID = range[2];
+                f.Editable = flags[0];
+                f.Deleteable = flags[1];
+                f.DoubledInputPosition = flags[2];
+                f.ShowActivated = flags[3];
+                if (e.HasAttribute("name")) f.Name = e.GetAttribute("name");
+                f.Host = this;
+                Insert(f);
+                Owner.SeenFieldID(f.ID);
+            }
         }
 
         /// <summary>The field that holds the input, or null.</summary>
