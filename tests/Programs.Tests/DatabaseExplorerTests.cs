@@ -1,0 +1,170 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using Mono.Data.Sqlite;
+using TXTextControl;
+using Xunit;
+
+/// <summary>
+/// The C# designer's database explorer: PanelDatabaseExplorer, the connection dialog and the
+/// commands as the program joins them, on SQLite files that the tests make.
+/// </summary>
+public class DatabaseExplorerTests : IDisposable
+{
+    static readonly Type DesignerType = typeof(TXTemplateDesigner.MergeBlock).Assembly.GetType("TXTemplateDesigner.TemplateDesigner");
+    readonly Form designer = (Form)DesignerType.GetProperty("Instance").GetValue(null);
+    readonly string server = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "server-" + Guid.NewGuid().ToString("N"))).FullName;
+
+    public DatabaseExplorerTests()
+    {
+        if (!designer.Visible)
+        {
+            designer.Show();
+            Ui.Pump();
+        }
+        var tabs = Ui.Get<TabControl>(designer, "tabctrlTemplateEditor");
+        while (tabs.TabCount > 0)
+        {
+            if (Ui.Get<bool>(Ui.Get<object>(designer, "TemplateEditor"), "HasChanged")) Ui.Answer(f => f.DialogResult = DialogResult.No);
+            Ui.Call(designer, "CloseTemplate");
+        }
+        Ui.Call(designer, "NewTemplate");
+        Make("Shop.db", "CREATE TABLE Customers (ID INTEGER, [First Name] TEXT, City TEXT); CREATE TABLE Orders (Number INTEGER)");
+        Make("Empty.db", "CREATE TABLE Notes (Body TEXT)");
+    }
+
+    public void Dispose()
+    {
+        while (Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").Nodes.Count > 0 && Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").Nodes[0].Nodes.Count > 0)
+        {
+            Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").SelectedNode = Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").Nodes[0].Nodes[0];
+            Ui.Call(Panel, "removeDbConnection");
+        }
+        Directory.Delete(server, true);
+    }
+
+    string Make(string name, string sql)
+    {
+        string file = Path.Combine(server, name);
+        using (var c = new SqliteConnection("Data Source=" + file))
+        {
+            c.Open();
+            using (var cmd = new SqliteCommand(sql, c)) cmd.ExecuteNonQuery();
+        }
+        return file;
+    }
+
+    Control Panel { get { return Ui.Get<Control>(designer, "pnlDatabaseExplorer"); } }
+    TreeView Tree { get { return Ui.Get<TreeView>(Panel, "trvDatabaseExplorer"); } }
+    TextControl TX { get { return Ui.Get<TextControl>(Ui.Get<object>(designer, "TemplateEditor"), "TX"); } }
+
+    /// <summary>Fills the connection dialog: source 0 SQL Server (a folder), 1 Access (a file).</summary>
+    static void Fill(Form f, int source, string dataSource)
+    {
+        Ui.Find<ComboBox>(f, "cbDataSource").SelectedIndex = source;
+        Ui.Find<ComboBox>(f, "cbServerName").Text = dataSource;
+    }
+
+    void AddConnection(int source, string dataSource, string catalog)
+    {
+        Ui.Answer(f =>
+        {
+            Fill(f, source, dataSource);
+            if (catalog != null) Ui.Find<ComboBox>(f, "cbDatabaseName").Text = catalog;
+            Ui.Find<Button>(f, "btnOk").PerformClick();
+        });
+        Ui.Get<ToolStripButton>(Panel, "tbbAddDbConnection").PerformClick();
+        Ui.Pump();
+    }
+
+    [Fact]
+    public void Dialog_lists_catalogs_tests_and_only_accepts_a_connection_that_opens()
+    {
+        string[] catalogs = null;
+        string[] messages = new string[2];
+        DialogResult result = DialogResult.None;
+        var dialog = (Form)Activator.CreateInstance(DesignerType.Assembly.GetType("DatabaseConnectionDialog"), true);
+        Ui.Answer(f =>
+        {
+            Fill(f, 0, server);
+            Ui.Call(f, "cbDatabaseName_DropDown", f, EventArgs.Empty);
+            catalogs = Ui.Find<ComboBox>(f, "cbDatabaseName").Items.Cast<string>().ToArray();
+            Ui.Answer(m => { messages[0] = Ui.Get<string>(m, "msgbox_text"); m.DialogResult = DialogResult.OK; },
+                      m => { messages[1] = Ui.Get<string>(m, "msgbox_text"); m.DialogResult = DialogResult.OK; },
+                      m => m.DialogResult = DialogResult.OK);
+            Ui.Find<Button>(f, "btnTest").PerformClick();
+            Ui.Find<ComboBox>(f, "cbServerName").Text = server + "-missing";
+            Ui.Find<Button>(f, "btnTest").PerformClick();
+            Ui.Find<Button>(f, "btnOk").PerformClick();
+            Assert.True(f.Visible);
+            Ui.Find<ComboBox>(f, "cbServerName").Text = server;
+            Ui.Find<ComboBox>(f, "cbDatabaseName").Text = "Shop";
+            Ui.Find<Button>(f, "btnOk").PerformClick();
+        });
+        result = dialog.ShowDialog();
+        Assert.Equal(new[] { "Empty", "Shop" }, catalogs);
+        Assert.Equal("Test connection succeeded.", messages[0]);
+        Assert.StartsWith("Connection failed.", messages[1]);
+        Assert.Equal(DialogResult.OK, result);
+        Assert.Equal("Shop", Ui.Get<string>(Ui.Get<object>(dialog, "oleDbConnection"), "Database"));
+    }
+
+    [Fact]
+    public void Connections_list_their_tables_and_a_table_its_columns()
+    {
+        AddConnection(0, server, "Shop");
+        string access = Make("Old.mdb", "CREATE TABLE Contacts (Name TEXT)");
+        AddConnection(1, access, null);
+        TreeNode root = Tree.Nodes[0];
+        Assert.Equal(2, root.Nodes.Count);
+        Assert.Equal(new[] { "Customers", "Orders" }, root.Nodes[0].Nodes.Cast<TreeNode>().Select(n => n.Text));
+        Assert.EndsWith(": Shop", root.Nodes[0].Text);
+        Assert.Equal(new[] { "Contacts" }, root.Nodes[1].Nodes.Cast<TreeNode>().Select(n => n.Text));
+
+        Tree.SelectedNode = root.Nodes[0].Nodes[0];
+        var fields = Ui.Get<ListView>(Panel, "lvMergeFields");
+        Assert.Equal(new[] { "ID", "First Name", "City" }, fields.Items.Cast<ListViewItem>().Select(i => i.Text));
+    }
+
+    [Fact]
+    public void Insert_puts_a_merge_field_named_after_the_column_at_the_caret()
+    {
+        AddConnection(0, server, "Shop");
+        Tree.SelectedNode = Tree.Nodes[0].Nodes[0].Nodes[0];
+        var fields = Ui.Get<ListView>(Panel, "lvMergeFields");
+        fields.Items[1].Selected = true;
+        Ui.Get<ToolStripButton>(Panel, "tbbInsertField").PerformClick();
+        var field = TX.ApplicationFields.Cast<TXTextControl.ApplicationField>().Single();
+        Assert.Equal("\"First Name\"", field.Parameters[0]);
+
+        // The document's fields are listed as existing fields; double-click inserts again.
+        Tree.SelectedNode = Tree.Nodes[0].Nodes[0];
+        Tree.SelectedNode = Tree.Nodes[0].Nodes[0].Nodes[0];
+        Assert.Contains("\"First Name\"", Ui.Get<ListView>(Panel, "lvExistingFields").Items.Cast<ListViewItem>().Select(i => i.Text));
+        fields.Items[2].Selected = true;
+        Ui.Call(Panel, "lvMergeFields_DoubleClick", fields, EventArgs.Empty);
+        Assert.Equal(2, TX.ApplicationFields.Count);
+    }
+
+    [Fact]
+    public void Connections_are_kept_removed_and_failing_ones_dropped()
+    {
+        AddConnection(0, server, "Shop");
+        var panelType = Panel.GetType();
+        var settings = (System.Configuration.ApplicationSettingsBase)DesignerType.Assembly.GetType("TXTemplateDesigner.Properties.Settings").GetProperty("Default").GetValue(null);
+        var kept = (System.Collections.Specialized.StringCollection)settings["RecentDbConnections"];
+        Assert.Contains(kept.Cast<string>(), c => c.Contains("Initial Catalog=Shop"));
+
+        // A new panel opens the kept connections again; one that fails to open is left out.
+        kept.Add("Data Source=" + server + "-gone;Provider=SQLNCLI.1;Initial Catalog=Shop;Integrated Security=SSPI");
+        var next = (Control)Activator.CreateInstance(panelType);
+        Assert.Single(Ui.Get<TreeView>(next, "trvDatabaseExplorer").Nodes[0].Nodes.Cast<TreeNode>());
+        kept.RemoveAt(kept.Count - 1);
+
+        Tree.SelectedNode = Tree.Nodes[0].Nodes[0];
+        Ui.Call(Panel, "trvDatabaseExplorer_KeyDown", Tree, new KeyEventArgs(Keys.Delete));
+        Assert.Empty(Tree.Nodes.Cast<TreeNode>());
+        Assert.DoesNotContain(kept.Cast<string>(), c => c.Contains(server));
+    }
+}
