@@ -10,32 +10,19 @@ using Xunit;
 /// The C# designer's database explorer: PanelDatabaseExplorer, the connection dialog and the
 /// commands as the program joins them, on SQLite files that the tests make.
 /// </summary>
-public class DatabaseExplorerTests : IDisposable
+public class DatabaseExplorerTests : DesignerTestBase
 {
-    static readonly Type DesignerType = typeof(TXTemplateDesigner.MergeBlock).Assembly.GetType("TXTemplateDesigner.TemplateDesigner");
-    readonly Form designer = (Form)DesignerType.GetProperty("Instance").GetValue(null);
     readonly string server = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "server-" + Guid.NewGuid().ToString("N"))).FullName;
 
     public DatabaseExplorerTests()
     {
-        if (!designer.Visible)
-        {
-            designer.Show();
-            Ui.Pump();
-        }
-        var tabs = Ui.Get<TabControl>(designer, "tabctrlTemplateEditor");
-        while (tabs.TabCount > 0)
-        {
-            if (Ui.Get<bool>(Ui.Get<object>(designer, "TemplateEditor"), "HasChanged")) Ui.Answer(f => f.DialogResult = DialogResult.No);
-            Ui.Call(designer, "CloseTemplate");
-        }
-        Ui.Call(designer, "NewTemplate");
         Make("Shop.db", "CREATE TABLE Customers (ID INTEGER, [First Name] TEXT, City TEXT); CREATE TABLE Orders (Number INTEGER)");
         Make("Empty.db", "CREATE TABLE Notes (Body TEXT)");
     }
 
-    public void Dispose()
+    public override void Dispose()
     {
+        base.Dispose();
         while (Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").Nodes.Count > 0 && Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").Nodes[0].Nodes.Count > 0)
         {
             Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").SelectedNode = Ui.Get<TreeView>(Panel, "trvDatabaseExplorer").Nodes[0].Nodes[0];
@@ -57,7 +44,6 @@ public class DatabaseExplorerTests : IDisposable
 
     Control Panel { get { return Ui.Get<Control>(designer, "pnlDatabaseExplorer"); } }
     TreeView Tree { get { return Ui.Get<TreeView>(Panel, "trvDatabaseExplorer"); } }
-    TextControl TX { get { return Ui.Get<TextControl>(Ui.Get<object>(designer, "TemplateEditor"), "TX"); } }
 
     /// <summary>Fills the connection dialog: source 0 SQL Server (a folder), 1 Access (a file).</summary>
     static void Fill(Form f, int source, string dataSource)

@@ -9,59 +9,8 @@ using Xunit;
 /// The C# Template Designer: TemplateDesigner (one instance, as the program has), its menus, the
 /// TemplateEditor of the selected tab and the commands, as the program joins them.
 /// </summary>
-public class DesignerTests : IDisposable
+public class DesignerTests : DesignerTestBase
 {
-    static readonly Type DesignerType = typeof(TXTemplateDesigner.MergeBlock).Assembly.GetType("TXTemplateDesigner.TemplateDesigner");
-    readonly Form designer = (Form)DesignerType.GetProperty("Instance").GetValue(null);
-
-    public DesignerTests()
-    {
-        if (!designer.Visible)
-        {
-            designer.Show();
-            Ui.Pump();
-        }
-        CloseAll();
-        Menu("miFile", "miFileNew");
-    }
-
-    public void Dispose()
-    {
-        CloseAll();
-    }
-
-    /// <summary>Closes every tab, answering No to each save prompt.</summary>
-    void CloseAll()
-    {
-        var tabs = Ui.Get<TabControl>(designer, "tabctrlTemplateEditor");
-        while (tabs.TabCount > 0)
-        {
-            if (Ui.Get<bool>(Editor, "HasChanged")) Ui.Answer(f => f.DialogResult = DialogResult.No);
-            Ui.Call(designer, "CloseTemplate");
-            Ui.Pump(20);
-        }
-    }
-
-    /// <summary>Opens the menu (its state is set then) and clicks the item.</summary>
-    void Menu(string menu, string item)
-    {
-        Ui.Call(Ui.Get<ToolStripMenuItem>(designer, menu), "OnDropDownShow", EventArgs.Empty);
-        var mi = Ui.Get<ToolStripMenuItem>(designer, item);
-        Assert.True(mi.Enabled, item + " is disabled");
-        mi.PerformClick();
-        Ui.Pump(20);
-    }
-
-    bool Enabled(string menu, string item)
-    {
-        Ui.Call(Ui.Get<ToolStripMenuItem>(designer, menu), "OnDropDownShow", EventArgs.Empty);
-        return Ui.Get<ToolStripMenuItem>(designer, item).Enabled;
-    }
-
-    object Editor { get { return Ui.Get<object>(designer, "TemplateEditor"); } }
-    TextControl TX { get { return Ui.Get<TextControl>(Editor, "TX"); } }
-    TabControl Tabs { get { return Ui.Get<TabControl>(designer, "tabctrlTemplateEditor"); } }
-
     static string Temp(string ext)
     {
         return Path.Combine(Path.GetTempPath(), "designer-" + Guid.NewGuid().ToString("N") + ext);

@@ -10,50 +10,13 @@ using Xunit;
 /// Merge fields and blocks of the C# designer: TemplateEditor, the mail merge panel and the
 /// commands as the program joins them, and MergeField's parameter rules.
 /// </summary>
-public class MergeFieldTests : IDisposable
+public class MergeFieldTests : DesignerTestBase
 {
-    static readonly Type DesignerType = typeof(TXTemplateDesigner.MergeBlock).Assembly.GetType("TXTemplateDesigner.TemplateDesigner");
-    readonly Form designer = (Form)DesignerType.GetProperty("Instance").GetValue(null);
-
     public MergeFieldTests()
     {
-        if (!designer.Visible)
-        {
-            designer.Show();
-            Ui.Pump();
-        }
-        CloseAll();
-        Menu("miFile", "miFileNew");
-        if (!Ui.Get<Control>(designer, "pnlMailMerge").Visible) Menu("miView", "miViewMailMerge");
+        if (!Panel.Visible) Menu("miView", "miViewMailMerge");
     }
 
-    public void Dispose()
-    {
-        CloseAll();
-    }
-
-    void CloseAll()
-    {
-        var tabs = Ui.Get<TabControl>(designer, "tabctrlTemplateEditor");
-        while (tabs.TabCount > 0)
-        {
-            if (Ui.Get<bool>(Editor, "HasChanged")) Ui.Answer(f => f.DialogResult = DialogResult.No);
-            Ui.Call(designer, "CloseTemplate");
-            Ui.Pump(20);
-        }
-    }
-
-    void Menu(string menu, string item)
-    {
-        Ui.Call(Ui.Get<ToolStripMenuItem>(designer, menu), "OnDropDownShow", EventArgs.Empty);
-        var mi = Ui.Get<ToolStripMenuItem>(designer, item);
-        Assert.True(mi.Enabled, item + " is disabled");
-        mi.PerformClick();
-        Ui.Pump(20);
-    }
-
-    object Editor { get { return Ui.Get<object>(designer, "TemplateEditor"); } }
-    TextControl TX { get { return Ui.Get<TextControl>(Editor, "TX"); } }
     Control Panel { get { return Ui.Get<Control>(designer, "pnlMailMerge"); } }
     TreeView Fields { get { return Ui.Get<TreeView>(Panel, "trvFields"); } }
     TreeView Blocks { get { return Ui.Get<TreeView>(Panel, "trvBlocks"); } }
