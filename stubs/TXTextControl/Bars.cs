@@ -8,12 +8,15 @@ namespace TXTextControl
     /// <summary>The formatting toolbar: a plain strip here.</summary>
     public class ButtonBar : Panel
     {
+        public new ButtonBarBorderStyle BorderStyle { get; set; }
+        public ButtonStyle ButtonStyle { get; set; }
     }
 
     /// <summary>The ruler: a plain strip here.</summary>
     public class RulerBar : Panel
     {
         public RulerBarAlignment Alignment { get; set; }
+        public new RulerBarBorderStyle BorderStyle { get; set; }
     }
 
     /// <summary>Shows the line and column of the attached TextControl's input position.</summary>
@@ -25,6 +28,7 @@ namespace TXTextControl
             ColumnText = "Column ";
         }
 
+        public new StatusBarBorderStyle BorderStyle { get; set; }
         public string PageText { get; set; }
         public string SectionText { get; set; }
         public string LineText { get; set; }

@@ -41,6 +41,9 @@ namespace TXTextControl
             get { return box.SelectionHangingIndent * TextFrame.TwipsPerPixel; }
             set { box.SelectionHangingIndent = value / TextFrame.TwipsPerPixel; }
         }
+
+        /// <summary>The space above the paragraphs, in twips; kept, not laid out.</summary>
+        public int TopDistance { get; set; }
     }
 
     /// <summary>The document's tab positions, in twips.</summary>

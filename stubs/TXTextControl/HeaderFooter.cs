@@ -18,6 +18,14 @@ namespace TXTextControl
         FooterFirstPage = 8
     }
 
+    public enum HeaderFooterStyles
+    {
+        Default,
+        FirstPage,
+        EvenOdd,
+        FirstPageEvenOdd
+    }
+
     public class HeaderFooterEventArgs : EventArgs
     {
         internal HeaderFooterEventArgs(HeaderFooter headerFooter)
@@ -92,6 +100,9 @@ namespace TXTextControl
             get { return items.Count; }
         }
 
+        /// <summary>Which kinds of pages have headers and footers of their own; kept, not laid out.</summary>
+        public HeaderFooterStyles Styles { get; set; }
+
         /// <summary>Adds a header or footer for each type in the flags that is not there yet.</summary>
         public bool Add(HeaderFooterType types)
         {
@@ -121,9 +132,40 @@ namespace TXTextControl
             return items.Find(i => i.Type == type);
         }
 
-        public IEnumerator GetEnumerator()
+        public HeaderFooterEnumerator GetEnumerator()
         {
-            return items.GetEnumerator();
+            return new HeaderFooterEnumerator(items.ToArray());
+        }
+
+        IEnumerator IEnumerable.GetEnumerator()
+        {
+            return GetEnumerator();
+        }
+
+        public class HeaderFooterEnumerator : IEnumerator
+        {
+            private readonly HeaderFooter[] items;
+            private int index = -1;
+
+            internal HeaderFooterEnumerator(HeaderFooter[] items)
+            {
+                this.items = items;
+            }
+
+            public object Current
+            {
+                get { return items[index]; }
+            }
+
+            public bool MoveNext()
+            {
+                return ++index < items.Length;
+            }
+
+            public void Reset()
+            {
+                index = -1;
+            }
         }
     }
 }

@@ -27,6 +27,7 @@ namespace TXTextControl
             ApplicationFields = new ApplicationFieldCollection(main);
             DocumentTargets = new DocumentTargetCollection(main);
             Selection = new Selection(this);
+            ParagraphFormat = new ParagraphFormat(this);
             Images = new ImageCollection(this);
             Tables = new TableCollection(this, main);
             ListFormat = new ListFormat(this, main);
@@ -73,6 +74,24 @@ namespace TXTextControl
         public Selection Selection { get; private set; }
 
         public ImageCollection Images { get; private set; }
+
+        /// <summary>The format of the selected paragraphs.</summary>
+        public ParagraphFormat ParagraphFormat { get; private set; }
+
+        /// <summary>Whether control characters are shown; the stand-in shows none.</summary>
+        public bool ControlChars { get; set; }
+
+        public EditMode EditMode
+        {
+            get { return ReadOnly ? EditMode.ReadOnly : EditMode.Edit; }
+            set { ReadOnly = value != EditMode.Edit; }
+        }
+
+        public new BorderStyle BorderStyle
+        {
+            get { return (BorderStyle)(int)base.BorderStyle; }
+            set { base.BorderStyle = (System.Windows.Forms.BorderStyle)(int)value; }
+        }
 
         public TableCollection Tables { get; private set; }
 
@@ -130,10 +149,14 @@ namespace TXTextControl
         public event TextFieldEventHandler TextFieldEntered;
         public event TextFieldEventHandler TextFieldLeft;
         public event TextFieldEventHandler TextFieldClicked;
+        public event TextFieldEventHandler TextFieldChanged;
+
+        /// <summary>Raised when the input position moves.</summary>
+        public event EventHandler InputPositionChanged;
 
         internal void RaiseTextField(FieldEvent which, TextField field)
         {
-            TextFieldEventHandler handler = new[] { TextFieldCreated, TextFieldDeleted, TextFieldEntered, TextFieldLeft, TextFieldClicked }[(int)which];
+            TextFieldEventHandler handler = new[] { TextFieldCreated, TextFieldDeleted, TextFieldEntered, TextFieldLeft, TextFieldClicked, TextFieldChanged }[(int)which];
             if (handler != null) handler(this, new TextFieldEventArgs(field));
         }
 
@@ -194,6 +217,7 @@ namespace TXTextControl
             base.OnSelectionChanged(e);
             if (statusBar != null) statusBar.Show(this);
             TextFields.Host.InputMoved();
+            if (InputPositionChanged != null) InputPositionChanged(this, EventArgs.Empty);
         }
 
         /// <summary>Selects text and raises SelectionChanged, as a selection by the user does.</summary>
@@ -378,7 +402,20 @@ namespace TXTextControl
             else Save(path);
         }
 
-        /// <summary>Loads a file of the given format.</summary>
+        /// <summary>Saves in the given format and tells where and how in the settings.</summary>
+        public void Save(string path, StreamType type, SaveSettings settings)
+        {
+            Save(path, type);
+            settings.SavedFile = path;
+            settings.SavedStreamType = type;
+        }
+
+        public void Load(string path, StreamType type)
+        {
+            Load(path, type, new LoadSettings());
+        }
+
+        /// <summary>Loads a file of the given format and tells the format in the settings.</summary>
         public void Load(string path, StreamType type, LoadSettings settings)
         {
             if (type == StreamType.PlainText)
@@ -387,6 +424,8 @@ namespace TXTextControl
                 Text = File.ReadAllText(path);
             }
             else Load(path);
+            settings.LoadedStreamType = type == StreamType.PlainText ? type
+                : File.ReadAllText(path).StartsWith(@"{\rtf") ? StreamType.RichTextFormat : StreamType.InternalFormat;
         }
 
         /// <summary>Shows the document's pages in a preview window.</summary>

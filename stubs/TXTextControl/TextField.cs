@@ -119,7 +119,8 @@ namespace TXTextControl
         Deleted,
         Entered,
         Left,
-        Clicked
+        Clicked,
+        Changed
     }
 
     /// <summary>The fields of one text box, kept in document order as its text changes.</summary>
@@ -304,7 +305,7 @@ namespace TXTextControl
     }
 
     /// <summary>The fields of one kind in a text part, in document order.</summary>
-    public class TextFieldCollectionBase<T> : IEnumerable where T : TextField
+    public class TextFieldCollectionBase : IEnumerable
     {
         internal readonly FieldHost Host;
 
@@ -316,7 +317,7 @@ namespace TXTextControl
         /// <summary>Whether this collection holds the field.</summary>
         internal virtual bool Holds(TextField field)
         {
-            return field is T;
+            return true;
         }
 
         public int Count
@@ -327,6 +328,56 @@ namespace TXTextControl
         public bool CanAdd
         {
             get { return Host.Box.Enabled && !Host.Box.ReadOnly; }
+        }
+
+        public TextFieldEnumerator GetEnumerator()
+        {
+            return new TextFieldEnumerator(Host.Fields.FindAll(Holds));
+        }
+
+        IEnumerator IEnumerable.GetEnumerator()
+        {
+            return GetEnumerator();
+        }
+
+        public class TextFieldEnumerator : IEnumerator
+        {
+            private readonly List<TextField> fields;
+            private int index = -1;
+
+            internal TextFieldEnumerator(List<TextField> fields)
+            {
+                this.fields = fields;
+            }
+
+            public object Current
+            {
+                get { return fields[index]; }
+            }
+
+            public bool MoveNext()
+            {
+                return ++index < fields.Count;
+            }
+
+            public void Reset()
+            {
+                index = -1;
+            }
+        }
+    }
+
+    /// <summary>The typed members of a field collection.</summary>
+    public class TextFieldCollectionBase<T> : TextFieldCollectionBase where T : TextField
+    {
+        internal TextFieldCollectionBase(FieldHost host)
+            : base(host)
+        {
+        }
+
+        internal override bool Holds(TextField field)
+        {
+            return field is T;
         }
 
         public bool Add(T field)
@@ -349,11 +400,6 @@ namespace TXTextControl
         public T GetItem(int id)
         {
             return (T)Host.Fields.Find(f => Holds(f) && f.ID == id);
-        }
-
-        public IEnumerator GetEnumerator()
-        {
-            return Host.Fields.FindAll(Holds).GetEnumerator();
         }
     }
 

@@ -51,7 +51,7 @@ namespace TXTextControl
             set
             {
                 borderWidth = value;
-                Box.BorderStyle = value > 0 ? BorderStyle.FixedSingle : BorderStyle.None;
+                Box.BorderStyle = value > 0 ? System.Windows.Forms.BorderStyle.FixedSingle : System.Windows.Forms.BorderStyle.None;
             }
         }
 

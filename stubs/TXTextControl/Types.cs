@@ -11,7 +11,46 @@ namespace TXTextControl
         RichTextFormat,
         MSWord,
         WordprocessingML,
+        HTMLFormat,
         PlainText
+    }
+
+    public enum EditMode
+    {
+        Edit,
+        ReadAndSelect,
+        ReadOnly
+    }
+
+    public enum BorderStyle
+    {
+        None,
+        FixedSingle,
+        Fixed3D
+    }
+
+    [Flags]
+    public enum StatusBarBorderStyle
+    {
+        None = 0
+    }
+
+    [Flags]
+    public enum RulerBarBorderStyle
+    {
+        None = 0
+    }
+
+    [Flags]
+    public enum ButtonBarBorderStyle
+    {
+        None = 0
+    }
+
+    [Flags]
+    public enum ButtonStyle
+    {
+        Standard = 0
     }
 
     public enum ListType
@@ -62,10 +101,20 @@ namespace TXTextControl
         BeginAtNewPage
     }
 
-    /// <summary>How a file is loaded.</summary>
+    /// <summary>How a file is loaded, and the format it was loaded in.</summary>
     public class LoadSettings
     {
         public ApplicationFieldFormat ApplicationFieldFormat { get; set; }
+        public StreamType LoadedStreamType { get; internal set; }
+    }
+
+    /// <summary>What is saved with a file, and where and how it was saved.</summary>
+    public class SaveSettings
+    {
+        public PageMargins PageMargins { get; set; }
+        public System.Drawing.Size PageSize { get; set; }
+        public string SavedFile { get; internal set; }
+        public StreamType SavedStreamType { get; internal set; }
     }
 
     /// <summary>The sections of the document; a break between two is a line of its own.</summary>

@@ -136,7 +136,7 @@ Public Class FileHandler
       m_DocumentStreamType = save_settings.SavedStreamType
       m_DocumentDirty = False
 
-      System.Windows.Forms.Form.ActiveForm.Text = "TX Template Designer - " + m_DocumentFileName
+      m_TextControl.FindForm().Text = "TX Template Designer - " + m_DocumentFileName
     End If
   End Sub
 
@@ -195,7 +195,7 @@ Public Class FileHandler
     DocumentFileNameSplit = m_DocumentFileName.Split("\")(m_DocumentFileName.Split("\").Length - 1)
 
 
-    System.Windows.Forms.Form.ActiveForm.Text = "TX Template Designer - " + m_DocumentFileName
+    tx.FindForm().Text = "TX Template Designer - " + m_DocumentFileName
 
   End Sub
 
@@ -310,7 +310,7 @@ Public Class FileHandler
     DocumentFileNameSplit = m_DocumentFileName.Split("\")(m_DocumentFileName.Split("\").Length - 1)
 
 
-    System.Windows.Forms.Form.ActiveForm.Text = "TX Template Designer - " + m_DocumentFileName
+    tx.FindForm().Text = "TX Template Designer - " + m_DocumentFileName
 
   End Sub
 End Class

@@ -29,7 +29,7 @@ Partial Public Class Form1
 
         'Headers and Footer
         Me.TextControl1.HeadersAndFooters.Add _
-        (HeaderFooterType.Header Or HeaderFooterType.Footer Or HeaderFooterType.FirstPageHeader Or HeaderFooterType.FirstPageFooter)
+        (HeaderFooterType.HeaderBlank Or HeaderFooterType.Footer Or HeaderFooterType.HeaderFirstPage Or HeaderFooterType.FooterFirstPage)
 
         myFile.TextControl = TextControl1
         myFile.OpenDialog = OpenFileDialog1
@@ -756,11 +756,7 @@ Partial Public Class Form1
             ' This reads as (DocumentFileName = "") = False, meaning a name was chosen. The name
             ' stays empty when the dialog was cancelled.
             If myFile.DocumentFileName = "" = False Then
-                Dim splitString As String()
-                splitString = myFile.DocumentFileName.Split("\"c)
-                ' Only the last path segment is kept. For example, dir\a.txd becomes a.txd.
-                myFile.DocumentFileName = splitString(splitString.Length - 1)
-                System.Windows.Forms.Form.ActiveForm().Text = "TX Template Designer - " & myFile.DocumentFileName
+                Me.Text = "TX Template Designer - " & myFile.DocumentFileName
                 fillFields()
                 setDocumentNames()
             End If

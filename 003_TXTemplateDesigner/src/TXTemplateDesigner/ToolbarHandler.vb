@@ -165,10 +165,10 @@ Public Class ToolbarHandler
 					Me.MainForm.SwitchBetweenHeaderAndFooter()
 
 				Case 16
-					Me.MainForm.GoToFirstPage()
+					Me.MainForm.GoToDefault()
 
 				Case 17
-					Me.MainForm.GoToDefault()
+					Me.MainForm.GoToFirstPage()
 
 			End Select
 

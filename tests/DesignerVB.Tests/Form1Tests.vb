@@ -1,0 +1,171 @@
+Imports TXTextControl
+Imports TXTemplateDesigner
+
+''' <summary>The VB Template Designer: Form1 and its handlers as the program joins them.</summary>
+Public Class Form1Tests
+    Implements IDisposable
+
+    Private ReadOnly form As New Form1()
+    Private ReadOnly tx As TextControl
+
+    Public Sub New()
+        form.Show()
+        Pump()
+        tx = CType(GetMember(form, "TextControl1"), TextControl)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Dispose()
+    End Sub
+
+    Private ReadOnly Property FileHandler As FileHandler
+        Get
+            Return CType(GetMember(form, "myFile"), FileHandler)
+        End Get
+    End Property
+
+    Private Shared Function Temp(ByVal ext As String) As String
+        Return Path.Combine(Path.GetTempPath(), "vbdesigner-" & Guid.NewGuid().ToString("N") & ext)
+    End Function
+
+    ''' <summary>Clicks the button of the sub toolbar whose image is index.</summary>
+    Private Sub SubButton(ByVal index As Integer)
+        Dim bar As ToolBar = CType(GetMember(form, "tbSub"), ToolBar)
+        Dim button As ToolBarButton = bar.Buttons.Cast(Of ToolBarButton)().First(Function(b) b.ImageIndex = index)
+        CallMember(bar, "OnButtonClick", New ToolBarButtonClickEventArgs(button))
+        Pump(20)
+    End Sub
+
+    Private Function ActiveType() As Object
+        Dim active As HeaderFooter = CType(GetMember(form, "m_ActiveHeaderFooter"), HeaderFooter)
+        If active Is Nothing Then Return Nothing
+        Return active.Type
+    End Function
+
+    <Fact>
+    Public Sub Start_has_four_headers_and_footers_in_page_view()
+        Assert.Equal(4, tx.HeadersAndFooters.Count)
+        Assert.Equal(ViewMode.PageView, tx.ViewMode)
+        Assert.Equal("TX Template Designer - [new template]", form.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Save_as_then_save_writes_the_same_file_and_open_reads_it()
+        Dim file As String = Temp(".txd")
+        tx.Text = "template text"
+        Answer(FileName(file))
+        Menu(form, "mnu_files_saveas")
+        Assert.True(IO.File.Exists(file))
+        Assert.Equal(file, FileHandler.DocumentFileName)
+
+        tx.Text = "changed text"
+        Menu(form, "mnu_file_save")
+        Assert.Contains("changed text", IO.File.ReadAllText(file))
+
+        Answer(Result(DialogResult.No))
+        FileHandler.DocumentDirty = True
+        Menu(form, "mnu_file_new")
+        Assert.Equal("", tx.Text)
+
+        FileHandler.DocumentDirty = True
+        Answer(Result(DialogResult.No), FileName(file))
+        Menu(form, "mnu_file_open")
+        Assert.Equal("changed text", tx.Text)
+        Assert.Equal(file, FileHandler.DocumentFileName)
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub Header_and_footer_buttons_switch_and_go_to_first_page_and_default()
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank).Activate()
+        Dim bar As ToolBar = CType(GetMember(form, "tbSub"), ToolBar)
+        Assert.True(bar.Buttons(19).Enabled)
+        SubButton(15)
+        Assert.Equal(HeaderFooterType.Footer, ActiveType())
+        SubButton(17)
+        Assert.Equal(HeaderFooterType.FooterFirstPage, ActiveType())
+        SubButton(16)
+        Assert.Equal(HeaderFooterType.Footer, ActiveType())
+
+        ' The settings button: the first page footer is switched off.
+        Answer(Sub(f)
+                   CType(f.Controls.Find("chkFooterFirstPage", True)(0), CheckBox).Checked = False
+                   Accept(f)
+               End Sub)
+        SubButton(18)
+        Assert.Null(tx.HeadersAndFooters.GetItem(HeaderFooterType.FooterFirstPage))
+
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.Footer).Deactivate()
+        Assert.False(bar.Buttons(19).Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub Insert_table_then_rows_columns_and_delete()
+        Answer(Sub(f)
+                   Dim inputs = All(Of NumericUpDown)(f).ToList()
+                   inputs(0).Value = 2
+                   inputs(1).Value = 2
+                   Accept(f)
+               End Sub)
+        Menu(form, "mnu_table_insert_table")
+        Dim table As Table = tx.Tables.GetItem()
+        Assert.Equal(vbTab & vbLf & vbTab, table.Text)
+        Menu(form, "mnu_table_insert_row_below")
+        Menu(form, "mnu_table_insert_column_right")
+        Assert.Equal(3, table.Text.Split(ChrW(10)).Length)
+        Assert.Equal(3, table.Text.Split(ChrW(10))(0).Split(ChrW(9)).Length)
+        Menu(form, "mnu_table_delete_column")
+        Menu(form, "mnu_table_delete_rows")
+        Assert.Equal(vbTab & vbLf & vbTab, table.Text)
+        Menu(form, "mnu_table_delete_table")
+        Assert.Null(tx.Tables.GetItem())
+    End Sub
+
+    <Fact>
+    Public Sub Edit_menu_captions_and_cut_copy_paste()
+        tx.Text = "abc"
+        tx.Select(3, 0)
+        tx.SelectedText = "d"
+        CallMember(form, "mnu_edit_Popup", form, EventArgs.Empty)
+        Assert.StartsWith("Undo", CType(GetMember(form, "mnu_edit_undo"), MenuItem).Text)
+        Menu(form, "mnu_edit_undo")
+        Assert.Equal("abc", tx.Text)
+        Menu(form, "mnu_edit_select")
+        Menu(form, "mnu_edit_copy")
+        Assert.Equal("abc", Clipboard.GetText())
+        tx.Select(0, 1)
+        Menu(form, "mnu_edit_cut")
+        Assert.Equal("bc", tx.Text)
+        tx.Select(2, 0)
+        Menu(form, "mnu_edit_paste")
+        Assert.Equal("bca", tx.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Template_suffix_is_kept_in_settings_tds()
+        Dim settings As String = Path.Combine(Application.StartupPath, "settings.tds")
+        Answer(Sub(f)
+                   Dim boxes = All(Of TextBox)(f).ToList()
+                   boxes(0).Text = "*.tpl"
+                   boxes(1).Text = "My Templates"
+                   Accept(f)
+               End Sub)
+        Menu(form, "MenuItem4")
+        Assert.Equal("*.tpl", FileHandler.TemplateFormatSuffix)
+        Assert.Contains("My Templates", IO.File.ReadAllText(settings))
+        FileHandler.getXMLSettings()
+        Assert.Equal("My Templates", FileHandler.TemplateFormatName)
+        IO.File.Delete(settings)
+    End Sub
+
+    <Fact>
+    Public Sub About_box_opens()
+        Dim shown As Form = Nothing
+        Answer(Sub(f)
+                   shown = f
+                   f.Close()
+               End Sub)
+        Menu(form, "MenuItem13")
+        Assert.IsType(Of about)(shown)
+    End Sub
+End Class
