@@ -232,6 +232,7 @@ namespace TXTextControl
         {
             TextFrames.Clear();
             Clear();
+            TextFields.Host.Reset();
             ClearUndo();
         }
 

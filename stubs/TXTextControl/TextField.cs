@@ -162,6 +162,14 @@ namespace TXTextControl
             Fields.Sort((a, b) => a.From != b.From ? a.From.CompareTo(b.From) : (a is DocumentTarget ? 0 : 1) - (b is DocumentTarget ? 0 : 1));
         }
 
+        /// <summary>Forgets every field, as emptying the document does.</summary>
+        internal void Reset()
+        {
+            Fields.Clear();
+            current = null;
+            last = Box.Text;
+        }
+
         /// <summary>Takes the field out of the document, leaving its text.</summary>
         internal void Remove(TextField field)
         {
@@ -186,6 +194,7 @@ namespace TXTextControl
             else if (start > from) start = Math.Min(start, field.To);
             Box.Select(start, length);
             InputMoved();
+            if (field.Reported) Owner.RaiseTextField(FieldEvent.Changed, field);
         }
 
         /// <summary>Moves the ranges by the edit that turned the last text into the new one.</summary>
@@ -215,6 +224,7 @@ namespace TXTextControl
                 {
                     f.From = Math.Min(f.From, p + inserted);
                     f.To = f.To <= p + removed ? p + inserted : f.To + inserted - removed;
+                    if (f.Reported) Owner.RaiseTextField(FieldEvent.Changed, f);
                 }
             }
         }
