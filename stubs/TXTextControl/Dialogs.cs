@@ -206,7 +206,7 @@ namespace TXTextControl
                 Button close = new Button { Text = "Close", DialogResult = DialogResult.Cancel, Location = new Point(220, 40) };
                 next.Click += delegate
                 {
-                    int at = what.Text.Length == 0 ? -1 : tx.Find(what.Text, tx.SelectionStart + tx.SelectionLength, RichTextBoxFinds.None);
+                    int at = what.Text.Length == 0 ? -1 : tx.Find(what.Text, tx.SelectionStart + tx.SelectedText.Length, RichTextBoxFinds.None);
                     if (at < 0 && what.Text.Length > 0) at = tx.Find(what.Text, 0, RichTextBoxFinds.None);
                     status.Text = at < 0 ? "Not found." : "";
                     if (at >= 0) tx.Select(at, what.Text.Length);

@@ -74,7 +74,7 @@ namespace TXTextControl
         /// <summary>Changes the list of the selected paragraphs, which become one list.</summary>
         private void Apply(Action<ListRange> change)
         {
-            int start = tx.SelectionStart, length = tx.SelectionLength;
+            int start = tx.SelectionStart, length = tx.SelectedText.Length;
             int from = start == 0 ? 0 : tx.Text.LastIndexOf('\n', start - 1) + 1;
             int to = tx.Text.IndexOf('\n', start + length);
             if (to < 0) to = tx.TextLength;

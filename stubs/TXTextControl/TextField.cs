@@ -182,7 +182,7 @@ namespace TXTextControl
         internal void Replace(TextField field, string text)
         {
             int from = field.From, to = field.To;
-            int start = Box.SelectionStart, length = Box.SelectionLength;
+            int start = Box.SelectionStart, length = Box.SelectedText.Length;
             Fields.Remove(field);
             Box.Select(from, to - from);
             Box.SelectedText = text;

@@ -168,9 +168,10 @@ namespace TXTextControl
             set { box.Select(value, 0); }
         }
 
+        /// <summary>The number of selected characters (Mono's own count takes a line break as two).</summary>
         public int Length
         {
-            get { return box.SelectionLength; }
+            get { return box.SelectedText.Length; }
             set { box.Select(box.SelectionStart, value); }
         }
 

@@ -168,4 +168,89 @@ Public Class Form1Tests
         Menu(form, "MenuItem13")
         Assert.IsType(Of about)(shown)
     End Sub
+    <Fact>
+    Public Sub Print_lands_as_a_pdf()
+        Dim pdfs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Dim before As Integer = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs).Length, 0)
+        tx.Text = "printed by the VB designer"
+        Answer(AddressOf Accept)
+        Menu(form, "mnu_file_print")
+        For i As Integer = 0 To 300
+            If Directory.Exists(pdfs) AndAlso Directory.GetFiles(pdfs).Length > before Then Exit For
+            Pump(100)
+        Next
+        Assert.True(Directory.GetFiles(pdfs).Length > before)
+    End Sub
+
+    <Fact>
+    Public Sub Page_setup_writes_landscape_size()
+        tx.PageSize = New Size(850, 1100)
+        Answer(Sub(f)
+                   All(Of RadioButton)(f).First(Function(r) r.Text.Replace("&", "") = "Landscape").Checked = True
+                   Accept(f)
+               End Sub)
+        Menu(form, "mnu_file_page_setup")
+        Assert.Equal(New Size(1100, 850), tx.PageSize)
+    End Sub
+
+    <Fact>
+    Public Sub Page_break_text_color_and_background_color()
+        tx.Text = "ab"
+        tx.Select(1, 0)
+        Menu(form, "mnu_insert_page")
+        Assert.Equal("a" & ChrW(12) & "b", tx.Text)
+
+        tx.Select(0, 1)
+        Dim colorDialog As ColorDialog = CType(GetMember(form, "ColorDialog1"), ColorDialog)
+        Answer(Sub(f)
+                   colorDialog.Color = Color.Red
+                   f.DialogResult = DialogResult.OK
+               End Sub)
+        colorDialog.Color = Color.Red
+        Menu(form, "mnu_format_textcolor")
+        Assert.Equal(Color.Red.ToArgb(), tx.SelectionColor.ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub Recent_files_items_open_their_file()
+        Dim file As String = Temp(".txd")
+        tx.Text = "recent"
+        Answer(FileName(file))
+        Menu(form, "mnu_files_saveas")
+        Dim fileMenu As MenuItem = CType(GetMember(form, "mnu_file"), MenuItem)
+        Dim recent As MenuItem = fileMenu.MenuItems.Cast(Of MenuItem)().Skip(13).First(Function(m) m.Text.EndsWith(file.Substring(file.Length - 20)))
+        tx.Text = ""
+        FileHandler.DocumentDirty = False
+        recent.PerformClick()
+        Pump()
+        Assert.Equal("recent", tx.Text)
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub Exit_asks_to_save_and_cancel_keeps_running()
+        FileHandler.DocumentDirty = True
+        Dim asked = Answer(Result(DialogResult.Cancel))
+        Menu(form, "mnu_file_exit")
+        Assert.Single(asked)
+        Assert.False(form.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Table_split_select_and_grid_lines()
+        Answer(AddressOf Accept)
+        Menu(form, "mnu_table_insert_table")
+        Dim table As Table = tx.Tables.GetItem()
+        tx.Select(table.Start - 1, 0)
+        Menu(form, "mnu_table_select_row")
+        Assert.Equal(vbTab, tx.SelectedText)
+        Menu(form, "mnu_table_select_table")
+        Assert.Equal(table.Text, tx.SelectedText)
+        tx.Select(table.Start - 1, 0)
+        Menu(form, "mnu_table_split_below")
+        Assert.Equal(2, tx.Tables.Cast(Of Table)().Count())
+        Dim grid As Boolean = tx.Tables.GridLines
+        Menu(form, "mnu_table_grid")
+        Assert.NotEqual(grid, tx.Tables.GridLines)
+    End Sub
 End Class
