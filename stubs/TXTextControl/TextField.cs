@@ -233,7 +233,7 @@ namespace TXTextControl
         internal void InputMoved()
         {
             int at = Box.SelectionStart;
-            TextField now = Fields.Find(f => f.Reported && f.From < at && at < f.To) ?? Fields.Find(f => f is DocumentTarget && f.From == at);
+            TextField now = Fields.Find(f => f.Reported && f.From < at && at < f.To);
             if (now == current) return;
             TextField old = current;
             current = now;

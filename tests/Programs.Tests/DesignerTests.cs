@@ -392,4 +392,42 @@ public class DesignerTests : DesignerTestBase
         Ui.Get<ToolStripButton>(Editor, "tbbRemoveTable").PerformClick();
         Assert.Null(TX.Tables.GetItem());
     }
+
+    [Fact]
+    public void Table_select_grid_lines_properties_and_list_attributes()
+    {
+        Ui.Answer(Ui.Accept);
+        Menu("miTableInsert", "miTableInsertTable");
+        Table table = TX.Tables.GetItem();
+        Menu("miTableSelect", "miTableSelectTable");
+        Assert.Equal(table.Text, TX.SelectedText);
+        TX.Select(table.Start - 1, 0);
+        Menu("miTableSelect", "miTableSelectRow");
+        Assert.Equal("\t", TX.SelectedText);
+        Menu("miTableSelect", "miTableSelectCell");
+        Assert.Equal("", TX.SelectedText);
+        bool grid = TX.Tables.GridLines;
+        Menu("miTable", "miTableGridLines");
+        Assert.NotEqual(grid, TX.Tables.GridLines);
+        object shown = null;
+        Ui.Answer(f => { shown = Ui.All<PropertyGrid>(f).First().SelectedObject; Ui.Accept(f); });
+        Menu("miTable", "miTableProperties");
+        Assert.IsType<TableFormat>(shown);
+
+        TX.Select(TX.TextLength, 0);
+        Ui.Answer(f => { ((ListFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Type = ListType.Bulleted; Ui.Accept(f); });
+        Menu("miFormat", "miFormatListsAttributes");
+        Assert.Equal(ListType.Bulleted, TX.ListFormat.Type);
+    }
+
+    [Fact]
+    public void Print_preview_shows_the_template()
+    {
+        TX.Text = "preview";
+        Form shown = null;
+        Ui.Answer(f => { shown = f; f.Close(); });
+        Menu("miFile", "miFilePrintPreview");
+        Assert.IsType<PrintPreviewDialog>(shown);
+        Assert.Equal(Tabs.SelectedTab.Text.TrimEnd('*'), ((PrintPreviewDialog)shown).Document.DocumentName);
+    }
 }

@@ -190,4 +190,36 @@ public class MergeFieldTests : DesignerTestBase
         var bare = new TXTextControl.ApplicationField(ApplicationFieldFormat.MSWord, MergeField.TypeName, "x", null);
         Assert.Equal("empty_field", new MergeField(bare).Name);
     }
+
+    [Fact]
+    public void Mini_editor_setting_properties_button_and_block_selection()
+    {
+        TX.Text = "";
+        InsertField("Zip");
+        Control editor = Ui.Get<Control>(Editor, "_fieldEditor");
+        Assert.True(editor.Visible);
+        // Properties opens the merge field dialog.
+        Form shown = null;
+        Ui.Answer(f => { shown = f; f.CancelButton.PerformClick(); });
+        Ui.Find<Button>(editor, "btnProperties").PerformClick();
+        Assert.IsType<TXTemplateDesigner.MergeFieldDialog>(shown);
+
+        // View › Mini Editor off: no mini editor for the next field.
+        Menu("miView", "miViewEditor");
+        TX.Select(TX.TextLength, 0);
+        InsertField("Town");
+        Assert.False(editor.Visible);
+        Menu("miView", "miViewEditor");
+
+        // A block chosen in the panel is selected, with its own mini editor.
+        TX.Select(TX.TextLength, 0);
+        TX.SelectedText = " plain text";
+        TX.Select(TX.TextLength - 4, 4);
+        Menu("miInsert", "miInsertBlock");
+        Ui.Get<TabControl>(Panel, "tabctrlMailMerge").SelectedIndex = 1;
+        Blocks.SelectedNode = null;
+        Blocks.SelectedNode = Blocks.Nodes[0];
+        Assert.Same(Blocks.Nodes[0].Tag, Ui.Get<object>(Editor, "SelectedBlock"));
+        Assert.True(Ui.Get<Control>(Editor, "_blockEditor").Visible);
+    }
 }

@@ -466,6 +466,24 @@ namespace TXTemplateDesigner
 
         #region GUI state flags
 
+        // Mono's ToolStripItemCollection.Find does not search the drop-down menus, so the items
+        // of the given name are looked up here, nested menus included.
+        private ToolStripItem[] FindMenuItems(string pName)
+        {
+            List<ToolStripItem> found = new List<ToolStripItem>();
+            Stack<ToolStripItemCollection> menus = new Stack<ToolStripItemCollection>();
+            menus.Push(mainMenu.Items);
+            while (menus.Count > 0)
+            {
+                foreach (ToolStripItem item in menus.Pop())
+                {
+                    if (item.Name == pName) found.Add(item);
+                    if (item is ToolStripDropDownItem) menus.Push(((ToolStripDropDownItem)item).DropDownItems);
+                }
+            }
+            return found.ToArray();
+        }
+
         // test for a certain menu entry being visible    
         public bool IsMenuItemEnabled(string pName)
         {
@@ -474,7 +492,7 @@ namespace TXTemplateDesigner
             // throws and yields false.
             try
             {
-                ToolStripItem[] results = mainMenu.Items.Find(pName, true);
+                ToolStripItem[] results = FindMenuItems(pName);
                 ToolStripMenuItem mi = results[results.Length - 1] as ToolStripMenuItem;
                 return mi.Visible;
             }
@@ -490,7 +508,7 @@ namespace TXTemplateDesigner
             // Missing or non-menu items are silently ignored.
             try
             {
-                ToolStripItem[] results = mainMenu.Items.Find(pName, true);
+                ToolStripItem[] results = FindMenuItems(pName);
                 ToolStripMenuItem mi = results[results.Length - 1] as ToolStripMenuItem;
                 mi.Visible = !mi.Visible;
             }
@@ -504,7 +522,7 @@ namespace TXTemplateDesigner
             // Same lookup as above; an unknown name yields false.
             try
             {
-                ToolStripItem[] results = mainMenu.Items.Find(pName, true);
+                ToolStripItem[] results = FindMenuItems(pName);
                 ToolStripMenuItem mi = results[results.Length - 1] as ToolStripMenuItem;
                 return mi.Checked;
             }
@@ -520,7 +538,7 @@ namespace TXTemplateDesigner
             // Unknown names are silently ignored.
             try
             {
-                ToolStripItem[] results = mainMenu.Items.Find(pName, true);
+                ToolStripItem[] results = FindMenuItems(pName);
                 ToolStripMenuItem mi = results[results.Length - 1] as ToolStripMenuItem;
                 mi.Checked = !mi.Checked;
             }
