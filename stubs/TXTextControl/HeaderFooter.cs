@@ -142,29 +142,11 @@ namespace TXTextControl
             return GetEnumerator();
         }
 
-        public class HeaderFooterEnumerator : IEnumerator
+        public class HeaderFooterEnumerator : ItemEnumerator
         {
-            private readonly HeaderFooter[] items;
-            private int index = -1;
-
             internal HeaderFooterEnumerator(HeaderFooter[] items)
+                : base(items)
             {
-                this.items = items;
-            }
-
-            public object Current
-            {
-                get { return items[index]; }
-            }
-
-            public bool MoveNext()
-            {
-                return ++index < items.Length;
-            }
-
-            public void Reset()
-            {
-                index = -1;
             }
         }
     }

@@ -350,29 +350,11 @@ namespace TXTextControl
             return GetEnumerator();
         }
 
-        public class TextFieldEnumerator : IEnumerator
+        public class TextFieldEnumerator : ItemEnumerator
         {
-            private readonly List<TextField> fields;
-            private int index = -1;
-
             internal TextFieldEnumerator(List<TextField> fields)
+                : base(fields)
             {
-                this.fields = fields;
-            }
-
-            public object Current
-            {
-                get { return fields[index]; }
-            }
-
-            public bool MoveNext()
-            {
-                return ++index < fields.Count;
-            }
-
-            public void Reset()
-            {
-                index = -1;
             }
         }
     }

@@ -134,6 +134,33 @@ namespace TXTextControl
         }
     }
 
+    /// <summary>Walks a fixed list of items; the collections' enumerators derive from it.</summary>
+    public class ItemEnumerator : System.Collections.IEnumerator
+    {
+        private readonly System.Collections.IList items;
+        private int index = -1;
+
+        internal ItemEnumerator(System.Collections.IList items)
+        {
+            this.items = items;
+        }
+
+        public object Current
+        {
+            get { return items[index]; }
+        }
+
+        public bool MoveNext()
+        {
+            return ++index < items.Count;
+        }
+
+        public void Reset()
+        {
+            index = -1;
+        }
+    }
+
     public class TextFrameEventArgs : EventArgs
     {
         internal TextFrameEventArgs(TextFrame frame)

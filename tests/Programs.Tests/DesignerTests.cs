@@ -184,13 +184,8 @@ public class DesignerTests : DesignerTestBase
     [Fact]
     public void Print_lands_as_a_pdf()
     {
-        string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF");
-        int before = Directory.Exists(pdfs) ? Directory.GetFiles(pdfs).Length : 0;
         TX.Text = "Printed template";
-        Ui.Answer(Ui.Accept);
-        Menu("miFile", "miFilePrint");
-        for (int i = 0; i < 300 && (!Directory.Exists(pdfs) || Directory.GetFiles(pdfs).Length == before); i++) Ui.Pump(100);
-        Assert.True(Directory.GetFiles(pdfs).Length > before);
+        Assert.True(Ui.PrintsPdf(() => Menu("miFile", "miFilePrint")));
     }
 
     [Fact]

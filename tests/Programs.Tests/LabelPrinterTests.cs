@@ -129,13 +129,8 @@ public class LabelPrinterTests : IDisposable
     [Fact]
     public void Print_lands_as_a_pdf_from_the_default_printer()
     {
-        string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF");
-        int before = Directory.Exists(pdfs) ? Directory.GetFiles(pdfs).Length : 0;
         tx.Text = "Printed label";
-        Ui.Answer(Ui.Accept);
-        Ui.Menu(form, "mnuFile_Print");
-        for (int i = 0; i < 300 && (!Directory.Exists(pdfs) || Directory.GetFiles(pdfs).Length == before); i++) Ui.Pump(100);
-        Assert.True(Directory.GetFiles(pdfs).Length > before);
+        Assert.True(Ui.PrintsPdf(() => Ui.Menu(form, "mnuFile_Print")));
     }
 
     [Fact]

@@ -137,6 +137,20 @@ static class Ui
         }
     }
 
+    /// <summary>
+    /// Runs print, answering the print dialog with its accept button, and tells whether a new PDF
+    /// landed in ~/PDF, where the cups-pdf printer puts its pages, within half a minute.
+    /// </summary>
+    public static bool PrintsPdf(Action print)
+    {
+        string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF");
+        int before = Directory.Exists(pdfs) ? Directory.GetFiles(pdfs).Length : 0;
+        Answer(Accept);
+        print();
+        for (int i = 0; i < 300 && (!Directory.Exists(pdfs) || Directory.GetFiles(pdfs).Length == before); i++) Pump(100);
+        return Directory.Exists(pdfs) && Directory.GetFiles(pdfs).Length > before;
+    }
+
     /// <summary>Lets the message loop run for a moment.</summary>
     public static void Pump(int ms = 100)
     {

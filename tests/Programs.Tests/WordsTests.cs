@@ -122,12 +122,7 @@ public class WordsTests : IDisposable
         Assert.IsType<PrintPreviewDialog>(shown);
         Assert.Equal(parent.ActiveMdiChild.Text, ((PrintPreviewDialog)shown).Document.DocumentName);
 
-        string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF");
-        int before = Directory.Exists(pdfs) ? Directory.GetFiles(pdfs).Length : 0;
-        Ui.Answer(Ui.Accept);
-        Press(5);
-        for (int i = 0; i < 300 && (!Directory.Exists(pdfs) || Directory.GetFiles(pdfs).Length == before); i++) Ui.Pump(100);
-        Assert.True(Directory.GetFiles(pdfs).Length > before);
+        Assert.True(Ui.PrintsPdf(() => Press(5)));
     }
 
     [Fact]

@@ -10,7 +10,7 @@ namespace TXTemplateDesigner
     /// whether it is mapped and keeps its formatting. Apply writes them to the field and returns
     /// DialogResult.Yes.
     /// </summary>
-    public class MergeFieldDialog : Form
+    public class MergeFieldDialog : DesignerDialog
     {
         private MergeField _field;
         private TextBox tbName = new TextBox();
@@ -37,18 +37,8 @@ namespace TXTemplateDesigner
             chkPreserve.Text = "Preserve formatting";
             chkPreserve.Location = new Point(110, 178);
             chkPreserve.Width = 180;
-            Button apply = new Button { Text = "Apply", DialogResult = DialogResult.Yes, Location = new Point(132, 212) };
-            Button cancel = new Button { Text = "Cancel", DialogResult = DialogResult.Cancel, Location = new Point(214, 212) };
-            apply.Click += new EventHandler(apply_Click);
-            Controls.AddRange(new Control[] { chkMapped, chkPreserve, apply, cancel });
-            AcceptButton = apply;
-            CancelButton = cancel;
-            FormBorderStyle = FormBorderStyle.FixedDialog;
-            StartPosition = FormStartPosition.CenterParent;
-            ShowInTaskbar = false;
-            MinimizeBox = false;
-            MaximizeBox = false;
-            ClientSize = new Size(300, 248);
+            Controls.AddRange(new Control[] { chkMapped, chkPreserve });
+            AddButtons("Apply", DialogResult.Yes, new Point(132, 212), new Size(300, 248)).Click += new EventHandler(apply_Click);
 
             tbName.Text = field.Name;
             tbText.Text = field.Text;

@@ -8,7 +8,7 @@ namespace TXTemplateDesigner
     /// Insert › Break: a page break, a section starting on a new line, or a section starting on a
     /// new page.
     /// </summary>
-    public class dlg_insertBreak : Form
+    public class dlg_insertBreak : DesignerDialog
     {
         private RadioButton rbPageBreak = new RadioButton();
         private RadioButton rbSectionNewLine = new RadioButton();
@@ -21,18 +21,7 @@ namespace TXTemplateDesigner
             AddChoice(rbSectionNewLine, "Section break, new line", 40);
             AddChoice(rbSectionNewPage, "Section break, new page", 68);
             rbPageBreak.Checked = true;
-            Button ok = new Button { Text = "OK", DialogResult = DialogResult.OK, Location = new Point(60, 104) };
-            Button cancel = new Button { Text = "Cancel", DialogResult = DialogResult.Cancel, Location = new Point(142, 104) };
-            ok.Click += delegate { InsertBreak(); };
-            Controls.AddRange(new Control[] { ok, cancel });
-            AcceptButton = ok;
-            CancelButton = cancel;
-            FormBorderStyle = FormBorderStyle.FixedDialog;
-            StartPosition = FormStartPosition.CenterParent;
-            ShowInTaskbar = false;
-            MinimizeBox = false;
-            MaximizeBox = false;
-            ClientSize = new Size(230, 140);
+            AddButtons("OK", DialogResult.OK, new Point(60, 104), new Size(230, 140)).Click += delegate { InsertBreak(); };
         }
 
         private void AddChoice(RadioButton choice, string text, int y)

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 namespace TXTemplateDesigner
 {
     /// <summary>Asks for the number of rows and columns of a new table.</summary>
-    public class dlg_tableInsert : Form
+    public class dlg_tableInsert : DesignerDialog
     {
         private NumericUpDown nudRows = new NumericUpDown();
         private NumericUpDown nudColumns = new NumericUpDown();
@@ -14,17 +14,7 @@ namespace TXTemplateDesigner
             Text = "Insert Table";
             AddInput("Rows:", nudRows, 12, 3);
             AddInput("Columns:", nudColumns, 42, 2);
-            Button ok = new Button { Text = "OK", DialogResult = DialogResult.OK, Location = new Point(40, 80) };
-            Button cancel = new Button { Text = "Cancel", DialogResult = DialogResult.Cancel, Location = new Point(122, 80) };
-            Controls.AddRange(new Control[] { ok, cancel });
-            AcceptButton = ok;
-            CancelButton = cancel;
-            FormBorderStyle = FormBorderStyle.FixedDialog;
-            StartPosition = FormStartPosition.CenterParent;
-            ShowInTaskbar = false;
-            MinimizeBox = false;
-            MaximizeBox = false;
-            ClientSize = new Size(210, 116);
+            AddButtons("OK", DialogResult.OK, new Point(40, 80), new Size(210, 116));
         }
 
         private void AddInput(string caption, NumericUpDown input, int y, int value)
