@@ -253,4 +253,45 @@ Public Class Form1Tests
         Menu(form, "mnu_table_grid")
         Assert.NotEqual(grid, tx.Tables.GridLines)
     End Sub
+    <Fact>
+    Public Sub Format_dialogs_and_the_image_with_its_context_menu()
+        tx.Text = "styled"
+        tx.SelectAll()
+        Answer(Sub(f)
+                   All(Of CheckBox)(f).First(Function(c) c.Text.StartsWith("Underline")).Checked = True
+                   Accept(f)
+               End Sub)
+        Menu(form, "mnu_format_character")
+        Assert.True(tx.SelectionFont.Underline)
+
+        Answer(Sub(f)
+                   CType(All(Of PropertyGrid)(f).First().SelectedObject, ListFormat).Type = ListType.Bulleted
+                   Accept(f)
+               End Sub)
+        Menu(form, "mnu_format_bullets_attr")
+        Assert.Equal(ListType.Bulleted, tx.ListFormat.Type)
+
+        Answer(Sub(f)
+                   All(Of ListBox)(f).First().SelectedIndex = 1
+                   Accept(f)
+               End Sub)
+        Menu(form, "mnu_format_styles")
+        Assert.True(tx.SelectionFont.Bold)
+
+        Dim png As String = Temp(".png")
+        Using picture As New Bitmap(20, 10)
+            picture.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Answer(FileName(png))
+        Menu(form, "mnu_insert_image")
+        Assert.Equal(1, tx.Images.Count)
+        Dim shown As Object = Nothing
+        Answer(Sub(f)
+                   shown = All(Of PropertyGrid)(f).First().SelectedObject
+                   Accept(f)
+               End Sub)
+        Menu(form, "MenuItem6")
+        Assert.Same(tx.Images.GetItem(), shown)
+        IO.File.Delete(png)
+    End Sub
 End Class
