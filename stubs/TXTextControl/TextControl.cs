@@ -1,7 +1,8 @@
 // Stand-in for the outside word-processing control (namespace TXTextControl). It is a RichTextBox,
-// so typing, selection, clipboard, undo and redo are real; beside the text it keeps the page
-// settings and the text frames, saves all of it in one container file (XML holding the RTF of
-// the text and the model) and prints through System.Drawing.Printing. No layout engine.
+// so typing, selection, clipboard, undo and redo are real; beside the text it keeps a small
+// document model (page settings, text fields and targets, tables, lists, text frames, images,
+// headers and footers), saves all of it in one container file (XML holding the RTF of each text
+// and the model) and prints through System.Drawing.Printing. No layout engine.
 using System;
 using System.Drawing;
 using System.Drawing.Printing;
