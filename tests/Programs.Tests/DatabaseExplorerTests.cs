@@ -105,7 +105,8 @@ public class DatabaseExplorerTests : DesignerTestBase
         TreeNode root = Tree.Nodes[0];
         Assert.Equal(2, root.Nodes.Count);
         Assert.Equal(new[] { "Customers", "Orders" }, root.Nodes[0].Nodes.Cast<TreeNode>().Select(n => n.Text));
-        Assert.EndsWith(": Shop", root.Nodes[0].Text);
+        // A long data source is shortened to its first and last 20 characters.
+        Assert.Equal(server.Substring(0, 20) + "..." + server.Substring(server.Length - 20) + ": Shop", root.Nodes[0].Text);
         Assert.Equal(new[] { "Contacts" }, root.Nodes[1].Nodes.Cast<TreeNode>().Select(n => n.Text));
 
         Tree.SelectedNode = root.Nodes[0].Nodes[0];

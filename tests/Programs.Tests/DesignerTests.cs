@@ -425,4 +425,17 @@ public class DesignerTests : DesignerTestBase
         Assert.IsType<PrintPreviewDialog>(shown);
         Assert.Equal(Tabs.SelectedTab.Text.TrimEnd('*'), ((PrintPreviewDialog)shown).Document.DocumentName);
     }
+
+    [Fact]
+    public void Twips_and_pixels_convert_back_and_forth_at_any_zoom()
+    {
+        foreach (int zoom in new[] { 50, 100, 200 })
+        {
+            TX.ZoomFactor = zoom;
+            int pixels = (int)Ui.Call(designer, "Twips2Pixels", 2880, 96f);
+            Assert.Equal(2 * 96 * zoom / 100, pixels);
+            Assert.Equal(2880, (int)Ui.Call(designer, "Pixels2Twips", pixels, 96f));
+        }
+        TX.ZoomFactor = 100;
+    }
 }
