@@ -54,7 +54,6 @@ namespace TXTextControl
             FieldHost host = new FieldHost(owner, Box);
             ApplicationFields = new ApplicationFieldCollection(host);
             TextFields = new TextFieldCollection(host);
-            Box.SelectionChanged += delegate { host.InputMoved(); };
         }
 
         public HeaderFooterType Type { get; private set; }

@@ -217,7 +217,6 @@ namespace TXTextControl
         {
             base.OnSelectionChanged(e);
             if (statusBar != null) statusBar.Show(this);
-            TextFields.Host.InputMoved();
             if (InputPositionChanged != null) InputPositionChanged(this, EventArgs.Empty);
         }
 

@@ -126,18 +126,19 @@ namespace TXTextControl
     /// <summary>The fields of one text box, kept in document order as its text changes.</summary>
     internal class FieldHost
     {
-        internal readonly TextBoxBase Box;
+        internal readonly RichTextBox Box;
         internal readonly TextControl Owner;
         internal readonly List<TextField> Fields = new List<TextField>();
         private string last;
         private TextField current;
 
-        internal FieldHost(TextControl owner, TextBoxBase box)
+        internal FieldHost(TextControl owner, RichTextBox box)
         {
             Owner = owner;
             Box = box;
             last = box.Text;
             box.TextChanged += delegate { Edited(); };
+            box.SelectionChanged += delegate { InputMoved(); };
             box.MouseUp += delegate { if (current != null) Owner.RaiseTextField(FieldEvent.Clicked, current); };
         }
 

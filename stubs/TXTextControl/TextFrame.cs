@@ -82,7 +82,6 @@ namespace TXTextControl
             FieldHost host = new FieldHost(owner, Box);
             ApplicationFields = new ApplicationFieldCollection(host);
             TextFields = new TextFieldCollection(host);
-            Box.SelectionChanged += delegate { host.InputMoved(); };
             Box.Enter += delegate { owner.RaiseTextFrame(0, this); };
             Box.Leave += delegate { owner.RaiseTextFrame(1, this); };
             Box.MouseUp += delegate(object sender, MouseEventArgs e) { if (e.Button == MouseButtons.Right) owner.RaiseTextFrame(2, this); };
