@@ -206,7 +206,6 @@ Public Class Form1Tests
                    colorDialog.Color = Color.Red
                    f.DialogResult = DialogResult.OK
                End Sub)
-        colorDialog.Color = Color.Red
         Menu(form, "mnu_format_textcolor")
         Assert.Equal(Color.Red.ToArgb(), tx.SelectionColor.ToArgb())
     End Sub
