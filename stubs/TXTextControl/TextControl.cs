@@ -441,8 +441,9 @@ namespace TXTextControl
         }
 
         /// <summary>
-        /// The document's pages: the text line by line inside the margins, each frame with its text
-        /// on its page.
+        /// The document's pages: the text line by line inside the margins (a form feed starts a new
+        /// page), each frame with its text on its page, the images on the first page, and the header
+        /// and footer text in the top and bottom margins.
         /// </summary>
         internal PrintDocument CreatePrintDocument(string docName)
         {
@@ -452,24 +453,50 @@ namespace TXTextControl
             document.DefaultPageSettings.Margins = new Margins(PageMargins.Left, PageMargins.Right, PageMargins.Top, PageMargins.Bottom);
             string[] lines = null;
             int line = 0, page = 0;
-            document.BeginPrint += delegate { lines = Lines; line = 0; page = 0; };
+            document.BeginPrint += delegate { lines = Text.Replace("\f", "\n\f").Split('\n'); line = 0; page = 0; };
             document.PrintPage += delegate(object sender, PrintPageEventArgs e)
             {
                 page++;
                 Graphics g = e.Graphics;
+                // A unit of Mono's printer Graphics is a point; of its preview, a hundredth of an inch.
+                float unit = document.PrintController.IsPreview ? 1f : 0.72f;
+                float twips = unit / 14.4f;
+                StringFormat format = new StringFormat(StringFormatFlags.NoClip);
+                RectangleF margins = new RectangleF(PageMargins.Left * unit, PageMargins.Top * unit,
+                    (PageSize.Width - PageMargins.Left - PageMargins.Right) * unit, (PageSize.Height - PageMargins.Top - PageMargins.Bottom) * unit);
+                foreach (bool header in new[] { true, false })
+                {
+                    HeaderFooter part = HeadersAndFooters.GetItem(header ? HeaderFooterType.HeaderFirstPage : HeaderFooterType.FooterFirstPage);
+                    if (page > 1 || part == null) part = HeadersAndFooters.GetItem(header ? HeaderFooterType.HeaderBlank : HeaderFooterType.Footer);
+                    if (part == null) continue;
+                    float height = g.MeasureString(part.Box.Text + " ", part.Box.Font, (int)margins.Width).Height;
+                    float top = header ? (margins.Top - height) / 2 : margins.Bottom + (PageMargins.Bottom * unit - height) / 2;
+                    g.DrawString(part.Box.Text, part.Box.Font, Brushes.Black, new RectangleF(margins.Left, Math.Max(0, top), margins.Width, height), format);
+                }
                 foreach (TextFrame frame in TextFrames)
                 {
                     if (frame.Page != page) continue;
-                    RectangleF box = new RectangleF(frame.Location.X / 14.4f, frame.Location.Y / 14.4f, frame.Size.Width / 14.4f, frame.Size.Height / 14.4f);
+                    RectangleF box = new RectangleF(frame.Location.X * twips, frame.Location.Y * twips, frame.Size.Width * twips, frame.Size.Height * twips);
                     if (frame.BorderWidth > 0) g.DrawRectangle(Pens.Black, box.X, box.Y, box.Width, box.Height);
-                    g.DrawString(frame.Box.Text, frame.Box.Font, Brushes.Black, box);
+                    g.DrawString(frame.Box.Text, frame.Box.Font, Brushes.Black, box, format);
                 }
-                float y = e.MarginBounds.Top;
+                foreach (Image image in Images)
+                {
+                    if (page == 1) g.DrawImage(image.Box.Image, new RectangleF(image.Location.X * TextFrame.TwipsPerPixel * twips, image.Location.Y * TextFrame.TwipsPerPixel * twips,
+                        image.Size.Width * TextFrame.TwipsPerPixel * twips, image.Size.Height * TextFrame.TwipsPerPixel * twips));
+                }
+                float y = margins.Top;
                 while (line < lines.Length)
                 {
-                    float height = g.MeasureString(lines[line] + " ", Font, e.MarginBounds.Width).Height;
-                    if (y + height > e.MarginBounds.Bottom && y > e.MarginBounds.Top) break;
-                    g.DrawString(lines[line], Font, Brushes.Black, new RectangleF(e.MarginBounds.Left, y, e.MarginBounds.Width, height));
+                    string text = lines[line];
+                    if (text.StartsWith("\f"))
+                    {
+                        if (y > margins.Top) break;
+                        text = text.Substring(1);
+                    }
+                    float height = g.MeasureString(text + " ", Font, (int)margins.Width).Height;
+                    if (y + height > margins.Bottom && y > margins.Top) break;
+                    g.DrawString(text, Font, Brushes.Black, new RectangleF(margins.Left, y, margins.Width, height), format);
                     y += height;
                     line++;
                 }

@@ -169,17 +169,9 @@ Public Class Form1Tests
         Assert.IsType(Of about)(shown)
     End Sub
     <Fact>
-    Public Sub Print_lands_as_a_pdf()
-        Dim pdfs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
-        Dim before As Integer = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs).Length, 0)
+    Public Sub Print_puts_the_text_on_the_page()
         tx.Text = "printed by the VB designer"
-        Answer(AddressOf Accept)
-        Menu(form, "mnu_file_print")
-        For i As Integer = 0 To 300
-            If Directory.Exists(pdfs) AndAlso Directory.GetFiles(pdfs).Length > before Then Exit For
-            Pump(100)
-        Next
-        Assert.True(Directory.GetFiles(pdfs).Length > before)
+        Assert.Contains("printed by the VB designer", PrintedText(Sub() Menu(form, "mnu_file_print")))
     End Sub
 
     <Fact>

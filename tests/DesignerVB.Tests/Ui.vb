@@ -1,4 +1,5 @@
 Imports System.Collections.Generic
+Imports System.Diagnostics
 Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -83,6 +84,35 @@ Public Module Ui
             found.AddRange(All(Of T)(c))
         Next
         Return found
+    End Function
+
+    ''' <summary>
+    ''' Runs print, answering the print dialog with its accept button, and returns the text of the PDF
+    ''' that the cups-pdf printer puts in ~/PDF, read by poppler's pdftotext ("" when none lands).
+    ''' </summary>
+    Public Function PrintedText(ByVal print As Action) As String
+        Dim pdfs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Directory.CreateDirectory(pdfs)
+        Dim before As New HashSet(Of String)(Directory.GetFiles(pdfs))
+        Answer(AddressOf Accept)
+        print()
+        Dim pdf As String = Nothing
+        For i As Integer = 0 To 300
+            Pump(100)
+            pdf = Directory.GetFiles(pdfs).FirstOrDefault(Function(f) Not before.Contains(f))
+            If pdf IsNot Nothing Then Exit For
+        Next
+        If pdf Is Nothing Then Return ""
+        ' cups-pdf writes the file in steps: it is done when its size stays.
+        Dim size As Long = -1
+        While size <> New FileInfo(pdf).Length
+            size = New FileInfo(pdf).Length
+            Pump(500)
+        End While
+        Dim run As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text As String = run.StandardOutput.ReadToEnd()
+        run.WaitForExit()
+        Return text
     End Function
 
     Public Sub Pump(Optional ByVal ms As Integer = 100)

@@ -182,10 +182,35 @@ public class DesignerTests : DesignerTestBase
     }
 
     [Fact]
-    public void Print_lands_as_a_pdf()
+    public void Print_puts_the_header_the_text_after_a_page_break_and_a_frame_on_their_pages()
     {
-        TX.Text = "Printed template";
-        Assert.True(Ui.PrintsPdf(() => Menu("miFile", "miFilePrint")));
+        TX.Text = "First page text";
+        TX.Select(TX.TextLength, 0);
+        Ui.Answer(f =>
+        {
+            Ui.All<RadioButton>(f).ElementAt(0).Checked = true;
+            Ui.Accept(f);
+        });
+        Menu("miInsert", "miInsertBreak");
+        TX.SelectedText = "Second page text";
+        Ui.Answer(f =>
+        {
+            ((HeaderFooterFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Header = true;
+            Ui.Accept(f);
+        });
+        Menu("miInsert", "miInsertHeadersAndFooters");
+        TX.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank).Selection.Text = "Running header";
+        TX.Select(0, 0);
+        Menu("miInsert", "miInsertTextFrame");
+        TX.TextFrames.Cast<TextFrame>().Single().Selection.Text = "Framed words";
+
+        string[] pages = Ui.PdfText(Ui.PrintedPdf(() => Menu("miFile", "miFilePrint"))).Split('\f');
+        Assert.Contains("Running header", pages[0]);
+        Assert.Contains("First page text", pages[0]);
+        Assert.Contains("Framed words", pages[0]);
+        Assert.DoesNotContain("Second page text", pages[0]);
+        Assert.Contains("Running header", pages[1]);
+        Assert.Contains("Second page text", pages[1]);
     }
 
     [Fact]

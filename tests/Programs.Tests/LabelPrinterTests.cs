@@ -2,6 +2,7 @@ using System;
 using System.Drawing;
 using System.IO;
 using System.Linq;
+using System.Text.RegularExpressions;
 using System.Windows.Forms;
 using TXTextControl;
 using WinForm1;
@@ -127,10 +128,30 @@ public class LabelPrinterTests : IDisposable
     }
 
     [Fact]
-    public void Print_lands_as_a_pdf_from_the_default_printer()
+    public void Print_after_page_setup_puts_the_text_and_each_label_in_its_rectangle()
     {
         tx.Text = "Printed label";
-        Assert.True(Ui.PrintsPdf(() => Ui.Menu(form, "mnuFile_Print")));
+        InsertGroup(3, 2, 90, 70, 5, 4, 10, 12);
+        Ui.Menu(form, "mnuLabel_FillIn");
+        Ui.Answer(Ui.Accept);
+        Ui.Menu(form, "mnuFile_PageSetup");
+        string pdf = Ui.PrintedPdf(() => Ui.Menu(form, "mnuFile_Print"));
+        Assert.Contains("Printed label", Ui.PdfText(pdf));
+
+        // pdftotext -bbox: one word a line, its corners in points from the page's top left corner.
+        var words = Regex.Matches(Ui.PdfText(pdf, "-bbox"), "xMin=\"([0-9.]+)\" yMin=\"([0-9.]+)\" xMax=\"([0-9.]+)\" yMax=\"([0-9.]+)\">([^<]*)<")
+            .Cast<Match>().Select(m => new { Text = m.Groups[5].Value, Box = Enumerable.Range(1, 4).Select(i => double.Parse(m.Groups[i].Value, System.Globalization.CultureInfo.InvariantCulture)).ToArray() }).ToList();
+        for (int n = 0; n < 6; n++)
+        {
+            // Label n: row n / 2 and column n % 2, in millimetres from the page's corner.
+            double left = (10 + n % 2 * 95) * 72 / 25.4, top = (12 + n / 2 * 74) * 72 / 25.4;
+            int at = words.FindIndex(w => w.Text == "#" + n);
+            Assert.True(at > 1 && words[at - 2].Text == "Text" && words[at - 1].Text == "Frame", "Text Frame #" + n + " is printed");
+            // The label's text starts at its rectangle's top left corner and ends inside it.
+            Assert.InRange(words[at - 2].Box[0], left, left + 3);
+            Assert.InRange(words[at - 2].Box[1], top, top + 3);
+            Assert.InRange(words[at].Box[2], left, left + 90 * 72 / 25.4);
+        }
     }
 
     [Fact]

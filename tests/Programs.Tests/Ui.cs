@@ -138,17 +138,38 @@ static class Ui
     }
 
     /// <summary>
-    /// Runs print, answering the print dialog with its accept button, and tells whether a new PDF
-    /// landed in ~/PDF, where the cups-pdf printer puts its pages, within half a minute.
+    /// Runs print, answering the print dialog with its accept button, and returns the PDF that the
+    /// cups-pdf printer puts in ~/PDF (null when none lands within half a minute).
     /// </summary>
-    public static bool PrintsPdf(Action print)
+    public static string PrintedPdf(Action print)
     {
         string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF");
-        int before = Directory.Exists(pdfs) ? Directory.GetFiles(pdfs).Length : 0;
+        Directory.CreateDirectory(pdfs);
+        var before = new HashSet<string>(Directory.GetFiles(pdfs));
         Answer(Accept);
         print();
-        for (int i = 0; i < 300 && (!Directory.Exists(pdfs) || Directory.GetFiles(pdfs).Length == before); i++) Pump(100);
-        return Directory.Exists(pdfs) && Directory.GetFiles(pdfs).Length > before;
+        string pdf = null;
+        for (int i = 0; i < 300 && pdf == null; i++)
+        {
+            Pump(100);
+            pdf = Directory.GetFiles(pdfs).FirstOrDefault(f => !before.Contains(f));
+        }
+        // cups-pdf writes the file in steps: it is done when its size stays.
+        for (long size = -1; pdf != null && size != new FileInfo(pdf).Length; Pump(500)) size = new FileInfo(pdf).Length;
+        return pdf;
+    }
+
+    /// <summary>The text of a PDF, pages split by form feeds, through poppler's pdftotext.</summary>
+    public static string PdfText(string pdf, string options = "-layout")
+    {
+        var run = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("pdftotext", options + " \"" + pdf + "\" -")
+        {
+            UseShellExecute = false,
+            RedirectStandardOutput = true
+        });
+        string text = run.StandardOutput.ReadToEnd();
+        run.WaitForExit();
+        return text;
     }
 
     /// <summary>Lets the message loop run for a moment.</summary>

@@ -122,7 +122,7 @@ public class WordsTests : IDisposable
         Assert.IsType<PrintPreviewDialog>(shown);
         Assert.Equal(parent.ActiveMdiChild.Text, ((PrintPreviewDialog)shown).Document.DocumentName);
 
-        Assert.True(Ui.PrintsPdf(() => Press(5)));
+        Assert.Contains("To the printer", Ui.PdfText(Ui.PrintedPdf(() => Press(5))));
     }
 
     [Fact]
