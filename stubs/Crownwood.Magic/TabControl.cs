@@ -1,6 +1,7 @@
 // Stand-in for the outside tab controls of the VB Template Designer (namespace
 // Crownwood.Magic.Controls): a TabControl and TabPage built on the Windows Forms ones, with the
-// members the designer sets. A page selected before it is added is selected when it arrives.
+// members the designer sets. A page selected before it is added is selected when it arrives. The
+// tab strip itself takes no input: it goes to the controls of the page.
 using System.Drawing;
 using System.Windows.Forms;
 
@@ -16,6 +17,11 @@ namespace Crownwood.Magic.Controls
         }
 
         private System.Windows.Forms.TabPage pending;
+
+        public TabControl()
+        {
+            SetStyle(ControlStyles.Selectable, false);
+        }
 
         public new VisualAppearance Appearance { get; set; }
         public BorderStyle BorderStyle { get; set; }

@@ -1,7 +1,8 @@
 // Stand-in for the outside word-processing control's headers and footers (namespace
-// TXTextControl): each is an object with its own text, shown as a strip docked at the top
-// (headers) or bottom (footers) of the TextControl. Clicking into one activates it; Activate and
-// Deactivate raise HeaderFooterActivated and HeaderFooterDeactivated at once.
+// TXTextControl): each is an object with its own text, shown as a strip docked above (headers) or
+// below (footers) the TextControl in its parent, so that no line of the text is covered. Clicking
+// into one activates it; Activate and Deactivate raise HeaderFooterActivated and
+// HeaderFooterDeactivated at once.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -51,6 +52,8 @@ namespace TXTextControl
             Box.Height = 48;
             Box.Dock = (type & (HeaderFooterType.HeaderBlank | HeaderFooterType.HeaderFirstPage)) != 0 ? DockStyle.Top : DockStyle.Bottom;
             Box.Enter += delegate { if (owner.ActiveHeaderFooter != this) Activate(); };
+            Box.SelectionChanged += delegate { owner.OnPartSelectionChanged(); };
+            Box.TextChanged += delegate { owner.OnChanged(); };
             FieldHost host = new FieldHost(owner, Box);
             ApplicationFields = new ApplicationFieldCollection(host);
             TextFields = new TextFieldCollection(host);
@@ -92,6 +95,16 @@ namespace TXTextControl
         internal HeaderFooterCollection(TextControl owner)
         {
             this.owner = owner;
+            owner.ParentChanged += delegate { items.ForEach(Show); };
+        }
+
+        /// <summary>Docks the strip in the control's parent, next to the control.</summary>
+        private void Show(HeaderFooter item)
+        {
+            Control parent = owner.Parent;
+            if (parent == null) return;
+            parent.Controls.Add(item.Box);
+            parent.Controls.SetChildIndex(item.Box, parent.Controls.GetChildIndex(owner) + 1);
         }
 
         public int Count
@@ -110,7 +123,7 @@ namespace TXTextControl
                 if ((types & type) == 0 || GetItem(type) != null) continue;
                 HeaderFooter item = new HeaderFooter(owner, type);
                 items.Add(item);
-                owner.Controls.Add(item.Box);
+                Show(item);
             }
             return true;
         }
@@ -121,7 +134,7 @@ namespace TXTextControl
             foreach (HeaderFooter item in items.FindAll(i => (types & i.Type) != 0))
             {
                 item.Deactivate();
-                owner.Controls.Remove(item.Box);
+                if (item.Box.Parent != null) item.Box.Parent.Controls.Remove(item.Box);
                 items.Remove(item);
             }
         }

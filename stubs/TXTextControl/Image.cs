@@ -66,6 +66,7 @@ namespace TXTextControl
                     if (e.Button == MouseButtons.Right) owner.OnImageRightClicked(new ImageEventArgs(image));
                 };
                 Selected = image;
+                owner.OnChanged();
                 return true;
             }
         }

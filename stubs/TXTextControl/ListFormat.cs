@@ -102,6 +102,7 @@ namespace TXTextControl
                 host.Insert(list);
             }
             tx.Select(start, length);
+            tx.OnChanged();
         }
     }
 }

@@ -67,6 +67,11 @@ namespace TXTextControl
         /// <summary>Splits the table above or below the input's row by an empty line.</summary>
         public void Split(TableAddPosition position)
         {
+            Owner.Change(delegate { SplitAt(position); });
+        }
+
+        private void SplitAt(TableAddPosition position)
+        {
             int row, column;
             Input(out row, out column);
             int at = position == TableAddPosition.Before ? row : row + 1;
@@ -280,6 +285,12 @@ namespace TXTextControl
         /// <summary>Puts an empty table at the input position, on lines of its own.</summary>
         public bool Add(int rows, int columns)
         {
+            owner.Change(delegate { AddAt(rows, columns); });
+            return true;
+        }
+
+        private void AddAt(int rows, int columns)
+        {
             if (owner.SelectionStart > 0 && owner.Text[owner.SelectionStart - 1] != '\n') owner.SelectedText = "\n";
             int at = owner.SelectionStart;
             owner.SelectedText = "\n";
@@ -289,7 +300,6 @@ namespace TXTextControl
             table.Text = string.Join("\n", Enumerable.Repeat(row, rows).ToArray());
             host.Add(table);
             owner.Select(at, 0);
-            return true;
         }
 
         /// <summary>Removes the table of the input position with its text.</summary>
@@ -297,9 +307,12 @@ namespace TXTextControl
         {
             Table table = GetItem();
             if (table == null) return;
-            host.Fields.Remove(table);
-            owner.Select(table.From, Math.Min(table.Length + 1, owner.TextLength - table.From));
-            owner.SelectedText = "";
+            owner.Change(delegate
+            {
+                host.Fields.Remove(table);
+                owner.Select(table.From, Math.Min(table.Length + 1, owner.TextLength - table.From));
+                owner.SelectedText = "";
+            });
         }
 
         public IEnumerator GetEnumerator()

@@ -34,7 +34,7 @@ namespace TXTextControl
             ListFormat = new ListFormat(this, main);
             Selection.ListFormat = ListFormat;
             Sections = new SectionCollection(this);
-            TextChanged += delegate { if (Changed != null) Changed(this, EventArgs.Empty); };
+            TextChanged += delegate { OnChanged(); };
             HideSelection = false;
         }
 
@@ -100,8 +100,43 @@ namespace TXTextControl
 
         public SectionCollection Sections { get; private set; }
 
-        /// <summary>Raised when the document's text changes.</summary>
+        /// <summary>Raised when the document changes: its text, formats, fields, frames or images.</summary>
         public event EventHandler Changed;
+
+        private int changing;
+
+        /// <summary>Makes a change of the document and raises Changed once, after the model holds it.</summary>
+        internal void Change(Action change)
+        {
+            Quietly(change);
+            OnChanged();
+        }
+
+        /// <summary>Changes the document without raising Changed, as emptying and loading it do.</summary>
+        internal void Quietly(Action change)
+        {
+            changing++;
+            try
+            {
+                change();
+            }
+            finally
+            {
+                changing--;
+            }
+        }
+
+        internal void OnChanged()
+        {
+            if (changing == 0 && Changed != null) Changed(this, EventArgs.Empty);
+        }
+
+        /// <summary>Raises Changed when the dialog was answered with OK.</summary>
+        private DialogResult Changes(DialogResult result)
+        {
+            if (result == DialogResult.OK) OnChanged();
+            return result;
+        }
 
         public event TextFrameEventHandler TextFrameActivated;
         public event TextFrameEventHandler TextFrameDeactivated;
@@ -196,16 +231,92 @@ namespace TXTextControl
             if (HeaderFooterDeactivated != null) HeaderFooterDeactivated(this, e);
         }
 
-        /// <summary>Input back in the main text leaves the active header or footer.</summary>
+        private bool focused;
+
+        /// <summary>
+        /// Input back in the main text leaves the active header or footer; the input position is
+        /// reported when the control first takes the input.
+        /// </summary>
         protected override void OnGotFocus(EventArgs e)
         {
             base.OnGotFocus(e);
             if (ActiveHeaderFooter != null) ActiveHeaderFooter.Deactivate();
+            if (!focused && InputPositionChanged != null) InputPositionChanged(this, EventArgs.Empty);
+            focused = true;
+        }
+
+        /// <summary>Entering and leaving fields with the mouse is reported once the button is released.</summary>
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            TextFields.Host.Pressed();
+            base.OnMouseDown(e);
+        }
+
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            base.OnMouseUp(e);
+            TextFields.Host.Released();
+        }
+
+        /// <summary>The text that holds the input: the active header or footer, a frame, or the main text.</summary>
+        internal RichTextBox InputBox
+        {
+            get
+            {
+                TextFrame frame = TextFrames.GetItem();
+                return ActiveHeaderFooter != null ? ActiveHeaderFooter.Box : frame != null ? frame.Box : (RichTextBox)this;
+            }
         }
 
         public bool CanCopy
         {
-            get { return SelectionLength > 0; }
+            get { return InputBox.SelectedText.Length > 0; }
+        }
+
+        public new bool CanUndo
+        {
+            get { return InputBox.CanUndo; }
+        }
+
+        public new bool CanRedo
+        {
+            get { return InputBox.CanRedo; }
+        }
+
+        public new void Cut()
+        {
+            InputBox.Cut();
+        }
+
+        public new void Copy()
+        {
+            InputBox.Copy();
+        }
+
+        /// <summary>Undoes the last edit of the text that holds the input, and reports the input position.</summary>
+        public new void Undo()
+        {
+            InputBox.Undo();
+            Undone();
+        }
+
+        public new void Redo()
+        {
+            InputBox.Redo();
+            Undone();
+        }
+
+        /// <summary>Mono's RichTextBox neither reports the selection nor repaints after Undo and Redo.</summary>
+        private void Undone()
+        {
+            InputBox.Invalidate();
+            OnSelectionChanged(EventArgs.Empty);
+        }
+
+        /// <summary>A selection in a header, footer or frame is reported as the control's own.</summary>
+        internal void OnPartSelectionChanged()
+        {
+            OnSelectionChanged(EventArgs.Empty);
         }
 
         public bool CanPaste
@@ -230,10 +341,13 @@ namespace TXTextControl
         /// <summary>Empties the document: its text and its frames.</summary>
         public void ResetContents()
         {
-            TextFrames.Clear();
-            Clear();
-            TextFields.Host.Reset();
-            ClearUndo();
+            Quietly(delegate
+            {
+                TextFrames.Clear();
+                Clear();
+                TextFields.Host.Reset();
+                ClearUndo();
+            });
         }
 
         /// <summary>Asks for a file and loads it.</summary>
@@ -268,24 +382,32 @@ namespace TXTextControl
         public void Load(string path)
         {
             string content = File.ReadAllText(path);
-            if (content.StartsWith(@"{\rtf"))
+            XmlElement root = null;
+            if (!content.StartsWith(@"{\rtf"))
+            {
+                XmlDocument doc = new XmlDocument();
+                try
+                {
+                    doc.LoadXml(content);
+                }
+                catch (XmlException e)
+                {
+                    throw new FormatException("The file " + path + " has an unknown format.", e);
+                }
+                root = doc.DocumentElement;
+                if (root.Name != "txdocument") throw new FormatException("The file " + path + " has an unknown format.");
+            }
+            Quietly(delegate
             {
                 ResetContents();
-                Rtf = content;
-                return;
-            }
-            XmlDocument doc = new XmlDocument();
-            try
-            {
-                doc.LoadXml(content);
-            }
-            catch (XmlException e)
-            {
-                throw new FormatException("The file " + path + " has an unknown format.", e);
-            }
-            XmlElement root = doc.DocumentElement;
-            if (root.Name != "txdocument") throw new FormatException("The file " + path + " has an unknown format.");
-            ResetContents();
+                if (root == null) Rtf = content;
+                else Load(root);
+                ClearUndo();
+            });
+        }
+
+        private void Load(XmlElement root)
+        {
             PageSize = new Size(Int(root, "width"), Int(root, "height"));
             PageMargins = new PageMargins(Int(root, "left"), Int(root, "top"), Int(root, "right"), Int(root, "bottom"));
             SetRtf(this, root["text"]);
@@ -306,7 +428,6 @@ namespace TXTextControl
                 TextFrames.Add(frame, Int(e, "page"), new Point(Int(e, "x"), Int(e, "y")), TextFrameInsertionMode.Relative);
                 frame.TextFields.Host.Load(e);
             }
-            ClearUndo();
         }
 
         /// <summary>Saves the document as a container file.</summary>
@@ -368,10 +489,10 @@ namespace TXTextControl
             }
         }
 
-        /// <summary>Pastes the clipboard's text at the selection.</summary>
+        /// <summary>Pastes the clipboard's text at the selection of the text that holds the input.</summary>
         public new void Paste()
         {
-            Paste(DataFormats.GetFormat(DataFormats.Text));
+            InputBox.Paste(DataFormats.GetFormat(DataFormats.Text));
         }
 
         private static int Int(XmlElement e, string name)
@@ -421,8 +542,12 @@ namespace TXTextControl
         {
             if (type == StreamType.PlainText)
             {
-                ResetContents();
-                Text = File.ReadAllText(path);
+                string text = File.ReadAllText(path);
+                Quietly(delegate
+                {
+                    ResetContents();
+                    Text = text;
+                });
             }
             else Load(path);
             settings.LoadedStreamType = type == StreamType.PlainText ? type
@@ -519,21 +644,21 @@ namespace TXTextControl
                     SelectionFont = dialog.Font;
                     SelectionColor = dialog.Color;
                 }
-                return result;
+                return Changes(result);
             }
         }
 
         /// <summary>The paragraph format dialog for the selected paragraphs.</summary>
         public DialogResult ParagraphFormatDialog()
         {
-            return AttributeDialog.Show("Paragraph", new ParagraphFormat(this));
+            return Changes(AttributeDialog.Show("Paragraph", new ParagraphFormat(this)));
         }
 
         /// <summary>The attributes of the frame that holds the input position.</summary>
         public DialogResult TextFrameAttributesDialog()
         {
             TextFrame frame = TextFrames.GetItem();
-            return frame == null ? DialogResult.None : AttributeDialog.Show("Text Frame", frame);
+            return frame == null ? DialogResult.None : Changes(AttributeDialog.Show("Text Frame", frame));
         }
 
         /// <summary>The search dialog: each Find Next selects the next match, from the top again at the end.</summary>
@@ -551,26 +676,26 @@ namespace TXTextControl
         /// <summary>The tab positions (twips) of the selected paragraphs.</summary>
         public DialogResult TabDialog()
         {
-            return AttributeDialog.Show("Tabs", new TabFormat(this));
+            return Changes(AttributeDialog.Show("Tabs", new TabFormat(this)));
         }
 
         public DialogResult ListFormatDialog()
         {
-            return AttributeDialog.Show("Lists", ListFormat);
+            return Changes(AttributeDialog.Show("Lists", ListFormat));
         }
 
         /// <summary>The selected image's size, when an image is selected.</summary>
         public DialogResult ImageAttributesDialog()
         {
             Image image = Images.GetItem();
-            return image == null ? DialogResult.None : AttributeDialog.Show("Image", image);
+            return image == null ? DialogResult.None : Changes(AttributeDialog.Show("Image", image));
         }
 
         /// <summary>The table of the input position: its ID and the grid lines of all tables.</summary>
         public DialogResult TableFormatDialog()
         {
             Table table = Tables.GetItem();
-            return table == null ? DialogResult.None : AttributeDialog.Show("Table", new TableFormat(Tables, table));
+            return table == null ? DialogResult.None : Changes(AttributeDialog.Show("Table", new TableFormat(Tables, table)));
         }
 
         /// <summary>
@@ -578,14 +703,14 @@ namespace TXTextControl
         /// </summary>
         public DialogResult SectionFormatDialog(int tab)
         {
-            return tab == 1 ? AttributeDialog.Show("Headers and Footers", new HeaderFooterFormat(HeadersAndFooters))
-                : AttributeDialog.Show("Page", new PageFormat(this));
+            return Changes(tab == 1 ? AttributeDialog.Show("Headers and Footers", new HeaderFooterFormat(HeadersAndFooters))
+                : AttributeDialog.Show("Page", new PageFormat(this)));
         }
 
         /// <summary>Chooses a formatting style, edits it, and applies it to the selection.</summary>
         public DialogResult FormattingStylesDialog()
         {
-            return StylesDialog.Show(this);
+            return Changes(StylesDialog.Show(this));
         }
     }
 }

@@ -98,7 +98,17 @@ namespace TXTextControl
             TargetName = targetName;
         }
 
-        public string TargetName { get; set; }
+        private string targetName;
+
+        public string TargetName
+        {
+            get { return targetName; }
+            set
+            {
+                targetName = value;
+                if (Host != null) Host.Owner.OnChanged();
+            }
+        }
     }
 
     public class TextFieldEventArgs : EventArgs
@@ -131,6 +141,8 @@ namespace TXTextControl
         internal readonly List<TextField> Fields = new List<TextField>();
         private string last;
         private TextField current;
+        private bool quiet;
+        private bool pressed;
 
         internal FieldHost(TextControl owner, RichTextBox box)
         {
@@ -139,21 +151,39 @@ namespace TXTextControl
             last = box.Text;
             box.TextChanged += delegate { Edited(); };
             box.SelectionChanged += delegate { InputMoved(); };
-            box.MouseUp += delegate { if (current != null) Owner.RaiseTextField(FieldEvent.Clicked, current); };
+            if (box == owner) return;
+            box.MouseDown += delegate { Pressed(); };
+            box.MouseUp += delegate { Released(); };
+        }
+
+        /// <summary>While a mouse button is down, entering and leaving fields waits for its release.</summary>
+        internal void Pressed()
+        {
+            pressed = true;
+        }
+
+        internal void Released()
+        {
+            pressed = false;
+            InputMoved();
+            if (current != null) Owner.RaiseTextField(FieldEvent.Clicked, current);
         }
 
         /// <summary>Puts the field's text at the input position and keeps its range.</summary>
         internal void Add(TextField field)
         {
-            int at = Box.SelectionStart;
-            string text = field.Text;
-            Box.SelectionLength = 0;
-            Box.SelectedText = text;
-            field.Host = this;
-            field.From = at;
-            field.To = at + text.Length;
-            if (field.ID == 0) field.ID = Owner.NextFieldID();
-            Insert(field);
+            Owner.Change(delegate
+            {
+                int at = Box.SelectionStart;
+                string text = field.Text;
+                Box.SelectionLength = 0;
+                Box.SelectedText = text;
+                field.Host = this;
+                field.From = at;
+                field.To = at + text.Length;
+                if (field.ID == 0) field.ID = Owner.NextFieldID();
+                Insert(field);
+            });
             if (field.Reported) Owner.RaiseTextField(FieldEvent.Created, field);
         }
 
@@ -177,24 +207,35 @@ namespace TXTextControl
             if (!Fields.Remove(field)) return;
             field.Host = null;
             if (current == field) current = null;
+            Owner.OnChanged();
             if (field.Reported) Owner.RaiseTextField(FieldEvent.Deleted, field);
         }
 
+        /// <summary>Replaces the field's text; the input stays where it was, in or out of the field.</summary>
         internal void Replace(TextField field, string text)
         {
             int from = field.From, to = field.To;
             int start = Box.SelectionStart, length = Box.SelectedText.Length;
-            Fields.Remove(field);
-            Box.Select(from, to - from);
-            Box.SelectedText = text;
-            field.From = from;
-            field.To = from + text.Length;
-            Insert(field);
-            // The input stays where it was, as the real control keeps it.
-            if (start >= to) start += text.Length - (to - from);
-            else if (start > from) start = Math.Min(start, field.To);
-            Box.Select(start, length);
-            InputMoved();
+            quiet = true;
+            try
+            {
+                Owner.Change(delegate
+                {
+                    Fields.Remove(field);
+                    Box.Select(from, to - from);
+                    Box.SelectedText = text;
+                    field.From = from;
+                    field.To = from + text.Length;
+                    Insert(field);
+                    if (start >= to) start += text.Length - (to - from);
+                    else if (start > from) start = Math.Min(start, field.To);
+                    Box.Select(start, length);
+                });
+            }
+            finally
+            {
+                quiet = false;
+            }
             if (field.Reported) Owner.RaiseTextField(FieldEvent.Changed, field);
         }
 
@@ -233,6 +274,7 @@ namespace TXTextControl
         /// <summary>Raises Left and Entered as the input moves out of and into fields.</summary>
         internal void InputMoved()
         {
+            if (quiet || pressed) return;
             int at = Box.SelectionStart;
             TextField now = Fields.Find(f => f.Reported && f.From < at && at < f.To);
             if (now == current) return;

@@ -85,6 +85,8 @@ namespace TXTextControl
             Box.Enter += delegate { owner.RaiseTextFrame(0, this); };
             Box.Leave += delegate { owner.RaiseTextFrame(1, this); };
             Box.MouseUp += delegate(object sender, MouseEventArgs e) { if (e.Button == MouseButtons.Right) owner.RaiseTextFrame(2, this); };
+            Box.SelectionChanged += delegate { owner.OnPartSelectionChanged(); };
+            Box.TextChanged += delegate { owner.OnChanged(); };
         }
     }
 
@@ -113,6 +115,7 @@ namespace TXTextControl
             Frames.Add(frame);
             owner.Controls.Add(frame.Box);
             frame.Box.BringToFront();
+            owner.OnChanged();
             return true;
         }
 
@@ -177,13 +180,27 @@ namespace TXTextControl
         public Color ForeColor
         {
             get { return box.SelectionColor; }
-            set { box.SelectionColor = value; }
+            set
+            {
+                box.SelectionColor = value;
+                Changed();
+            }
         }
 
         public Color TextBackColor
         {
             get { return box.SelectionBackColor; }
-            set { box.SelectionBackColor = value; }
+            set
+            {
+                box.SelectionBackColor = value;
+                Changed();
+            }
+        }
+
+        /// <summary>A format set in the main text is a change of the document.</summary>
+        private void Changed()
+        {
+            if (box is TextControl) ((TextControl)box).OnChanged();
         }
 
         /// <summary>The list format of the selected paragraphs (of the main text).</summary>

@@ -175,6 +175,27 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub New_leaves_the_template_unchanged_and_header_text_changes_it()
+        tx.Text = "old"
+        FileHandler.DocumentDirty = True
+        Answer(Result(DialogResult.No))
+        Menu(form, "mnu_file_new")
+        Assert.False(FileHandler.DocumentDirty)
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank).Selection.Text = "head"
+        Assert.True(FileHandler.DocumentDirty)
+    End Sub
+
+    <Fact>
+    Public Sub Sub_toolbar_starts_with_the_table_buttons_off_and_offers_redo_after_undo()
+        Dim bar As ToolBar = CType(GetMember(form, "tbSub"), ToolBar)
+        Assert.False(bar.Buttons(13).Enabled)
+        Assert.False(bar.Buttons(14).Enabled)
+        tx.SelectedText = "typed"
+        Menu(form, "mnu_edit_undo")
+        Assert.True(bar.Buttons(7).Enabled)
+    End Sub
+
+    <Fact>
     Public Sub Page_setup_writes_landscape_size()
         tx.PageSize = New Size(850, 1100)
         Answer(Sub(f)

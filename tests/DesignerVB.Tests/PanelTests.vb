@@ -42,6 +42,23 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Fields_grid_writes_editable_deleteable_and_show_activated()
+        tx.TextFields.Add(New TextField("[City]"))
+        Dim fields As TreeView = Control(Of TreeView)("tvFields")
+        fields.SelectedNode = fields.Nodes(0).Nodes(0)
+        Dim grid As PropertyGrid = Control(Of PropertyGrid)("pgFields")
+        Dim shown As Object = grid.SelectedObject
+        shown.Editable = False
+        shown.Deletable = False
+        shown.ShowActivated = True
+        CallMember(form, "pgFields_PropertyValueChanged", grid, Nothing)
+        Dim field As TextField = tx.TextFields.Cast(Of TextField)().Single()
+        Assert.False(field.Editable)
+        Assert.False(field.Deleteable)
+        Assert.True(field.ShowActivated)
+    End Sub
+
+    <Fact>
     Public Sub Xml_source_lists_its_columns_and_inserts_them_as_fields()
         Dim xml As String = Path.Combine(folder, "people.xml")
         IO.File.WriteAllText(xml, "<people><person><Name>Ann</Name><City>Oslo</City></person></people>")

@@ -214,6 +214,43 @@ public class DesignerTests : DesignerTestBase
     }
 
     [Fact]
+    public void Formats_frames_headers_and_tables_mark_the_template_changed_once_they_are_made()
+    {
+        TX.Text = "text";
+        TX.SelectAll();
+        Action<Action> marks = change =>
+        {
+            Ui.Set(Editor, "_bHasChanged", false);
+            change();
+            Assert.True(Ui.Get<bool>(Editor, "HasChanged"));
+        };
+        marks(() =>
+        {
+            Ui.Answer(Ui.Accept);
+            Menu("miFormat", "miFormatParagraph");
+        });
+        marks(() => Menu("miInsert", "miInsertTextFrame"));
+        marks(() => TX.TextFrames.Cast<TextFrame>().Single().Selection.Text = "framed");
+        marks(() =>
+        {
+            Ui.Answer(f =>
+            {
+                ((HeaderFooterFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Header = true;
+                Ui.Accept(f);
+            });
+            Menu("miInsert", "miInsertHeadersAndFooters");
+        });
+        marks(() => TX.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank).Selection.Text = "head");
+
+        // The editor's toolbar is set from Changed once the new table holds the input.
+        TX.Select(TX.TextLength, 0);
+        Ui.Answer(Ui.Accept);
+        Menu("miTableInsert", "miTableInsertTable");
+        Assert.False(Ui.Get<ToolStripButton>(Editor, "tbbInsertTable").Enabled);
+        Assert.True(Ui.Get<ToolStripButton>(Editor, "tbbRemoveTable").Enabled);
+    }
+
+    [Fact]
     public void Edit_menu_cut_copy_paste_undo_select_all()
     {
         TX.Text = "copy me";

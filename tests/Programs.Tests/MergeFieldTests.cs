@@ -110,6 +110,21 @@ public class MergeFieldTests : DesignerTestBase
     }
 
     [Fact]
+    public void A_click_into_a_merge_field_selects_it_once_the_button_is_released()
+    {
+        TX.Text = "Dear ";
+        TX.Select(5, 0);
+        InsertField("Name");
+        TX.Select(0, 0);
+        Assert.Null(Ui.Get<object>(Editor, "SelectedField"));
+        var click = new MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0);
+        Ui.Call(TX, "OnMouseDown", click);
+        TX.Select(7, 0);
+        Ui.Call(TX, "OnMouseUp", click);
+        Assert.Equal("Name", ((MergeField)Ui.Get<object>(Editor, "SelectedField")).Name);
+    }
+
+    [Fact]
     public void Merge_block_around_the_selection_renamed_and_deleted()
     {
         TX.Text = "header rows footer";

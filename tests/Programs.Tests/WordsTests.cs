@@ -178,6 +178,45 @@ public class WordsTests : IDisposable
         Assert.Equal(noHeader, Enabled());
     }
 
+    [Fact]
+    public void Header_and_footer_strips_cover_no_line_of_the_text_and_activate_on_a_click()
+    {
+        Press(0);
+        TextControl tx = Document();
+        System.Drawing.Rectangle text = tx.RectangleToScreen(tx.ClientRectangle);
+        foreach (HeaderFooter part in tx.HeadersAndFooters)
+        {
+            RichTextBox strip = Ui.Get<RichTextBox>(part, "Box");
+            Assert.True(strip.Visible);
+            Assert.False(text.IntersectsWith(strip.RectangleToScreen(strip.ClientRectangle)), part.Type + " covers the text");
+        }
+        Ui.Get<RichTextBox>(tx.HeadersAndFooters.GetItem(HeaderFooterType.Footer), "Box").Focus();
+        Assert.Equal(HeaderFooterType.Footer, ActiveType(tx));
+    }
+
+    [Fact]
+    public void Copy_and_paste_act_on_the_header_that_holds_the_input()
+    {
+        Clipboard.Clear();
+        Press(0);
+        TextControl tx = Document();
+        tx.Text = "main";
+        HeaderFooter header = tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank);
+        header.Activate();
+        RichTextBox box = Ui.Get<RichTextBox>(header, "Box");
+        box.Text = "head";
+        // A selection made by the user is reported; Mono reports none made by Select.
+        box.Select(0, 4);
+        Ui.Call(box, "OnSelectionChanged", EventArgs.Empty);
+        Assert.True(toolbar.Buttons[8].Enabled);
+        Press(8);
+        Assert.Equal("head", Clipboard.GetText());
+        box.Select(4, 0);
+        Press(9);
+        Assert.Equal("headhead", box.Text);
+        Assert.Equal("main", tx.Text);
+    }
+
     static HeaderFooterType? ActiveType(TextControl tx)
     {
         HeaderFooter active = Ui.Get<HeaderFooter>(tx, "ActiveHeaderFooter");

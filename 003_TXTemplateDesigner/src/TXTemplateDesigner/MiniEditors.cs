@@ -25,6 +25,8 @@ namespace TXTemplateDesigner
             BorderStyle = BorderStyle.FixedSingle;
             BackColor = SystemColors.Info;
             Height = 26;
+            // A renamed field or block shows its new name.
+            editor.TX.Changed += delegate { if (Visible) lblName.Text = ShownName; };
         }
 
         protected abstract string ShownName { get; }
