@@ -92,14 +92,16 @@ namespace TXTextControl
         }
     }
 
-    /// <summary>Which headers and footers the section has.</summary>
+    /// <summary>Which headers and footers the section has; Apply adds and removes them as chosen.</summary>
     public class HeaderFooterFormat
     {
         private readonly HeaderFooterCollection items;
+        private HeaderFooterType types;
 
         internal HeaderFooterFormat(HeaderFooterCollection items)
         {
             this.items = items;
+            foreach (HeaderFooter item in items) types |= item.Type;
         }
 
         public bool Header
@@ -128,13 +130,18 @@ namespace TXTextControl
 
         private bool Has(HeaderFooterType type)
         {
-            return items.GetItem(type) != null;
+            return (types & type) != 0;
         }
 
         private void Set(HeaderFooterType type, bool value)
         {
-            if (value) items.Add(type);
-            else items.Remove(type);
+            types = value ? types | type : types & ~type;
+        }
+
+        internal void Apply()
+        {
+            items.Remove(~types & (HeaderFooterType)15);
+            items.Add(types);
         }
     }
 

@@ -57,18 +57,31 @@ namespace TXTextControl
                 if (dialog.ShowDialog() != DialogResult.OK) return false;
                 Image image = new Image(System.Drawing.Image.FromFile(dialog.FileName));
                 image.Location = owner.GetPositionFromCharIndex(owner.SelectionStart);
-                Items.Add(image);
-                owner.Controls.Add(image.Box);
-                image.Box.Click += delegate { Selected = image; };
-                image.Box.MouseUp += delegate(object sender, MouseEventArgs e)
-                {
-                    Selected = image;
-                    if (e.Button == MouseButtons.Right) owner.OnImageRightClicked(new ImageEventArgs(image));
-                };
+                Add(image);
                 Selected = image;
                 owner.OnChanged();
                 return true;
             }
+        }
+
+        /// <summary>Shows the image at its place; a click selects it.</summary>
+        internal void Add(Image image)
+        {
+            Items.Add(image);
+            owner.Controls.Add(image.Box);
+            image.Box.Click += delegate { Selected = image; };
+            image.Box.MouseUp += delegate(object sender, MouseEventArgs e)
+            {
+                Selected = image;
+                if (e.Button == MouseButtons.Right) owner.OnImageRightClicked(new ImageEventArgs(image));
+            };
+        }
+
+        internal void Clear()
+        {
+            foreach (Image image in Items) owner.Controls.Remove(image.Box);
+            Items.Clear();
+            Selected = null;
         }
 
         /// <summary>The selected image, or null.</summary>

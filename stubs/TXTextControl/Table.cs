@@ -262,8 +262,8 @@ namespace TXTextControl
             this.host = host;
         }
 
-        /// <summary>Whether grid lines are shown; the stand-in draws none.</summary>
-        public bool GridLines { get; set; }
+        /// <summary>Whether grid lines are shown (at first they are); the stand-in draws none.</summary>
+        public bool GridLines { get; set; } = true;
 
         public bool CanAdd
         {

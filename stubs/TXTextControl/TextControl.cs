@@ -324,8 +324,10 @@ namespace TXTextControl
             get { return Clipboard.ContainsText(); }
         }
 
+        /// <summary>A move of the input leaves the selected image.</summary>
         protected override void OnSelectionChanged(EventArgs e)
         {
+            if (Images != null) Images.Selected = null;
             base.OnSelectionChanged(e);
             if (statusBar != null) statusBar.Show(this);
             if (InputPositionChanged != null) InputPositionChanged(this, EventArgs.Empty);
@@ -344,6 +346,7 @@ namespace TXTextControl
             Quietly(delegate
             {
                 TextFrames.Clear();
+                Images.Clear();
                 Clear();
                 TextFields.Host.Reset();
                 ClearUndo();
@@ -400,7 +403,11 @@ namespace TXTextControl
             Quietly(delegate
             {
                 ResetContents();
-                if (root == null) Rtf = content;
+                if (root == null)
+                {
+                    Rtf = content;
+                    TextFields.Host.Reset();
+                }
                 else Load(root);
                 ClearUndo();
             });
@@ -427,6 +434,13 @@ namespace TXTextControl
                 SetRtf(frame.Box, e);
                 TextFrames.Add(frame, Int(e, "page"), new Point(Int(e, "x"), Int(e, "y")), TextFrameInsertionMode.Relative);
                 frame.TextFields.Host.Load(e);
+            }
+            foreach (XmlElement e in root.SelectNodes("image"))
+            {
+                Image image = new Image(System.Drawing.Image.FromStream(new MemoryStream(Convert.FromBase64String(e.InnerText))));
+                image.Location = new Point(Int(e, "x"), Int(e, "y"));
+                image.Size = new Size(Int(e, "width"), Int(e, "height"));
+                Images.Add(image);
             }
         }
 
@@ -461,6 +475,19 @@ namespace TXTextControl
                 Attr(e, "border", frame.BorderWidth);
                 frame.TextFields.Host.Save(e);
                 root.AppendChild(e);
+            }
+            foreach (Image image in Images)
+            {
+                XmlElement e = (XmlElement)root.AppendChild(doc.CreateElement("image"));
+                Attr(e, "x", image.Location.X);
+                Attr(e, "y", image.Location.Y);
+                Attr(e, "width", image.Size.Width);
+                Attr(e, "height", image.Size.Height);
+                using (MemoryStream png = new MemoryStream())
+                {
+                    image.Box.Image.Save(png, System.Drawing.Imaging.ImageFormat.Png);
+                    e.InnerText = Convert.ToBase64String(png.ToArray());
+                }
             }
             doc.Save(path);
         }
@@ -703,8 +730,11 @@ namespace TXTextControl
         /// </summary>
         public DialogResult SectionFormatDialog(int tab)
         {
-            return Changes(tab == 1 ? AttributeDialog.Show("Headers and Footers", new HeaderFooterFormat(HeadersAndFooters))
-                : AttributeDialog.Show("Page", new PageFormat(this)));
+            if (tab != 1) return Changes(AttributeDialog.Show("Page", new PageFormat(this)));
+            HeaderFooterFormat format = new HeaderFooterFormat(HeadersAndFooters);
+            DialogResult result = AttributeDialog.Show("Headers and Footers", format);
+            if (result == DialogResult.OK) format.Apply();
+            return Changes(result);
         }
 
         /// <summary>Chooses a formatting style, edits it, and applies it to the selection.</summary>

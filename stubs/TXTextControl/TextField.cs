@@ -252,8 +252,10 @@ namespace TXTextControl
             if (removed == 0 && inserted == 0) return;
             foreach (TextField f in Fields.ToArray())
             {
-                if (f.To < p || (f.To == p && f.Length > 0)) continue;
-                if (f.From >= p + removed)
+                // Tables and lists take in text typed at their first or last character.
+                bool edge = !f.Reported && f.Length > 0 && removed == 0;
+                if (f.To < p || (f.To == p && f.Length > 0 && !edge)) continue;
+                if (f.From >= p + removed && !(edge && f.From == p))
                 {
                     f.From += inserted - removed;
                     f.To += inserted - removed;
@@ -310,6 +312,8 @@ namespace TXTextControl
         /// <summary>Reads back what Save wrote, after the text.</summary>
         internal void Load(XmlElement parent)
         {
+            // Mono's Rtf setter raises no TextChanged: the next edit is read against this text.
+            last = Box.Text;
             foreach (XmlElement e in parent.SelectNodes("field"))
             {
                 TextField f;

@@ -240,6 +240,40 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Fields_follow_the_first_keystroke_after_open()
+        Dim file As String = Temp(".txd")
+        tx.Text = "Dear "
+        tx.Select(5, 0)
+        tx.TextFields.Add(New TextField("[Name]"))
+        Answer(FileName(file))
+        Menu(form, "mnu_files_saveas")
+        Answer(FileName(file))
+        Menu(form, "mnu_file_open")
+        tx.Select(0, 0)
+        tx.SelectedText = "X"
+        Assert.Equal("[Name]", tx.TextFields.Cast(Of TextField)().Single().Text)
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub Recent_file_that_is_gone_leaves_the_document_as_it_was()
+        Dim file As String = Temp(".txd")
+        tx.Text = "saved"
+        Answer(FileName(file))
+        Menu(form, "mnu_files_saveas")
+        Dim fileMenu As MenuItem = CType(GetMember(form, "mnu_file"), MenuItem)
+        Dim recent As MenuItem = fileMenu.MenuItems.Cast(Of MenuItem)().Skip(13).First(Function(m) m.Text.EndsWith(file.Substring(file.Length - 20)))
+        IO.File.Delete(file)
+        tx.Text = "kept"
+        FileHandler.DocumentDirty = False
+        Dim shown = Answer(Result(DialogResult.OK))
+        recent.PerformClick()
+        Pump()
+        Assert.Single(shown)
+        Assert.Equal("kept", tx.Text)
+    End Sub
+
+    <Fact>
     Public Sub Exit_asks_to_save_and_cancel_keeps_running()
         FileHandler.DocumentDirty = True
         Dim asked = Answer(Result(DialogResult.Cancel))

@@ -64,6 +64,48 @@ public class DesignerTests : DesignerTestBase
     }
 
     [Fact]
+    public void An_image_comes_back_after_save_and_open_and_is_selected_only_until_the_input_moves()
+    {
+        string png = Temp(".png"), file = Temp(".txd");
+        new System.Drawing.Bitmap(40, 30).Save(png, System.Drawing.Imaging.ImageFormat.Png);
+        Ui.Answer(Ui.FileName(png));
+        Menu("miInsert", "miInsertImage");
+        Assert.True(Enabled("miFormat", "miFormatImage"));
+        TX.Select(0, 0);
+        Assert.False(Enabled("miFormat", "miFormatImage"));
+
+        Ui.Answer(Ui.FileName(file));
+        Menu("miFile", "miFileSaveAs");
+        Menu("miFile", "miFileClose");
+        Ui.Answer(Ui.FileName(file));
+        Menu("miFile", "miFileOpen");
+        TXTextControl.Image image = TX.Images.Cast<TXTextControl.Image>().Single();
+        Assert.Equal(new System.Drawing.Size(40, 30), image.Size);
+        File.Delete(png);
+        File.Delete(file);
+    }
+
+    [Fact]
+    public void Text_typed_at_the_first_and_last_cell_stays_in_the_table_and_grid_lines_start_on()
+    {
+        // Table › Grid Lines starts checked.
+        Assert.True(TX.Tables.GridLines);
+        Ui.Answer(f =>
+        {
+            Ui.Find<NumericUpDown>(f, "Rows").Value = 2;
+            Ui.Find<NumericUpDown>(f, "Columns").Value = 2;
+            Ui.Accept(f);
+        });
+        Menu("miTableInsert", "miTableInsertTable");
+        Table table = TX.Tables.GetItem();
+        TX.Select(table.Start - 1, 0);
+        TX.SelectedText = "A";
+        TX.Select(table.Start - 1 + table.Length, 0);
+        TX.SelectedText = "Z";
+        Assert.Equal("A\t\n\tZ", table.Text);
+    }
+
+    [Fact]
     public void Close_all_asks_to_save_changed_templates()
     {
         Menu("miFile", "miFileNew");

@@ -217,6 +217,22 @@ public class WordsTests : IDisposable
         Assert.Equal("main", tx.Text);
     }
 
+    [Fact]
+    public void Header_and_footer_dialog_cancelled_keeps_the_header_and_its_text()
+    {
+        Press(0);
+        TextControl tx = Document();
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank).Activate();
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank).Selection.Text = "keep me";
+        Ui.Answer(f =>
+        {
+            ((HeaderFooterFormat)Ui.All<PropertyGrid>(f).First().SelectedObject).Header = false;
+            f.CancelButton.PerformClick();
+        });
+        Press(15);
+        Assert.Equal("keep me", Ui.Get<RichTextBox>(tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank), "Box").Text);
+    }
+
     static HeaderFooterType? ActiveType(TextControl tx)
     {
         HeaderFooter active = Ui.Get<HeaderFooter>(tx, "ActiveHeaderFooter");
