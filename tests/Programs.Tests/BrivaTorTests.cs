@@ -47,6 +47,27 @@ public class BrivaTorTests : IDisposable
     }
 
     [Fact]
+    public void Start_without_sample_folders_ends_its_load_after_the_warning()
+    {
+        Ui.Answer(Ui.With(DialogResult.OK));
+        var form = new frmMain();
+        Ui.Call(form, "frmMain_Load", form, EventArgs.Empty);
+        Assert.True(form.IsDisposed);
+    }
+
+    [Fact]
+    public void With_only_wpf_samples_the_first_tab_shows_its_tree_at_start()
+    {
+        Make("WPF/Viewer", "Viewer.sln");
+        var form = Start();
+        var tabs = Ui.Find<TabControl>(form, "tbSampleCategories");
+        Assert.Equal("WPF", tabs.SelectedTab.Text);
+        Assert.True(tabs.SelectedTab.Visible);
+        Assert.True(Ui.Find<TreeView>(form, "treeView2").Visible);
+        form.Close();
+    }
+
+    [Fact]
     public void Title_and_tabs_follow_the_folders_that_exist()
     {
         Make("WinForms/Editor", "Editor.csproj");
@@ -152,8 +173,12 @@ public class BrivaTorTests : IDisposable
         // A project file that cannot be started: the code's own catch sets its text.
         File.Delete(Path.Combine(tree.SelectedNode.Name, "Legacy.vbp"));
         File.WriteAllText(Path.Combine(tree.SelectedNode.Name, "Legacy.vbp"), "");
+        // Its text shows at once: the help text as the program paints it.
+        string painted = null;
+        Ui.Find<PictureBox>(form, "pbTitleVersion").Paint += delegate { painted = Ui.Get<string>(form, "sHelpText"); };
         Ui.Click(form, "btnOpenSample_Click");
-        Assert.Equal("Sample could not be loaded.\nProject file or IDE is not available.", Ui.Get<string>(form, "sHelpText"));
+        Ui.Pump();
+        Assert.Equal("Sample could not be loaded.\nProject file or IDE is not available.", painted);
         form.Close();
     }
 

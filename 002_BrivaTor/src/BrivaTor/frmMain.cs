@@ -62,6 +62,7 @@ namespace BrivaTor
 			catch
 			{
 				sHelpText = "Currently not possible.";
+				this.Refresh();
 			}
 		}
 
@@ -85,9 +86,12 @@ namespace BrivaTor
 				
 				this.Close();
 				Application.Exit();
+				return;
 			}
 
 			checkInstalledSamples();
+			// Mono does not show the page that became selected when the selected one was removed.
+			tbSampleCategories.SelectedTab.Show();
 
 			// Removed tabs change which page is selected first, so the tree is chosen from the
 			// selected tab's text rather than its index.
@@ -297,6 +301,7 @@ namespace BrivaTor
 			catch
 			{
 				sHelpText = "Sample could not be loaded." + "\n" + "Project file or IDE is not available.";
+				this.Refresh();
 			}
 		}
 
@@ -330,6 +335,7 @@ namespace BrivaTor
 			catch 
 			{
 				sHelpText = "Please select a sample from the list above.";
+				this.Refresh();
 			}
 		}
 
@@ -350,6 +356,7 @@ namespace BrivaTor
 			catch 
 			{
 				sHelpText = "Currently not possible. Please try again later.";
+				this.Refresh();
 			}
 		}
 
@@ -421,8 +428,8 @@ namespace BrivaTor
 				//ignore silently
 			}
 			// The help and location texts are not shown by controls; they are painted by
-			// pbTitleVersion_Paint. This repaint makes the new values visible. Other places that
-			// set sHelpText only show the text on the next paint.
+			// pbTitleVersion_Paint. This repaint makes the new values visible, as every place that
+			// sets sHelpText repaints.
 			this.Refresh();
 
 		}
@@ -492,6 +499,7 @@ namespace BrivaTor
 			catch
 			{
 				sHelpText = "Documentation is not available.";
+				this.Refresh();
 			}
 		}
 
