@@ -55,6 +55,7 @@ namespace TX_Text_Control_Words
         private void toolBar1_ButtonClick(object sender, ToolBarButtonClickEventArgs e)
         {
             toolbarHandler.ToolbarClickEventHandler((int)e.Button.Tag);
+            toolbarHandler.EnableToolbarButtons();
         }
 
         private void frmMDIParent_MdiChildActivate(object sender, EventArgs e)
@@ -95,6 +96,8 @@ namespace TX_Text_Control_Words
         private void OpenChild(frmMDIChild child)
         {
             child.MdiParent = this;
+            // Mono raises MdiChildActivate only when a child is first shown; each switch activates the child.
+            child.Activated += new EventHandler(this.frmMDIParent_MdiChildActivate);
             child.TextControl.SelectionChanged += delegate { toolbarHandler.EnableToolbarButtons(); };
             child.TextControl.TextChanged += delegate { toolbarHandler.EnableToolbarButtons(); };
             child.TextControl.HeaderFooterActivated += delegate { toolbarHandler.HeaderFooterButtonEnable(true); };

@@ -233,6 +233,36 @@ public class WordsTests : IDisposable
         Assert.Equal("keep me", Ui.Get<RichTextBox>(tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank), "Box").Text);
     }
 
+    [Fact]
+    public void Buttons_follow_the_window_the_user_switches_to()
+    {
+        Press(0);
+        var first = (frmMDIChild)parent.ActiveMdiChild;
+        first.TextControl.Text = "first";
+        first.TextControl.Select(0, 5);
+        Press(0);
+        Document().Select(0, 0);
+        Assert.False(toolbar.Buttons[8].Enabled);
+        // The user clicks the first window's title bar.
+        System.Drawing.Point title = first.PointToScreen(new System.Drawing.Point(first.ClientSize.Width / 2, -8));
+        System.Diagnostics.Process.Start("xdotool", "mousemove " + title.X + " " + title.Y + " click 1").WaitForExit();
+        Ui.Pump(300);
+        Assert.Same(first, parent.ActiveMdiChild);
+        Assert.True(toolbar.Buttons[8].Enabled);
+    }
+
+    [Fact]
+    public void Paste_switches_on_after_copy()
+    {
+        Clipboard.Clear();
+        Press(0);
+        Document().Text = "copied";
+        Document().Select(0, 6);
+        Assert.False(toolbar.Buttons[9].Enabled);
+        Press(8);
+        Assert.True(toolbar.Buttons[9].Enabled);
+    }
+
     static HeaderFooterType? ActiveType(TextControl tx)
     {
         HeaderFooter active = Ui.Get<HeaderFooter>(tx, "ActiveHeaderFooter");
