@@ -128,10 +128,17 @@ public class DatabaseExplorerTests : DesignerTestBase
         // The document's fields are listed as existing fields; double-click inserts again.
         Tree.SelectedNode = Tree.Nodes[0].Nodes[0];
         Tree.SelectedNode = Tree.Nodes[0].Nodes[0].Nodes[0];
-        Assert.Contains("\"First Name\"", Ui.Get<ListView>(Panel, "lvExistingFields").Items.Cast<ListViewItem>().Select(i => i.Text));
         fields.Items[2].Selected = true;
         Ui.Call(Panel, "lvMergeFields_DoubleClick", fields, EventArgs.Empty);
         Assert.Equal(2, TX.ApplicationFields.Count);
+
+        // Existing Fields lists the names without the quotes, and inserts them so.
+        var existing = Ui.Get<ListView>(Panel, "lvExistingFields");
+        Ui.Get<TabControl>(Panel, "tabctrlAppFields").SelectedIndex = 1;
+        existing.Items.Cast<ListViewItem>().Single(i => i.Text == "First Name").Selected = true;
+        TX.Select(0, 0);
+        Ui.Call(Panel, "lvExistingFields_DoubleClick", existing, EventArgs.Empty);
+        Assert.StartsWith("«First Name»", TX.Text);
     }
 
     [Fact]
@@ -153,5 +160,20 @@ public class DatabaseExplorerTests : DesignerTestBase
         Ui.Call(Panel, "trvDatabaseExplorer_KeyDown", Tree, new KeyEventArgs(Keys.Delete));
         Assert.Empty(Tree.Nodes.Cast<TreeNode>());
         Assert.DoesNotContain(kept.Cast<string>(), c => c.Contains(server));
+    }
+
+    [Fact]
+    public void An_added_connection_is_written_to_the_user_settings()
+    {
+        // A new user: no user.config yet, every setting at its default.
+        foreach (string config in Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories))
+            if (config.Contains("Programs.Tests")) File.Delete(config);
+        var settingsType = DesignerType.Assembly.GetType("TXTemplateDesigner.Properties.Settings");
+        var settings = (System.Configuration.ApplicationSettingsBase)settingsType.GetProperty("Default").GetValue(null);
+        settings.Reload();
+        AddConnection(0, server, "Shop");
+        settings.Save();
+        var read = (System.Configuration.ApplicationSettingsBase)Activator.CreateInstance(settingsType);
+        Assert.Contains(((System.Collections.Specialized.StringCollection)read["RecentDbConnections"]).Cast<string>(), c => c.Contains(server));
     }
 }

@@ -67,6 +67,8 @@ public class MergeFieldTests : DesignerTestBase
         Assert.Equal("«Town»", field.TxApplicationField.Text);
         Assert.Contains("«Town»", TX.Text);
         Assert.True(Ui.Get<bool>(Editor, "HasChanged"));
+        // The panel's field list shows the new name at once.
+        Assert.Equal("Town", Fields.Nodes.Cast<TreeNode>().Single().Text);
     }
 
     [Fact]
@@ -145,6 +147,23 @@ public class MergeFieldTests : DesignerTestBase
         Ui.Get<ToolStripButton>(Panel, "tbbRemove").PerformClick();
         Assert.Empty(TX.DocumentTargets.Cast<DocumentTarget>());
         Assert.Equal("header rows footer", TX.Text);
+    }
+
+    [Fact]
+    public void Renaming_a_block_that_is_not_the_last_keeps_it_selected()
+    {
+        TX.Text = "aaa bbb ccc";
+        TX.Select(0, 3);
+        Menu("miInsert", "miInsertBlock");
+        TX.Select(8, 3);
+        Menu("miInsert", "miInsertBlock");
+        Assert.Equal(2, Blocks.Nodes.Count);
+        Blocks.SelectedNode = Blocks.Nodes[0];
+        var block = (TXTemplateDesigner.MergeBlock)Blocks.Nodes[0].Tag;
+        block.Name = "First";
+        Ui.Call(Panel, "ppgMailMerge_PropertyValueChanged", Grid, null);
+        Assert.Equal("First", ((TXTemplateDesigner.MergeBlock)Blocks.SelectedNode.Tag).Name);
+        Assert.Equal("First", ((TXTemplateDesigner.MergeBlock)Grid.SelectedObject).Name);
     }
 
     [Fact]

@@ -120,7 +120,10 @@ namespace TXTemplateDesigner
                 MergeFieldDialog frm = new MergeFieldDialog(this);
 
                 if (frm.ShowDialog() == DialogResult.Yes)
+                {
                     TemplateDesigner.Instance.TemplateEditor.HasChanged = true;
+                    new Commands.UpdateFieldPanels().Invoke();
+                }
             }
 
 

@@ -168,6 +168,8 @@ namespace TXTemplateDesigner
 
         void clearBlockList()
         {
+            // Deselecting first keeps Mono's TreeView from selecting a neighbour of the selected node.
+            this.DeselectBlock();
             trvBlocks.Nodes.Clear();
         }
 

@@ -29,7 +29,7 @@ namespace TXTemplateDesigner.Commands
                 foreach (ApplicationField field in tx.ApplicationFields)
                 {
                     // A field with no parameters throws here and ends the loop.
-                    cols.Add(field.Parameters[0]);
+                    cols.Add(field.Parameters[0].Replace("\"", ""));
                 }
             }
             catch

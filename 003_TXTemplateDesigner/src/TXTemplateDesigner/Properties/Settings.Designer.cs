@@ -13,6 +13,17 @@ namespace TXTemplateDesigner.Properties
             get { return defaultInstance; }
         }
 
+        /// <summary>
+        /// Mono's settings provider writes only the settings that were assigned, so the lists that
+        /// are changed in place are assigned again before they are written.
+        /// </summary>
+        public override void Save()
+        {
+            this["RecentDbConnections"] = this["RecentDbConnections"];
+            this["RecentFiles"] = this["RecentFiles"];
+            base.Save();
+        }
+
         [global::System.Configuration.UserScopedSettingAttribute()]
         [global::System.Configuration.DefaultSettingValueAttribute("50, 50")]
         public System.Drawing.Point MainFormLocation
