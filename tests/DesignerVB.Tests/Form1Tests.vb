@@ -196,6 +196,29 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Open_cancelled_keeps_the_headers_and_footers()
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.Footer).Selection.Text = "page footer"
+        FileHandler.DocumentDirty = False
+        Answer(Result(DialogResult.Cancel))
+        Menu(form, "mnu_file_open")
+        Assert.Equal(4, tx.HeadersAndFooters.Count)
+        Assert.Equal("page footer", CType(GetMember(tx.HeadersAndFooters.GetItem(HeaderFooterType.Footer), "Box"), RichTextBox).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Page_setup_answered_ok_without_a_change_keeps_the_margins()
+        tx.PageSize = New Size(850, 1100)
+        tx.PageMargins = New PageMargins(100, 120, 140, 160)
+        Answer(AddressOf Accept)
+        Menu(form, "mnu_file_page_setup")
+        ' Mono's dialog shows whole millimetres, so each margin comes back within a hundredth or two.
+        Assert.InRange(tx.PageMargins.Left, 98, 102)
+        Assert.InRange(tx.PageMargins.Top, 118, 122)
+        Assert.InRange(tx.PageMargins.Right, 138, 142)
+        Assert.InRange(tx.PageMargins.Bottom, 158, 162)
+    End Sub
+
+    <Fact>
     Public Sub Page_setup_writes_landscape_size()
         tx.PageSize = New Size(850, 1100)
         Answer(Sub(f)

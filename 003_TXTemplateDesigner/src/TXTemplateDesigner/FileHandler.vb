@@ -145,9 +145,6 @@ Public Class FileHandler
     ' setup the LoadSettings
     Dim load_settings As New TXTextControl.LoadSettings
 
-    ' setup the load settings
-    tx.HeadersAndFooters.Remove(15)
-
     fileDialog.Title = "Open Template"
     fileDialog.Filter = "All files (*.*) |*.*|" + _
         "Rich Text Format (*.rtf) |*.rtf|" + _
@@ -158,6 +155,9 @@ Public Class FileHandler
     If fileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
 
     If fileDialog.FileName = "" Then Exit Sub
+
+    ' setup the load settings
+    tx.HeadersAndFooters.Remove(15)
 
     Dim stType As TXTextControl.StreamType
 

@@ -19,8 +19,9 @@ Namespace TXTemplateDesigner
                 setupDialog.PageSettings = New Printing.PageSettings()
                 setupDialog.PageSettings.PaperSize = GetTxPaperSize(tx.PageSize, par)
                 ' Margins are multiplied by 2.54 only when the current region is metric, so a
-                ' margin of 100 becomes 254. Otherwise they are passed unchanged.
-                If (Globalization.RegionInfo.CurrentRegion.IsMetric) Then
+                ' margin of 100 becomes 254, for the Windows dialog, which reads them as millimetres
+                ' there. Mono's dialog converts by itself, so under Mono they are passed unchanged.
+                If (Globalization.RegionInfo.CurrentRegion.IsMetric) AndAlso Type.GetType("Mono.Runtime") Is Nothing Then
 
                     setupDialog.PageSettings.Margins = New Printing.Margins( _
                                                                     CInt(tx.PageMargins.Left * 2.54), _
