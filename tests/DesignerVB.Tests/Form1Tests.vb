@@ -246,14 +246,19 @@ Public Class Form1Tests
         Assert.Equal(Color.Red.ToArgb(), tx.SelectionColor.ToArgb())
     End Sub
 
+    ''' <summary>File › Save As to the file; returns the file's item among the recent files.</summary>
+    Private Function SaveAsRecent(ByVal file As String) As MenuItem
+        Answer(FileName(file))
+        Menu(form, "mnu_files_saveas")
+        Dim fileMenu As MenuItem = CType(GetMember(form, "mnu_file"), MenuItem)
+        Return fileMenu.MenuItems.Cast(Of MenuItem)().Skip(13).First(Function(m) m.Text.EndsWith(file.Substring(file.Length - 20)))
+    End Function
+
     <Fact>
     Public Sub Recent_files_items_open_their_file()
         Dim file As String = Temp(".txd")
         tx.Text = "recent"
-        Answer(FileName(file))
-        Menu(form, "mnu_files_saveas")
-        Dim fileMenu As MenuItem = CType(GetMember(form, "mnu_file"), MenuItem)
-        Dim recent As MenuItem = fileMenu.MenuItems.Cast(Of MenuItem)().Skip(13).First(Function(m) m.Text.EndsWith(file.Substring(file.Length - 20)))
+        Dim recent As MenuItem = SaveAsRecent(file)
         tx.Text = ""
         FileHandler.DocumentDirty = False
         recent.PerformClick()
@@ -282,10 +287,7 @@ Public Class Form1Tests
     Public Sub Recent_file_that_is_gone_leaves_the_document_as_it_was()
         Dim file As String = Temp(".txd")
         tx.Text = "saved"
-        Answer(FileName(file))
-        Menu(form, "mnu_files_saveas")
-        Dim fileMenu As MenuItem = CType(GetMember(form, "mnu_file"), MenuItem)
-        Dim recent As MenuItem = fileMenu.MenuItems.Cast(Of MenuItem)().Skip(13).First(Function(m) m.Text.EndsWith(file.Substring(file.Length - 20)))
+        Dim recent As MenuItem = SaveAsRecent(file)
         IO.File.Delete(file)
         tx.Text = "kept"
         FileHandler.DocumentDirty = False

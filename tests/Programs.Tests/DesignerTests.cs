@@ -85,19 +85,25 @@ public class DesignerTests : DesignerTestBase
         File.Delete(file);
     }
 
+    /// <summary>Table › Insert › Table, answered with two rows and the columns.</summary>
+    Table InsertTable(int columns)
+    {
+        Ui.Answer(f =>
+        {
+            Ui.Find<NumericUpDown>(f, "Rows").Value = 2;
+            Ui.Find<NumericUpDown>(f, "Columns").Value = columns;
+            Ui.Accept(f);
+        });
+        Menu("miTableInsert", "miTableInsertTable");
+        return TX.Tables.GetItem();
+    }
+
     [Fact]
     public void Text_typed_at_the_first_and_last_cell_stays_in_the_table_and_grid_lines_start_on()
     {
         // Table › Grid Lines starts checked.
         Assert.True(TX.Tables.GridLines);
-        Ui.Answer(f =>
-        {
-            Ui.Find<NumericUpDown>(f, "Rows").Value = 2;
-            Ui.Find<NumericUpDown>(f, "Columns").Value = 2;
-            Ui.Accept(f);
-        });
-        Menu("miTableInsert", "miTableInsertTable");
-        Table table = TX.Tables.GetItem();
+        Table table = InsertTable(2);
         TX.Select(table.Start - 1, 0);
         TX.SelectedText = "A";
         TX.Select(table.Start - 1 + table.Length, 0);
@@ -133,14 +139,7 @@ public class DesignerTests : DesignerTestBase
     {
         TX.Text = "before";
         TX.Select(TX.TextLength, 0);
-        Ui.Answer(f =>
-        {
-            Ui.Find<NumericUpDown>(f, "Rows").Value = 2;
-            Ui.Find<NumericUpDown>(f, "Columns").Value = 3;
-            Ui.Accept(f);
-        });
-        Menu("miTableInsert", "miTableInsertTable");
-        Table table = TX.Tables.GetItem();
+        Table table = InsertTable(3);
         Assert.NotNull(table);
         Assert.Equal("\t\t\n\t\t", table.Text);
         Assert.False(Enabled("miTableInsert", "miTableInsertTable"));
