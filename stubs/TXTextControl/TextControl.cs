@@ -610,9 +610,9 @@ namespace TXTextControl
             {
                 page++;
                 Graphics g = e.Graphics;
-                // A unit of Mono's printer Graphics is a point; of its preview, a hundredth of an inch.
+                // A unit of Mono's printer Graphics is a point for text and a hundredth of an inch
+                // for lines and images; of its preview, a hundredth of an inch for both.
                 float unit = document.PrintController.IsPreview ? 1f : 0.72f;
-                float twips = unit / 14.4f;
                 StringFormat format = new StringFormat(StringFormatFlags.NoClip);
                 RectangleF margins = new RectangleF(PageMargins.Left * unit, PageMargins.Top * unit,
                     (PageSize.Width - PageMargins.Left - PageMargins.Right) * unit, (PageSize.Height - PageMargins.Top - PageMargins.Bottom) * unit);
@@ -628,14 +628,15 @@ namespace TXTextControl
                 foreach (TextFrame frame in TextFrames)
                 {
                     if (frame.Page != page) continue;
-                    RectangleF box = new RectangleF(frame.Location.X * twips, frame.Location.Y * twips, frame.Size.Width * twips, frame.Size.Height * twips);
+                    RectangleF box = new RectangleF(frame.Location.X / 14.4f, frame.Location.Y / 14.4f, frame.Size.Width / 14.4f, frame.Size.Height / 14.4f);
                     if (frame.BorderWidth > 0) g.DrawRectangle(Pens.Black, box.X, box.Y, box.Width, box.Height);
-                    g.DrawString(frame.Box.Text, frame.Box.Font, Brushes.Black, box, format);
+                    g.DrawString(frame.Box.Text, frame.Box.Font, Brushes.Black, new RectangleF(box.X * unit, box.Y * unit, box.Width * unit, box.Height * unit), format);
                 }
                 foreach (Image image in Images)
                 {
-                    if (page == 1) g.DrawImage(image.Box.Image, new RectangleF(image.Location.X * TextFrame.TwipsPerPixel * twips, image.Location.Y * TextFrame.TwipsPerPixel * twips,
-                        image.Size.Width * TextFrame.TwipsPerPixel * twips, image.Size.Height * TextFrame.TwipsPerPixel * twips));
+                    // A pixel is 15 twips; 1440 twips make an inch.
+                    float pixel = TextFrame.TwipsPerPixel / 14.4f;
+                    if (page == 1) g.DrawImage(image.Box.Image, new RectangleF(image.Location.X * pixel, image.Location.Y * pixel, image.Size.Width * pixel, image.Size.Height * pixel));
                 }
                 float y = margins.Top;
                 while (line < lines.Length)

@@ -223,8 +223,14 @@ public class DesignerTests : DesignerTestBase
     }
 
     [Fact]
-    public void Print_puts_the_header_the_text_after_a_page_break_and_a_frame_on_their_pages()
+    public void Print_puts_the_header_the_text_after_a_page_break_a_frame_and_an_image_on_their_pages()
     {
+        string png = Temp(".png");
+        var picture = new System.Drawing.Bitmap(96, 48);
+        System.Drawing.Graphics.FromImage(picture).Clear(System.Drawing.Color.Red);
+        picture.Save(png, System.Drawing.Imaging.ImageFormat.Png);
+        Ui.Answer(Ui.FileName(png));
+        Menu("miInsert", "miInsertImage");
         TX.Text = "First page text";
         TX.Select(TX.TextLength, 0);
         Ui.Answer(f =>
@@ -245,13 +251,18 @@ public class DesignerTests : DesignerTestBase
         Menu("miInsert", "miInsertTextFrame");
         TX.TextFrames.Cast<TextFrame>().Single().Selection.Text = "Framed words";
 
-        string[] pages = Ui.PdfText(Ui.PrintedPdf(() => Menu("miFile", "miFilePrint"))).Split('\f');
+        string pdf = Ui.PrintedPdf(() => Menu("miFile", "miFilePrint"));
+        string[] pages = Ui.PdfText(pdf).Split('\f');
         Assert.Contains("Running header", pages[0]);
         Assert.Contains("First page text", pages[0]);
         Assert.Contains("Framed words", pages[0]);
         Assert.DoesNotContain("Second page text", pages[0]);
         Assert.Contains("Running header", pages[1]);
         Assert.Contains("Second page text", pages[1]);
+        // The image, 96 pixels of 15 twips, prints an inch wide: page 1, 96 pixels an inch.
+        string[] image = Ui.PdfText(pdf, "-list", "pdfimages", "").Split('\n')[2].Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
+        Assert.Equal(new[] { "1", "96" }, new[] { image[0], image[12] });
+        File.Delete(png);
     }
 
     [Fact]

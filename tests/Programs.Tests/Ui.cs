@@ -159,10 +159,13 @@ static class Ui
         return pdf;
     }
 
-    /// <summary>The text of a PDF, pages split by form feeds, through poppler's pdftotext.</summary>
-    public static string PdfText(string pdf, string options = "-layout")
+    /// <summary>
+    /// The text of a PDF, pages split by form feeds, through poppler's pdftotext (or what another
+    /// of poppler's tools prints of it, given its output argument).
+    /// </summary>
+    public static string PdfText(string pdf, string options = "-layout", string tool = "pdftotext", string output = "-")
     {
-        var run = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("pdftotext", options + " \"" + pdf + "\" -")
+        var run = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo(tool, options + " \"" + pdf + "\" " + output)
         {
             UseShellExecute = false,
             RedirectStandardOutput = true
