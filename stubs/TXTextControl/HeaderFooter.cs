@@ -52,8 +52,6 @@ namespace TXTextControl
             Box.Height = 48;
             Box.Dock = (type & (HeaderFooterType.HeaderBlank | HeaderFooterType.HeaderFirstPage)) != 0 ? DockStyle.Top : DockStyle.Bottom;
             Box.Enter += delegate { if (owner.ActiveHeaderFooter != this) Activate(); };
-            Box.SelectionChanged += delegate { owner.OnPartSelectionChanged(); };
-            Box.TextChanged += delegate { owner.OnChanged(); };
             FieldHost host = new FieldHost(owner, Box);
             ApplicationFields = new ApplicationFieldCollection(host);
             TextFields = new TextFieldCollection(host);

@@ -34,7 +34,6 @@ namespace TXTextControl
             ListFormat = new ListFormat(this, main);
             Selection.ListFormat = ListFormat;
             Sections = new SectionCollection(this);
-            TextChanged += delegate { OnChanged(); };
             HideSelection = false;
         }
 
@@ -313,7 +312,6 @@ namespace TXTextControl
             OnSelectionChanged(EventArgs.Empty);
         }
 
-        /// <summary>A selection in a header, footer or frame is reported as the control's own.</summary>
         internal void OnPartSelectionChanged()
         {
             OnSelectionChanged(EventArgs.Empty);

@@ -149,9 +149,16 @@ namespace TXTextControl
             Owner = owner;
             Box = box;
             last = box.Text;
-            box.TextChanged += delegate { Edited(); };
+            // A change of any text part is a change of the document, once the ranges follow it.
+            box.TextChanged += delegate
+            {
+                Edited();
+                owner.OnChanged();
+            };
             box.SelectionChanged += delegate { InputMoved(); };
             if (box == owner) return;
+            // A selection in a header, footer or frame is reported as the control's own.
+            box.SelectionChanged += delegate { owner.OnPartSelectionChanged(); };
             box.MouseDown += delegate { Pressed(); };
             box.MouseUp += delegate { Released(); };
         }

@@ -85,8 +85,6 @@ namespace TXTextControl
             Box.Enter += delegate { owner.RaiseTextFrame(0, this); };
             Box.Leave += delegate { owner.RaiseTextFrame(1, this); };
             Box.MouseUp += delegate(object sender, MouseEventArgs e) { if (e.Button == MouseButtons.Right) owner.RaiseTextFrame(2, this); };
-            Box.SelectionChanged += delegate { owner.OnPartSelectionChanged(); };
-            Box.TextChanged += delegate { owner.OnChanged(); };
         }
     }
 
