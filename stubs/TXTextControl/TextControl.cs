@@ -292,11 +292,34 @@ namespace TXTextControl
             InputBox.Copy();
         }
 
-        /// <summary>Undoes the last edit of the text that holds the input, and reports the input position.</summary>
+        /// <summary>
+        /// Undoes the last edit of the text that holds the input, and reports the input position.
+        /// Mono's RichTextBox takes an inserted string back together with the character after it,
+        /// while its Redo puts back the string alone: for this Undo, each insert it takes back is
+        /// one character shorter.
+        /// </summary>
         public new void Undo()
         {
+            System.Collections.Generic.Dictionary<object, string> inserts = new System.Collections.Generic.Dictionary<object, string>();
+            foreach (object action in MonoField(MonoField(MonoField(InputBox, "document"), "undo"), "undo_actions") as System.Collections.IEnumerable ?? new object[0])
+            {
+                string type = MonoField(action, "type").ToString();
+                if (type == "InsertString") inserts[action] = (string)MonoField(action, "data");
+                if (type == "Typing" || type == "UserActionBegin") break;
+            }
+            foreach (var insert in inserts) MonoField(insert.Key, "data", insert.Value.Substring(1));
             InputBox.Undo();
+            foreach (var insert in inserts) MonoField(insert.Key, "data", insert.Value);
             Undone();
+        }
+
+        /// <summary>Reads, or with a value sets, a field of Mono's text box internals; null where there is none.</summary>
+        private static object MonoField(object owner, string name, object value = null)
+        {
+            System.Reflection.FieldInfo field = owner == null ? null : owner.GetType().GetField(name,
+                System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic);
+            if (field != null && value != null) field.SetValue(owner, value);
+            return field == null ? null : field.GetValue(owner);
         }
 
         public new void Redo()
@@ -592,8 +615,8 @@ namespace TXTextControl
 
         /// <summary>
         /// The document's pages: the text line by line inside the margins (a form feed starts a new
-        /// page), each frame with its text on its page, the images on the first page, and the header
-        /// and footer text in the top and bottom margins.
+        /// page), each frame with its text on its page and the images on the first page, placed from
+        /// the text's corner as on screen, and the header and footer text in the top and bottom margins.
         /// </summary>
         internal PrintDocument CreatePrintDocument(string docName)
         {
@@ -626,7 +649,7 @@ namespace TXTextControl
                 foreach (TextFrame frame in TextFrames)
                 {
                     if (frame.Page != page) continue;
-                    RectangleF box = new RectangleF(frame.Location.X / 14.4f, frame.Location.Y / 14.4f, frame.Size.Width / 14.4f, frame.Size.Height / 14.4f);
+                    RectangleF box = new RectangleF(PageMargins.Left + frame.Location.X / 14.4f, PageMargins.Top + frame.Location.Y / 14.4f, frame.Size.Width / 14.4f, frame.Size.Height / 14.4f);
                     if (frame.BorderWidth > 0) g.DrawRectangle(Pens.Black, box.X, box.Y, box.Width, box.Height);
                     g.DrawString(frame.Box.Text, frame.Box.Font, Brushes.Black, new RectangleF(box.X * unit, box.Y * unit, box.Width * unit, box.Height * unit), format);
                 }
@@ -634,7 +657,7 @@ namespace TXTextControl
                 {
                     // A pixel is 15 twips; 1440 twips make an inch.
                     float pixel = TextFrame.TwipsPerPixel / 14.4f;
-                    if (page == 1) g.DrawImage(image.Box.Image, new RectangleF(image.Location.X * pixel, image.Location.Y * pixel, image.Size.Width * pixel, image.Size.Height * pixel));
+                    if (page == 1) g.DrawImage(image.Box.Image, new RectangleF(PageMargins.Left + image.Location.X * pixel, PageMargins.Top + image.Location.Y * pixel, image.Size.Width * pixel, image.Size.Height * pixel));
                 }
                 float y = margins.Top;
                 while (line < lines.Length)

@@ -252,7 +252,7 @@ public class DesignerTests : DesignerTestBase
         TX.TextFrames.Cast<TextFrame>().Single().Selection.Text = "Framed words";
 
         string pdf = Ui.PrintedPdf(() => Menu("miFile", "miFilePrint"));
-        string[] pages = Ui.PdfText(pdf).Split('\f');
+        string[] pages = Ui.PdfText(pdf, "-raw").Split('\f');
         Assert.Contains("Running header", pages[0]);
         Assert.Contains("First page text", pages[0]);
         Assert.Contains("Framed words", pages[0]);
@@ -262,6 +262,22 @@ public class DesignerTests : DesignerTestBase
         // The image, 96 pixels of 15 twips, prints an inch wide: page 1, 96 pixels an inch.
         string[] image = Ui.PdfText(pdf, "-list", "pdfimages", "").Split('\n')[2].Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
         Assert.Equal(new[] { "1", "96" }, new[] { image[0], image[12] });
+        // The frame and the image, put at the start of the text, print there: inside the margins as the text.
+        string words = Ui.PdfText(pdf, "-bbox");
+        Func<string, double[]> corner = word => System.Text.RegularExpressions.Regex.Match(words, "xMin=\"([0-9.]+)\" yMin=\"([0-9.]+)\"[^>]*>" + word + "<")
+            .Groups.Cast<System.Text.RegularExpressions.Group>().Skip(1).Select(g => double.Parse(g.Value, System.Globalization.CultureInfo.InvariantCulture)).ToArray();
+        double[] text = corner("First"), framed = corner("Framed");
+        Ui.PdfText(pdf, "-png -r 72 -singlefile", "pdftoppm", png);
+        using (var page = new System.Drawing.Bitmap(png + ".png"))
+        {
+            int red = Enumerable.Range(0, page.Width * page.Height).First(p => page.GetPixel(p % page.Width, p / page.Width).ToArgb() == System.Drawing.Color.Red.ToArgb());
+            foreach (double[] place in new[] { framed, new double[] { red % page.Width, red / page.Width } })
+            {
+                Assert.InRange(place[0] - text[0], -3, 3);
+                Assert.InRange(place[1] - text[1], -3, 3);
+            }
+        }
+        File.Delete(png + ".png");
         File.Delete(png);
     }
 
@@ -330,12 +346,12 @@ public class DesignerTests : DesignerTestBase
     public void Undo_and_redo_through_the_edit_menu()
     {
         TX.Text = "abc";
-        TX.Select(3, 0);
+        TX.Select(1, 0);
         TX.SelectedText = "d";
         Menu("miEdit", "miEditUndo");
         Assert.Equal("abc", TX.Text);
         Menu("miEdit", "miEditRedo");
-        Assert.Equal("abcd", TX.Text);
+        Assert.Equal("adbc", TX.Text);
     }
 
     [Fact]
