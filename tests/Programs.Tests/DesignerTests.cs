@@ -263,10 +263,8 @@ public class DesignerTests : DesignerTestBase
         string[] image = Ui.PdfText(pdf, "-list", "pdfimages", "").Split('\n')[2].Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
         Assert.Equal(new[] { "1", "96" }, new[] { image[0], image[12] });
         // The frame and the image, put at the start of the text, print there: inside the margins as the text.
-        string words = Ui.PdfText(pdf, "-bbox");
-        Func<string, double[]> corner = word => System.Text.RegularExpressions.Regex.Match(words, "xMin=\"([0-9.]+)\" yMin=\"([0-9.]+)\"[^>]*>" + word + "<")
-            .Groups.Cast<System.Text.RegularExpressions.Group>().Skip(1).Select(g => double.Parse(g.Value, System.Globalization.CultureInfo.InvariantCulture)).ToArray();
-        double[] text = corner("First"), framed = corner("Framed");
+        var words = Ui.PdfWords(pdf);
+        double[] text = words.First(w => w.Text == "First").Box, framed = words.First(w => w.Text == "Framed").Box;
         Ui.PdfText(pdf, "-png -r 72 -singlefile", "pdftoppm", png);
         using (var page = new System.Drawing.Bitmap(png + ".png"))
         {

@@ -2,7 +2,6 @@ using System;
 using System.Drawing;
 using System.IO;
 using System.Linq;
-using System.Text.RegularExpressions;
 using System.Windows.Forms;
 using TXTextControl;
 using WinForm1;
@@ -138,9 +137,7 @@ public class LabelPrinterTests : IDisposable
         string pdf = Ui.PrintedPdf(() => Ui.Menu(form, "mnuFile_Print"));
         Assert.Contains("Printed label", Ui.PdfText(pdf));
 
-        // pdftotext -bbox: one word a line, its corners in points from the page's top left corner.
-        var words = Regex.Matches(Ui.PdfText(pdf, "-bbox"), "xMin=\"([0-9.]+)\" yMin=\"([0-9.]+)\" xMax=\"([0-9.]+)\" yMax=\"([0-9.]+)\">([^<]*)<")
-            .Cast<Match>().Select(m => new { Text = m.Groups[5].Value, Box = Enumerable.Range(1, 4).Select(i => double.Parse(m.Groups[i].Value, System.Globalization.CultureInfo.InvariantCulture)).ToArray() }).ToList();
+        var words = Ui.PdfWords(pdf);
         for (int n = 0; n < 6; n++)
         {
             // Label n: row n / 2 and column n % 2, in millimetres from the page's corner.

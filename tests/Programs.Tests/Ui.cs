@@ -175,6 +175,17 @@ static class Ui
         return text;
     }
 
+    /// <summary>
+    /// The words of a PDF in page order through pdftotext -bbox, each with its corners (xMin, yMin,
+    /// xMax, yMax) in points from its page's top left corner.
+    /// </summary>
+    public static List<(string Text, double[] Box)> PdfWords(string pdf)
+    {
+        return System.Text.RegularExpressions.Regex.Matches(PdfText(pdf, "-bbox"), "xMin=\"([0-9.]+)\" yMin=\"([0-9.]+)\" xMax=\"([0-9.]+)\" yMax=\"([0-9.]+)\">([^<]*)<")
+            .Cast<System.Text.RegularExpressions.Match>()
+            .Select(m => (m.Groups[5].Value, Enumerable.Range(1, 4).Select(i => double.Parse(m.Groups[i].Value, System.Globalization.CultureInfo.InvariantCulture)).ToArray())).ToList();
+    }
+
     /// <summary>Lets the message loop run for a moment.</summary>
     public static void Pump(int ms = 100)
     {
