@@ -178,6 +178,9 @@ public class LabelPrinterTests : IDisposable
         Ui.Menu(form, "mnuEdit_Copy");
         Assert.Equal("one ", Clipboard.GetText());
         tx.Select(4, 3);
+        // Opening the Edit menu itself cuts nothing.
+        Ui.Menu(form, "mnuEdit");
+        Assert.Equal("one two", tx.Text);
         Ui.Menu(form, "mnuEdit_Cut");
         Assert.Equal("one ", tx.Text);
         Assert.Equal("two", Clipboard.GetText());

@@ -50,6 +50,7 @@ namespace PageSetup {
 				MessageBox.Show("Error setting page size or margins.");
 				Borland.Delphi.Units.System.ap = null;
 			}
+			DIALOG.Dispose();
 		}
 		
 		/// <summary>

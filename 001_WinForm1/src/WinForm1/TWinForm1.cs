@@ -154,7 +154,6 @@ namespace WinForm1
             this.mnuEdit.Index = 1;
             this.mnuEdit.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] { this.mnuEdit_Cut, this.mnuEdit_Copy, this.mnuEdit_Paste });
             this.mnuEdit.Text = "&Edit";
-            this.mnuEdit.Click += new System.EventHandler(this.mnuEdit_Cut_Click);
             // 
             // mnuEdit_Cut
             // 
@@ -385,6 +384,7 @@ namespace WinForm1
                     TextControl1.TextFrames.Add(oTextFrame, 1, p, TXTextControl.TextFrameInsertionMode.Relative);
                 }
             }
+            dlgInsertLabelGroup.Dispose();
         }
 
         private void mnuLabel_Properties_Click(object sender, System.EventArgs e)
