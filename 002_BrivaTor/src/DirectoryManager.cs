@@ -36,7 +36,16 @@ public class DirectoryManager
     {
 
         System.IO.DirectoryInfo rootInfo = new DirectoryInfo(@RootNode.Name);
-        System.IO.DirectoryInfo[] myChildrenDirs = rootInfo.GetDirectories();
+        System.IO.DirectoryInfo[] myChildrenDirs;
+        try
+        {
+            myChildrenDirs = rootInfo.GetDirectories();
+        }
+        catch (UnauthorizedAccessException)
+        {
+            // A folder the user may not read is listed without its subfolders.
+            return;
+        }
 
         if (myChildrenDirs.Length > 0)
         {
@@ -72,7 +81,15 @@ public class DirectoryManager
     {
 
         // Process the list of files found in the directory.
-        string[] fileEntries = Directory.GetFiles(dir);
+        string[] fileEntries;
+        try
+        {
+            fileEntries = Directory.GetFiles(dir);
+        }
+        catch (UnauthorizedAccessException)
+        {
+            return false;
+        }
         foreach (string fileName in fileEntries)
         {
             FileInfo file = new FileInfo(fileName);

@@ -87,6 +87,9 @@ public class BrivaTorTests : IDisposable
         form.Close();
     }
 
+    [System.Runtime.InteropServices.DllImport("libc")]
+    static extern int seteuid(int euid);
+
     [Fact]
     public void Sample_tree_lists_folders_and_projects_and_follows_the_tab()
     {
@@ -94,8 +97,14 @@ public class BrivaTorTests : IDisposable
         Make("WinForms/Basics/Legacy", "Legacy.vbp", "readme.txt");
         Make("WinForms/Empty");
         Make("WPF/Viewer", "Viewer.SLN");
-        var form = Start();
+        // A folder the user may not read; root reads every folder, so the start runs as nobody.
+        Make("WinForms/Locked/Inner");
+        System.Diagnostics.Process.Start("chmod", "000 '" + Path.Combine(root, "WinForms/Locked") + "'").WaitForExit();
+        seteuid(65534);
+        frmMain form;
+        try { form = Start(); } finally { seteuid(0); }
         TreeNode top = Ui.Find<TreeView>(form, "treeView1").Nodes[0];
+        Assert.Empty(top.Nodes.Cast<TreeNode>().Single(n => n.Text == "Locked").Nodes);
         Assert.Equal("WinForms", top.Text);
         Assert.True(top.IsExpanded);
         TreeNode basics = top.Nodes.Cast<TreeNode>().Single(n => n.Text == "Basics");

@@ -397,7 +397,7 @@ namespace BrivaTor
 					{  
 						// Each sample folder may carry a txhelp.desc description. If it is missing
 						// or unreadable, the generic prompt is shown.
-						sHelpText = File.OpenText(sPath.Replace("\\ ", "\\") + "\\txhelp.desc").ReadToEnd();					
+						sHelpText = File.ReadAllText(sPath.Replace("\\ ", "\\") + "\\txhelp.desc");					
 					}
 						
 					catch
@@ -498,6 +498,7 @@ namespace BrivaTor
 			}
 			catch
 			{
+				this.Cursor = Cursors.Default;
 				sHelpText = "Documentation is not available.";
 				this.Refresh();
 			}
@@ -704,6 +705,7 @@ namespace BrivaTor
 			// Create string 			
 			Brush StrBrush4 = new SolidBrush(Color.Black);  // Schrift   
 			g.DrawString(sLocationText, new Font("Arial", 7, FontStyle.Bold), StrBrush4, (float)(200 + 7), (float)360);
+			bPen.Dispose(); StrBrush.Dispose(); StrBrush2.Dispose(); StrBrush3.Dispose(); StrBrush4.Dispose();
 	
 	
   		}
@@ -753,6 +755,8 @@ namespace BrivaTor
 			g.DrawPath(p,gp);  // comment this out to get rid of border
 
 			gp.Dispose();  
+			r.Dispose();
+			lgb.Dispose();
 		}
 
 		
