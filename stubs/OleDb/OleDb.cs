@@ -181,7 +181,8 @@ namespace System.Data.OleDb
             if (wasClosed) connection.Open();
             try
             {
-                using (SqliteDataAdapter adapter = new SqliteDataAdapter(selectCommandText, connection.Sqlite))
+                using (SqliteCommand command = new SqliteCommand(selectCommandText, connection.Sqlite))
+                using (SqliteDataAdapter adapter = new SqliteDataAdapter(command))
                 {
                     return adapter.Fill(dataSet);
                 }

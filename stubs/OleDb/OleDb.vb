@@ -33,6 +33,10 @@ Namespace System.Data.OleDb
             End Using
         End Sub
 
+        Public Sub Close()
+            If m_Sqlite IsNot Nothing Then m_Sqlite.Close()
+        End Sub
+
         Friend ReadOnly Property Sqlite As SqliteConnection
             Get
                 Return m_Sqlite
@@ -76,7 +80,7 @@ Namespace System.Data.OleDb
             Dim connection As New OleDbConnection(m_ConnectionString)
             connection.Open()
             Try
-                Using adapter As New SqliteDataAdapter(m_SelectCommandText, connection.Sqlite)
+                Using command As New SqliteCommand(m_SelectCommandText, connection.Sqlite), adapter As New SqliteDataAdapter(command)
                     Return adapter.Fill(dataSet)
                 End Using
             Finally

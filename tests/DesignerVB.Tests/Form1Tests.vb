@@ -227,6 +227,11 @@ Public Class Form1Tests
                End Sub)
         Menu(form, "mnu_file_page_setup")
         Assert.Equal(New Size(1100, 850), tx.PageSize)
+
+        ' The dialog starts in landscape, so OK without a change keeps it.
+        Answer(AddressOf Accept)
+        Menu(form, "mnu_file_page_setup")
+        Assert.Equal(New Size(1100, 850), tx.PageSize)
     End Sub
 
     <Fact>
@@ -244,6 +249,19 @@ Public Class Form1Tests
                End Sub)
         Menu(form, "mnu_format_textcolor")
         Assert.Equal(Color.Red.ToArgb(), tx.SelectionColor.ToArgb())
+
+        ' Cancel leaves the text and background colours as they were.
+        Dim back As Color = tx.Selection.TextBackColor
+        Dim cancel As Action(Of Form) = Sub(f)
+                                            colorDialog.Color = Color.Blue
+                                            f.DialogResult = DialogResult.Cancel
+                                        End Sub
+        Answer(cancel)
+        Menu(form, "mnu_format_textcolor")
+        Assert.Equal(Color.Red.ToArgb(), tx.SelectionColor.ToArgb())
+        Answer(cancel)
+        Menu(form, "mnu_format_txbackcolor")
+        Assert.Equal(back.ToArgb(), tx.Selection.TextBackColor.ToArgb())
     End Sub
 
     ''' <summary>File › Save As to the file; returns the file's item among the recent files.</summary>
@@ -290,12 +308,15 @@ Public Class Form1Tests
         Dim recent As MenuItem = SaveAsRecent(file)
         IO.File.Delete(file)
         tx.Text = "kept"
+        tx.HeadersAndFooters.GetItem(HeaderFooterType.Footer).Selection.Text = "page footer"
         FileHandler.DocumentDirty = False
         Dim shown = Answer(Result(DialogResult.OK))
         recent.PerformClick()
         Pump()
         Assert.Single(shown)
         Assert.Equal("kept", tx.Text)
+        Assert.Equal(4, tx.HeadersAndFooters.Count)
+        Assert.Equal("page footer", CType(GetMember(tx.HeadersAndFooters.GetItem(HeaderFooterType.Footer), "Box"), RichTextBox).Text)
     End Sub
 
     <Fact>

@@ -44,6 +44,9 @@ Public Class PanelTests
     <Fact>
     Public Sub Fields_grid_writes_editable_deleteable_and_show_activated()
         tx.TextFields.Add(New TextField("[City]"))
+        ' Save As cancelled on the new template leaves its field selectable.
+        Answer(Result(DialogResult.Cancel))
+        Menu(form, "mnu_files_saveas")
         Dim fields As TreeView = Control(Of TreeView)("tvFields")
         fields.SelectedNode = fields.Nodes(0).Nodes(0)
         Dim grid As PropertyGrid = Control(Of PropertyGrid)("pgFields")
@@ -56,6 +59,16 @@ Public Class PanelTests
         Assert.False(field.Editable)
         Assert.False(field.Deleteable)
         Assert.True(field.ShowActivated)
+
+        ' A header's field is written to the header.
+        Dim header As HeaderFooter = tx.HeadersAndFooters.GetItem(HeaderFooterType.HeaderBlank)
+        header.TextFields.Add(New TextField("[Town]"))
+        CallMember(form, "fillFields")
+        fields.SelectedNode = fields.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "HeaderBlank").Nodes(0)
+        shown = grid.SelectedObject
+        shown.Editable = False
+        CallMember(form, "pgFields_PropertyValueChanged", grid, Nothing)
+        Assert.False(header.TextFields.Cast(Of TextField)().Single().Editable)
     End Sub
 
     <Fact>
@@ -95,6 +108,8 @@ Public Class PanelTests
         Assert.Equal(New String() {"BLANK FIELD", "ID", "Name"}, Listed())
         tables.SelectedIndex = 1
         Assert.Equal(New String() {"BLANK FIELD", "Number", "Total"}, Listed())
+        ' The database file is closed once its tables are listed.
+        Assert.False(IsOpen(mdb))
 
         ' A source that fails to open changes nothing.
         Dim broken As String = Path.Combine(folder, "broken.mdb")
@@ -136,11 +151,24 @@ Public Class PanelTests
         Menu(form, "mnu_file_open")
         Assert.Equal(id, tx.TextFields.Cast(Of TextField)().Single().ID)
 
+        ' Add Database cancelled after the template was opened adds no source.
+        Answer(Result(DialogResult.Cancel))
+        Control(Of Button)("Button3").PerformClick()
+        Assert.Empty(Control(Of ComboBox)("ComboBox1").Items.Cast(Of Object)())
+
         fields.SelectedNode = fields.Nodes(0).Nodes(0)
         Control(Of Button)("Button1").PerformClick()
         Assert.Equal(0, tx.TextFields.Count)
         Assert.Empty(fields.Nodes(0).Nodes.Cast(Of TreeNode)())
     End Sub
+
+    ''' <summary>Whether this process holds the file open.</summary>
+    Private Shared Function IsOpen(ByVal file As String) As Boolean
+        Dim run As Process = Process.Start(New ProcessStartInfo("find", "/proc/" & Process.GetCurrentProcess().Id & "/fd -lname """ & file & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim found As String = run.StandardOutput.ReadToEnd()
+        run.WaitForExit()
+        Return found <> ""
+    End Function
 
     Private Shared Function FileHandler(ByVal form As Form1) As FileHandler
         Return CType(GetMember(form, "myFile"), FileHandler)

@@ -265,7 +265,7 @@ Public Class FileHandler
   Public Sub  openFile(ByVal filename As String, ByVal tx As TXTextControl.TextControl)
     ' setup the LoadSettings
     Dim load_settings As New TXTextControl.LoadSettings
-    tx.HeadersAndFooters.Remove(15)
+    If IO.File.Exists(filename) Then tx.HeadersAndFooters.Remove(15)
 
     If filename = "" Then Exit Sub
 

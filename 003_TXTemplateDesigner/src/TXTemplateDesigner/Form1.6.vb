@@ -137,7 +137,7 @@ Partial Public Class Form1
         OpenFileDialog1.Title = "Open Database"
         OpenFileDialog1.Filter = "XML files (*.xml)|*.xml|Access Database (*.mdb)|*.mdb"
 
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
@@ -161,8 +161,7 @@ Partial Public Class Form1
 
         ' Setting the index raises SelectedIndexChanged, which opens the newly added source.
         ComboBox1.SelectedIndex = ComboBox1.Items.Count() - 1 'Select last item in the list.
-        ' A cancelled dialog keeps the last FileName, so it is reset here. Otherwise the empty
-        ' check above would not detect a cancel.
+        ' The dialog keeps the last FileName, so it is reset here.
         OpenFileDialog1.FileName = ""
     End Sub
 
@@ -179,7 +178,9 @@ Partial Public Class Form1
 
         If db.EndsWith(".xml") Then
             'Database is an XML file !!!
+            lockedDatabase = True
             DatabaseTables.Items.Clear()
+            lockedDatabase = False
             Label2.Enabled = False
 
             ds = New DataSet()
@@ -188,6 +189,7 @@ Partial Public Class Form1
             Try
                 ds.ReadXml(db)
             Catch ex As Exception
+                ListDatabaseFields.Items.Clear()
                 Return
             End Try
 
@@ -252,6 +254,7 @@ Partial Public Class Form1
                     DatabaseTables.Items.AddRange(itemTable)
                 End If
             Next
+            connection.Close()
 
             ' Selects the first table so that oleDBFillList has a table to query.
             If DatabaseTables.SelectedIndex() < 0 Then
@@ -324,7 +327,7 @@ Partial Public Class Form1
 
         ' The caret moves past the new field so that typing continues after it instead of inside
         ' it.
-        TextControl1.Selection.Start = tf.Start + tf.Length
+        TextControl1.Selection.Start = tf.Start - 1 + tf.Length
         TextControl1.Focus()
 
         ' Rebuilding the tree gives the new field its ID.
@@ -491,6 +494,8 @@ Partial Public Class Form1
         Dim tf As TextField
 
         tf = TextControl1.TextFields.GetItem(myField.ID)
+        ' A header or footer field is in the part that tvFields_AfterSelect activated.
+        If tf Is Nothing Then tf = m_ActiveHeaderFooter.TextFields.GetItem(myField.ID)
         tf.ID = myField.ID
         tf.Name = myField.Name
         tf.Text = myField.Text
@@ -502,12 +507,20 @@ Partial Public Class Form1
 
         ' tf.Start is shifted by one against the selection offset. tvFields_AfterSelect uses the
         ' same shift for header fields.
-        TextControl1.Select(tf.Start - 1, tf.Length)
-        TextControl1.Selection.ForeColor = myField.Color
-        TextControl1.Selection.TextBackColor = myField.BackColor
-        ' Collapsing the selection keeps the field text from staying highlighted and from being
-        ' replaced by the next keystroke.
-        TextControl1.Selection.Length = 0
+        If m_ActiveHeaderFooter Is Nothing Then
+            TextControl1.Select(tf.Start - 1, tf.Length)
+            TextControl1.Selection.ForeColor = myField.Color
+            TextControl1.Selection.TextBackColor = myField.BackColor
+            ' Collapsing the selection keeps the field text from staying highlighted and from being
+            ' replaced by the next keystroke.
+            TextControl1.Selection.Length = 0
+        Else
+            m_ActiveHeaderFooter.Selection.Start = tf.Start - 1
+            m_ActiveHeaderFooter.Selection.Length = tf.Length
+            m_ActiveHeaderFooter.Selection.ForeColor = myField.Color
+            m_ActiveHeaderFooter.Selection.TextBackColor = myField.BackColor
+            m_ActiveHeaderFooter.Selection.Length = 0
+        End If
 
         fillFields()
     End Sub
@@ -754,11 +767,13 @@ Partial Public Class Form1
             deleteFieldIDs()
             myFile.FileSaveAs()
             ' This reads as (DocumentFileName = "") = False, meaning a name was chosen. The name
-            ' stays empty when the dialog was cancelled.
+            ' stays empty when the dialog was cancelled; the fields then get their IDs back.
             If myFile.DocumentFileName = "" = False Then
                 Me.Text = "TX Template Designer - " & myFile.DocumentFileName
                 fillFields()
                 setDocumentNames()
+            Else
+                fillFields()
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -330,15 +330,13 @@ Namespace TXTemplateDesigner
 
         Private Sub mnu_format_textcolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_format_textcolor.Click
             ' set font color
-            ColorDialog1.ShowDialog()
-            TextControl1.Selection.ForeColor = ColorDialog1.Color
+            If ColorDialog1.ShowDialog() = DialogResult.OK Then TextControl1.Selection.ForeColor = ColorDialog1.Color
 
         End Sub
 
         Private Sub mnu_format_txbackcolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_format_txbackcolor.Click
             ' set background color
-            ColorDialog1.ShowDialog()
-            TextControl1.Selection.TextBackColor = ColorDialog1.Color
+            If ColorDialog1.ShowDialog() = DialogResult.OK Then TextControl1.Selection.TextBackColor = ColorDialog1.Color
 
         End Sub
 

@@ -18,6 +18,7 @@ Namespace TXTemplateDesigner
             Try
                 setupDialog.PageSettings = New Printing.PageSettings()
                 setupDialog.PageSettings.PaperSize = GetTxPaperSize(tx.PageSize, par)
+                setupDialog.PageSettings.Landscape = par
                 ' Margins are multiplied by 2.54 only when the current region is metric, so a
                 ' margin of 100 becomes 254, for the Windows dialog, which reads them as millimetres
                 ' there. Mono's dialog converts by itself, so under Mono they are passed unchanged.
