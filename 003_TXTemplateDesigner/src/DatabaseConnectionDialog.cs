@@ -156,13 +156,14 @@ internal partial class DatabaseConnectionDialog : Form
                 cbDatabaseName.Items.Add(r[0].ToString());
 
             // Preselects the first catalog; this throws when the server returns no rows, and the
-            // catch then shows the failure message.
+            // catch then closes the connection and shows the failure message.
             cbDatabaseName.SelectedIndex = 0;
 
             oleDbConnection.Close();
         }
         catch
         {
+            oleDbConnection.Close();
             cbDatabaseName.Items.Clear();
             this.Cursor = Cursors.Default;
             MessageBox.Show("Connection failed. Please check all settings again.",

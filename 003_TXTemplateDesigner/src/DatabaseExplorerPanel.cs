@@ -38,8 +38,7 @@ class DatabaseExplorerPanel : UserControl
 
         SolidBrush backgroundBrush;
 
-        // A new brush is created on every paint call, so any change here runs once per visible
-        // tile on each redraw.
+        // A new brush is made for each tile and disposed after the fill.
         if (e.Item.Focused)
             backgroundBrush = new SolidBrush(Color.FromKnownColor(KnownColor.ActiveCaption));
         else
@@ -47,6 +46,7 @@ class DatabaseExplorerPanel : UserControl
 
         e.DrawFocusRectangle();
         e.Graphics.FillRectangle(backgroundBrush, e.Bounds);
+        backgroundBrush.Dispose();
         e.DrawText(TextFormatFlags.VerticalCenter | TextFormatFlags.HorizontalCenter | TextFormatFlags.WordEllipsis);
 
     }
@@ -99,7 +99,7 @@ class DatabaseExplorerPanel : UserControl
     }
 
     /// <summary>
-    /// The header close button runs ZoomTo75Dialog and does not hide the panel.
+    /// The header close button runs ZoomTo75Dialog, the command of View › Database Explorer.
     /// </summary>
     private void btnClose_Click(object sender, EventArgs e) { new ZoomTo75Dialog().Invoke(); }
 
@@ -463,7 +463,7 @@ class DatabaseExplorerPanel : UserControl
     // Shows the connection dialog and adds the new connection to _dbConnList
     private void SearchForDbConnections()
     {
-        DatabaseConnectionDialog frm = new DatabaseConnectionDialog();
+        using (DatabaseConnectionDialog frm = new DatabaseConnectionDialog())
 
         if (frm.ShowDialog() == DialogResult.OK)
         {

@@ -151,8 +151,8 @@ internal class MailMergePanel : UserControl
 
     private void RemoveAllBlocks()
     {
-        // This does not clear the grid, so a block shown there stays visible after the tree is
-        // emptied.
+        // The grid's block is dropped first so it never shows a block whose node is gone.
+        this.ClearBlockSelection();
         this.trvBlocks.Nodes.Clear();
     }            
 
@@ -309,7 +309,7 @@ internal class MailMergePanel : UserControl
     {
         if (this.tabctrlMailMerge.SelectedTab.Text == "Fields")
         {
-            // On the Fields tab, Insert opens a dialog instead of adding a field directly.
+            // On the Fields tab, Insert runs the command of Insert › Field.
             new BreakInsertDialog().Invoke();
         }
         else if (this.tabctrlMailMerge.SelectedTab.Text == "Blocks")

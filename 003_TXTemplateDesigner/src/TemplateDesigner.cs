@@ -340,7 +340,7 @@ class TemplateDesigner : Form {
 				"MS Word 97-2003 (*.doc)|*.doc|" +
 				"Rich Text Format (*.rtf)|*.rtf|" +
 				"TX Template (*.txd)|*.txd").
-				Contains(System.IO.Path.GetExtension(arg)))
+				Contains("(*" + System.IO.Path.GetExtension(arg).ToLower() + ")"))
 			{
 				// The first file reuses the current tab. Every later file gets a fresh tab first,
 				// because LoadFile is then called on the editor that the refresh command selects.
@@ -349,6 +349,7 @@ class TemplateDesigner : Form {
 					// all files after the first shall be opened in a new tab
 					RefreshDocumentCommand rdc = new RefreshDocumentCommand();
 					rdc.Invoke();
+					cte = TemplateDesigner.Instance.CurrentEditor;
 				}
 
 				if(!cte.LoadFile(arg))
@@ -544,7 +545,7 @@ class TemplateDesigner : Form {
 				"MS Word 97-2003 (*.doc)|*.doc|" +
 				"Rich Text Format (*.rtf)|*.rtf|" +
 				"TX Template (*.txd)|*.txd").
-				Contains(System.IO.Path.GetExtension(f)))
+				Contains("(*" + System.IO.Path.GetExtension(f).ToLower() + ")"))
 			{
 				// An empty current editor is reused for the dropped file. A new tab is only
 				// created when there is no editor or the current one already holds content.
@@ -584,7 +585,7 @@ class TemplateDesigner : Form {
 					"MS Word 97-2003 (*.doc)|*.doc|" +
 					"Rich Text Format (*.rtf)|*.rtf|" +
 					"TX Template (*.txd)|*.txd").
-					Contains(System.IO.Path.GetExtension(f)))
+					Contains("(*" + System.IO.Path.GetExtension(f).ToLower() + ")"))
 				{
 					e.Effect = DragDropEffects.Copy;
 					break;
@@ -1023,7 +1024,7 @@ class TemplateDesigner : Form {
 
 	private void miInsertBreak_Click(object sender, EventArgs e)
 	{
-		new BreakDialog().ShowDialog(this);
+		using (BreakDialog bd = new BreakDialog()) bd.ShowDialog(this);
 	}
 
     private void miInsertHeadersAndFooters_Click(object sender, EventArgs e)

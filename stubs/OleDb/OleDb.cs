@@ -37,7 +37,12 @@ namespace System.Data.OleDb
         public string ConnectionString
         {
             get { return connectionString; }
-            set { connectionString = value ?? ""; }
+            set
+            {
+                // As a real connection, an open one refuses a new connection string.
+                if (open) throw new InvalidOperationException("The connection is open.");
+                connectionString = value ?? "";
+            }
         }
 
         private string Part(string key)

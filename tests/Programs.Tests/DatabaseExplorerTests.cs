@@ -94,6 +94,16 @@ public class DatabaseExplorerTests : DesignerTestBase
         Assert.StartsWith("Connection failed.", messages[1]);
         Assert.Equal(DialogResult.OK, result);
         Assert.Equal("Shop", Ui.Get<string>(Ui.Get<object>(dialog, "oleDbConnection"), "Database"));
+
+        // A server without catalogs fails the list, and the connection can still be tested.
+        var again = (Form)Activator.CreateInstance(DesignerType.Assembly.GetType("DatabaseConnectionDialog"), true);
+        Fill(again, 0, Directory.CreateDirectory(Path.Combine(server, "none")).FullName);
+        Ui.Answer(m => { messages[0] = Ui.Get<string>(m, "msgbox_text"); m.DialogResult = DialogResult.OK; },
+                  m => { messages[1] = Ui.Get<string>(m, "msgbox_text"); m.DialogResult = DialogResult.OK; });
+        Ui.Call(again, "cbDatabaseName_DropDown", again, EventArgs.Empty);
+        Ui.Call(again, "btnTest_Click", again, EventArgs.Empty);
+        Assert.StartsWith("Connection failed.", messages[0]);
+        Assert.Equal("Test connection succeeded.", messages[1]);
     }
 
     [Fact]

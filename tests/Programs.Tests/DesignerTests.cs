@@ -480,6 +480,20 @@ public class DesignerTests : DesignerTestBase
         Ui.Call(designer, "tabctrlTemplateEditor_DragDrop", Tabs, args);
         Assert.Equal(2, Tabs.TabCount);
         File.Delete(file);
+
+        // The ending counts in any case, and a file without one is refused.
+        string upper = Temp(".RTF"), bare = Path.ChangeExtension(Temp(""), null);
+        new RichTextBox { Text = "upper" }.SaveFile(upper, RichTextBoxStreamType.RichText);
+        File.WriteAllText(bare, "");
+        args = new DragEventArgs(new DataObject(DataFormats.FileDrop, new[] { bare }), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None);
+        Ui.Call(designer, "tabctrlTemplateEditor_DragEnter", Tabs, args);
+        Assert.Equal(DragDropEffects.None, args.Effect);
+        args = new DragEventArgs(new DataObject(DataFormats.FileDrop, new[] { upper }), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None);
+        Ui.Call(designer, "tabctrlTemplateEditor_DragDrop", Tabs, args);
+        Assert.Equal(3, Tabs.TabCount);
+        Assert.Equal("upper", TX.Text.TrimEnd('\n'));
+        File.Delete(upper);
+        File.Delete(bare);
     }
 
     [Fact]

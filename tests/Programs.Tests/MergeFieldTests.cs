@@ -147,6 +147,18 @@ public class MergeFieldTests : DesignerTestBase
         Ui.Get<ToolStripButton>(Panel, "tbbRemove").PerformClick();
         Assert.Empty(TX.DocumentTargets.Cast<DocumentTarget>());
         Assert.Equal("header rows footer", TX.Text);
+
+        // A block inserted after an earlier one was deleted takes a name not yet taken.
+        foreach (int start in new[] { 0, 12 })
+        {
+            TX.Select(start, 6);
+            Menu("miInsert", "miInsertBlock");
+        }
+        Blocks.SelectedNode = Blocks.Nodes[0];
+        Ui.Get<ToolStripButton>(Panel, "tbbRemove").PerformClick();
+        TX.Select(7, 4);
+        Menu("miInsert", "miInsertBlock");
+        Assert.Equal(new[] { "Block2", "Block3" }, Blocks.Nodes.Cast<TreeNode>().Select(n => ((TXTemplateDesigner.MergeBlock)n.Tag).Name).OrderBy(n => n));
     }
 
     [Fact]

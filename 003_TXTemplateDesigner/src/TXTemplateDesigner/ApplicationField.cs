@@ -117,8 +117,7 @@ namespace TXTemplateDesigner
 
             public override void ShowDialog()
             {
-                MergeFieldDialog frm = new MergeFieldDialog(this);
-
+                using (MergeFieldDialog frm = new MergeFieldDialog(this))
                 if (frm.ShowDialog() == DialogResult.Yes)
                 {
                     TemplateDesigner.Instance.TemplateEditor.HasChanged = true;

@@ -25,7 +25,7 @@ namespace TXTemplateDesigner
         }
 
         private void GradientLabel_Paint(object sender, PaintEventArgs e) {
-            Rectangle r = new Rectangle(this.Location, this.Size);
+            Rectangle r = this.ClientRectangle;
             // The start colour is always ActiveCaption; only the end colour comes from m_color2.
             Brush bi = new LinearGradientBrush(r, Color.FromKnownColor(KnownColor.ActiveCaption), m_color2, m_mode);
             Brush bf = new SolidBrush(this.ForeColor);
@@ -34,6 +34,8 @@ namespace TXTemplateDesigner
             // Vertical text offset is half the height minus the font size plus one, e.g. height 20
             // and size 9 give y = 20/2 - 9 + 1 = 2.
             e.Graphics.DrawString(this.Text, this.Font, bf,new PointF(3, this.Height / 2 - this.Font.Size + 1));
+            bi.Dispose();
+            bf.Dispose();
         }
     }
 }

@@ -389,7 +389,7 @@ namespace TXTemplateDesigner
 
         private void addDatabaseConnection()
         {
-            DatabaseConnectionDialog dialog = new DatabaseConnectionDialog();
+            using (DatabaseConnectionDialog dialog = new DatabaseConnectionDialog())
             if (dialog.ShowDialog() == DialogResult.OK)
             {
                 foreach (OleDbConnection connection in dbConnections)
@@ -575,6 +575,7 @@ namespace TXTemplateDesigner
 
             e.DrawFocusRectangle();
             e.Graphics.FillRectangle(brush, e.Bounds);
+            brush.Dispose();
             e.DrawText(TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter | TextFormatFlags.WordEllipsis);
         }
 

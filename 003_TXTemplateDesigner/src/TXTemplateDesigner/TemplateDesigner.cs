@@ -223,7 +223,7 @@ namespace TXTemplateDesigner
                 string strFilename = pFilenames[i];
 
                 if (File.Exists(strFilename))
-                    if ("MS Word (*.docx)|*.docx|MS Word 97-2003 (*.doc)|*.doc|Rich Text Format (*.rtf)|*.rtf|TX Template (*.txd)|*.txd".Contains(Path.GetExtension(strFilename)))
+                    if ("MS Word (*.docx)|*.docx|MS Word 97-2003 (*.doc)|*.doc|Rich Text Format (*.rtf)|*.rtf|TX Template (*.txd)|*.txd".Contains("(*" + Path.GetExtension(strFilename).ToLower() + ")"))
                     {
                         // The first file goes into the current tab; each later file gets a new tab
                         // first.
@@ -918,7 +918,7 @@ namespace TXTemplateDesigner
 
         private void miInsertBreak_Click(object sender, EventArgs e)
         {
-            dlg_insertBreak l_Dlg = new dlg_insertBreak();
+            using (dlg_insertBreak l_Dlg = new dlg_insertBreak())
             // Shown modally with this form as owner.
             l_Dlg.ShowDialog(this);
         }
@@ -1188,7 +1188,7 @@ namespace TXTemplateDesigner
 
             foreach (string l_Filename in droppedFilePaths)
             {
-                if ("MS Word (*.docx)|*.docx|MS Word 97-2003 (*.doc)|*.doc|Rich Text Format (*.rtf)|*.rtf|TX Template (*.txd)|*.txd".Contains(Path.GetExtension(l_Filename)))
+                if ("MS Word (*.docx)|*.docx|MS Word 97-2003 (*.doc)|*.doc|Rich Text Format (*.rtf)|*.rtf|TX Template (*.txd)|*.txd".Contains("(*" + Path.GetExtension(l_Filename).ToLower() + ")"))
                 {
                     // A new, not yet saved template in the current tab is reused for the dropped
                     // file; otherwise a new tab is created.
@@ -1218,7 +1218,7 @@ namespace TXTemplateDesigner
 
                 foreach (string l_Filename in droppedFilePaths)
                 {
-                    if ("MS Word (*.docx)|*.docx|MS Word 97-2003 (*.doc)|*.doc|Rich Text Format (*.rtf)|*.rtf|TX Template (*.txd)|*.txd".Contains(Path.GetExtension(l_Filename)))
+                    if ("MS Word (*.docx)|*.docx|MS Word 97-2003 (*.doc)|*.doc|Rich Text Format (*.rtf)|*.rtf|TX Template (*.txd)|*.txd".Contains("(*" + Path.GetExtension(l_Filename).ToLower() + ")"))
                     {
                         // One accepted file is enough to allow the drop; the rest are filtered
                         // again in DragDrop.

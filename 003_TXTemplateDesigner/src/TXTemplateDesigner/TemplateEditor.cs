@@ -342,7 +342,6 @@ namespace TXTemplateDesigner
                     this.cmiFormatField.Visible = (this.SelectedField != null);
                     this.cmiFormatTable.Visible = this.IsInsideTable;
                     this.cmiFormatImage.Visible = this.IsImageSelected;
-                    this.cmiSeparator1.Visible = (this.cmiFormatField.Visible || this.cmiFormatTable.Visible || this.cmiFormatTextFrame.Visible || this.cmiFormatImage.Visible);
                     try
                     {
                         // GetItem may throw here, in which case the item is hidden.
@@ -352,6 +351,7 @@ namespace TXTemplateDesigner
                     {
                         this.cmiFormatTextFrame.Visible = false;
                     }
+                    this.cmiSeparator1.Visible = (this.cmiFormatField.Visible || this.cmiFormatTable.Visible || this.cmiFormatTextFrame.Visible || this.cmiFormatImage.Visible);
                     break;
             }
 
@@ -957,13 +957,13 @@ namespace TXTemplateDesigner
             LoadSettings ls = new LoadSettings();
             ls.ApplicationFieldFormat = ApplicationFieldFormat.All;
 
-            // The format is picked from the file ending and kept for later Save calls. EndsWith is
-            // case-sensitive, and any other ending, such as ".txd", loads in the internal format.
-            if (pFilename.EndsWith("docx"))
+            // The format is picked from the file ending in any case and kept for later Save calls.
+            // Any other ending, such as ".txd", loads in the internal format.
+            if (pFilename.ToLower().EndsWith("docx"))
                 this._stypeFormat = StreamType.WordprocessingML;
-            else if (pFilename.EndsWith("doc"))
+            else if (pFilename.ToLower().EndsWith("doc"))
                 this._stypeFormat = StreamType.MSWord;
-            else if (pFilename.EndsWith("rtf"))
+            else if (pFilename.ToLower().EndsWith("rtf"))
                 this._stypeFormat = StreamType.RichTextFormat;
             else
                 this._stypeFormat = StreamType.InternalUnicodeFormat;
@@ -1008,9 +1008,8 @@ namespace TXTemplateDesigner
             string[] files = (string[])e.Data.GetData(DataFormats.FileDrop);
             foreach (string filename in files)
             {
-                // The extension is matched as a substring of the filter string with case-sensitive
-                // Contains, so ".DOCX" is not accepted.
-                if (TemplateEditor.FileFormatFilter.Contains(System.IO.Path.GetExtension(filename)))
+                // The extension, in lower case, must stand in the filter string as "(*.ext)".
+                if (TemplateEditor.FileFormatFilter.Contains("(*" + System.IO.Path.GetExtension(filename).ToLower() + ")"))
                 {
                     // An opened document is first replaced by a fresh template. A failed open
                     // closes that template again.
@@ -1036,7 +1035,7 @@ namespace TXTemplateDesigner
                 string[] files = (string[])e.Data.GetData(DataFormats.FileDrop);
                 foreach (string filename in files)
                 {
-                    if (TemplateEditor.FileFormatFilter.Contains(System.IO.Path.GetExtension(filename)))
+                    if (TemplateEditor.FileFormatFilter.Contains("(*" + System.IO.Path.GetExtension(filename).ToLower() + ")"))
                     {
                         e.Effect = DragDropEffects.Copy;
                     }
@@ -1541,8 +1540,10 @@ namespace TXTemplateDesigner
                 int end = start + this.tx.Selection.Length;
                 int blockCount = this.MergeBlocks.Count;
                 // The name is one past the current count, so with two blocks listed the new one is
-                // "Block3". Both target names carry this suffix so UpateMergeBlocks can pair them.
+                // "Block3", or the next number not yet taken. Both target names carry this suffix
+                // so UpateMergeBlocks can pair them.
                 string name = string.Format("Block{0}", blockCount + 1);
+                while (getMergeBlock(name) != null) name = string.Format("Block{0}", ++blockCount + 1);
 
                 DocumentTarget targetStart = new DocumentTarget("BlockStart_" + name);
                 DocumentTarget targetEnd = new DocumentTarget("BlockEnd_" + name);

@@ -30,7 +30,7 @@ namespace TXTemplateDesigner.Commands
 			
 			// The table is only added when the user confirms the dialog; cancelling leaves the
 			// document unchanged.
-			dlg_tableInsert dlg = new dlg_tableInsert();
+			using( dlg_tableInsert dlg = new dlg_tableInsert() )
 			if( dlg.ShowDialog() == DialogResult.OK )
 			{
 				tx.Tables.Add( dlg.Rows, dlg.Columns );

@@ -28,8 +28,9 @@ namespace TXTemplateDesigner.Commands
             {
                 foreach (ApplicationField field in tx.ApplicationFields)
                 {
-                    // A field with no parameters throws here and ends the loop.
-                    cols.Add(field.Parameters[0].Replace("\"", ""));
+                    // A field with no parameters names no column.
+                    if (field.Parameters.Length > 0)
+                        cols.Add(field.Parameters[0].Replace("\"", ""));
                 }
             }
             catch
