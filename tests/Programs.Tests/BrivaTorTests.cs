@@ -88,7 +88,10 @@ public class BrivaTorTests : IDisposable
     }
 
     [System.Runtime.InteropServices.DllImport("libc")]
-    static extern int seteuid(int euid);
+    static extern int capget(int[] header, int[] data);
+
+    [System.Runtime.InteropServices.DllImport("libc")]
+    static extern int capset(int[] header, int[] data);
 
     [Fact]
     public void Sample_tree_lists_folders_and_projects_and_follows_the_tab()
@@ -97,12 +100,17 @@ public class BrivaTorTests : IDisposable
         Make("WinForms/Basics/Legacy", "Legacy.vbp", "readme.txt");
         Make("WinForms/Empty");
         Make("WPF/Viewer", "Viewer.SLN");
-        // A folder the user may not read; root reads every folder, so the start runs as nobody.
+        // A folder the user may not read. Root reads every folder, so while the program starts
+        // this thread gives up the capabilities to override and search (bits 1 and 2).
         Make("WinForms/Locked/Inner");
         System.Diagnostics.Process.Start("chmod", "000 '" + Path.Combine(root, "WinForms/Locked") + "'").WaitForExit();
-        seteuid(65534);
+        int[] header = { 0x20080522, 0 }, caps = new int[6];
+        capget(header, caps);
+        int[] reduced = (int[])caps.Clone();
+        reduced[0] &= ~6;
+        capset(header, reduced);
         frmMain form;
-        try { form = Start(); } finally { seteuid(0); }
+        try { form = Start(); } finally { capset(header, caps); }
         TreeNode top = Ui.Find<TreeView>(form, "treeView1").Nodes[0];
         Assert.Empty(top.Nodes.Cast<TreeNode>().Single(n => n.Text == "Locked").Nodes);
         Assert.Equal("WinForms", top.Text);
