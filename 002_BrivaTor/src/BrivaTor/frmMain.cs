@@ -689,22 +689,22 @@ namespace BrivaTor
 
 			// productversion 
 			Brush StrBrush = new SolidBrush(Color.FromArgb(27,31,71));  // Schrift  
-			g.DrawString(sProductVersion + sTechnology + sVersionNo, new Font("Arial", 13), StrBrush, (float)10, (float)90);
+			using (Font font = new Font("Arial", 13)) g.DrawString(sProductVersion + sTechnology + sVersionNo, font, StrBrush, (float)10, (float)90);
 
 			// copyright
 			Brush StrBrush2 = new SolidBrush(Color.White);  // Schrift  
 			// The year is taken from the clock at every paint.
-			g.DrawString("© Copyright " + System.DateTime.Now.Year.ToString() + " , The NortaDex Europe GmbH. All rights reserved.", 
-				new Font("Arial", 6), StrBrush2, (float)421, (float)450);
+			using (Font font = new Font("Arial", 6)) g.DrawString("© Copyright " + System.DateTime.Now.Year.ToString() + " , The NortaDex Europe GmbH. All rights reserved.", 
+				font, StrBrush2, (float)421, (float)450);
 
 				
 			// Create string 			
 			Brush StrBrush3 = new SolidBrush(Color.White);  // Schrift   
-			g.DrawString(sHelpText, new Font("Arial", 8), StrBrush3, (float)(200 +  7), (float)390);
+			using (Font font = new Font("Arial", 8)) g.DrawString(sHelpText, font, StrBrush3, (float)(200 +  7), (float)390);
 
 			// Create string 			
 			Brush StrBrush4 = new SolidBrush(Color.Black);  // Schrift   
-			g.DrawString(sLocationText, new Font("Arial", 7, FontStyle.Bold), StrBrush4, (float)(200 + 7), (float)360);
+			using (Font font = new Font("Arial", 7, FontStyle.Bold)) g.DrawString(sLocationText, font, StrBrush4, (float)(200 + 7), (float)360);
 			bPen.Dispose(); StrBrush.Dispose(); StrBrush2.Dispose(); StrBrush3.Dispose(); StrBrush4.Dispose();
 	
 	
