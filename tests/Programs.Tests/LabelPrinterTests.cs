@@ -199,7 +199,7 @@ public class LabelPrinterTests : IDisposable
             Ui.All<CheckBox>(f).First(c => c.Text.StartsWith("Underline")).Checked = true;
             Ui.Accept(f);
         });
-        Ui.Menu(form, "mnuFormat_Chacacter");
+        Ui.Menu(form, "mnuFormat_Character");
         Assert.True(tx.SelectionFont.Underline);
 
         Ui.Answer(f =>

@@ -8,7 +8,6 @@ using System.Windows.Forms;
 using TXTextControl;
 using Borland.Delphi;
 using Borland.Delphi.Units;
-using ClassReference = Borland.Delphi._TClass;
 
 namespace PageSetup {
 	[TUnitName("PageSetup")]
@@ -18,30 +17,28 @@ namespace PageSetup {
 		/// size and margins back; any failure shows a message instead of propagating.
 		/// </summary>
 		public void ShowDialog(TextControl tx) {
-			const bool @true = true;
-			var DIALOG = default(PageSetupDialog);
 			// The document counts as landscape only when strictly wider than tall; a square page
 			// is treated as portrait.
 			bool Orientation = tx.PageSize.Width > tx.PageSize.Height;
-			DIALOG = new PageSetupDialog();
+			PageSetupDialog Dialog = new PageSetupDialog();
 			try {
-				DIALOG.PageSettings = new PageSettings();
+				Dialog.PageSettings = new PageSettings();
 				// May be null when no printer paper size matches the document exactly.
-				DIALOG.PageSettings.PaperSize = GetTxPaperSize(tx.PageSize, Orientation);
-				DIALOG.PageSettings.Landscape = Orientation;
-				DIALOG.PageSettings.Margins = new Margins(tx.PageMargins.Left, tx.PageMargins.Right, tx.PageMargins.Top, tx.PageMargins.Bottom);
-				if (DIALOG.ShowDialog() == DialogResult.OK) {
-					Orientation = DIALOG.PageSettings.Landscape;
-					if (Orientation == @true) {
+				Dialog.PageSettings.PaperSize = GetTxPaperSize(tx.PageSize, Orientation);
+				Dialog.PageSettings.Landscape = Orientation;
+				Dialog.PageSettings.Margins = new Margins(tx.PageMargins.Left, tx.PageMargins.Right, tx.PageMargins.Top, tx.PageMargins.Bottom);
+				if (Dialog.ShowDialog() == DialogResult.OK) {
+					Orientation = Dialog.PageSettings.Landscape;
+					if (Orientation) {
 						// PaperSize is always portrait-oriented, so landscape swaps width and
 						// height, e.g. 850x1100 becomes a 1100x850 page.
-						tx.PageSize = new Size(DIALOG.PageSettings.PaperSize.Height, DIALOG.PageSettings.PaperSize.Width);
+						tx.PageSize = new Size(Dialog.PageSettings.PaperSize.Height, Dialog.PageSettings.PaperSize.Width);
 					} else {
-						tx.PageSize = new Size(DIALOG.PageSettings.PaperSize.Width, DIALOG.PageSettings.PaperSize.Height);
+						tx.PageSize = new Size(Dialog.PageSettings.PaperSize.Width, Dialog.PageSettings.PaperSize.Height);
 					}
 					// PageMargins takes left, top, right, bottom, while Margins above took left,
 					// right, top, bottom.
-					tx.PageMargins = new PageMargins(DIALOG.PageSettings.Margins.Left, DIALOG.PageSettings.Margins.Top, DIALOG.PageSettings.Margins.Right, DIALOG.PageSettings.Margins.Bottom);
+					tx.PageMargins = new PageMargins(Dialog.PageSettings.Margins.Left, Dialog.PageSettings.Margins.Top, Dialog.PageSettings.Margins.Right, Dialog.PageSettings.Margins.Bottom);
 				}
 			} catch (Exception E) {
 				// The exception is held in the runtime's ap slot only while the message box is
@@ -50,7 +47,7 @@ namespace PageSetup {
 				MessageBox.Show("Error setting page size or margins.");
 				Borland.Delphi.Units.System.ap = null;
 			}
-			DIALOG.Dispose();
+			Dialog.Dispose();
 		}
 		
 		/// <summary>
@@ -58,18 +55,15 @@ namespace PageSetup {
 		/// DocSize, or null if none does; a later duplicate match wins.
 		/// </summary>
 		internal PaperSize GetTxPaperSize(Size DocSize, bool Landscape) {
-			const bool @true = true;
-			PaperSize cur = default(PaperSize);
-			PaperSize result = default(PaperSize);
+			PaperSize result = null;
 			var PrinterDesc = new PrintDocument();
 			// Printer paper sizes are listed portrait, so a landscape document is compared with
 			// its sides swapped.
-			if (Landscape == @true) {
+			if (Landscape) {
 				DocSize = new Size(DocSize.Height, DocSize.Width);
 			}
-			foreach (object obj in PrinterDesc.PrinterSettings.PaperSizes) {
-				cur = obj as PaperSize;
-				if (Math.Abs(cur.Height - DocSize.Height) == 0 && Math.Abs(cur.Width - DocSize.Width) == 0) {
+			foreach (PaperSize cur in PrinterDesc.PrinterSettings.PaperSizes) {
+				if (cur.Height == DocSize.Height && cur.Width == DocSize.Width) {
 					result = cur;
 				}
 			}
@@ -80,7 +74,7 @@ namespace PageSetup {
 			TObjectHelper.Free(this);
 		}
 		
-		public ClassReference ClassType() {
+		public _TClass ClassType() {
 			return TObjectHelper.ClassType(this);
 		}
 		
@@ -92,7 +86,7 @@ namespace PageSetup {
 			return TObjectHelper.ClassNameIs(Self, Name);
 		}
 		
-		public static ClassReference ClassParent(PageSetupMetaclass Self) {
+		public static _TClass ClassParent(PageSetupMetaclass Self) {
 			return TObjectHelper.ClassParent(Self);
 		}
 		
@@ -100,7 +94,7 @@ namespace PageSetup {
 			return TObjectHelper.ClassInfo(Self);
 		}
 		
-		public static bool InheritsFrom(PageSetupMetaclass Self, ClassReference AClass) {
+		public static bool InheritsFrom(PageSetupMetaclass Self, _TClass AClass) {
 			return TObjectHelper.InheritsFrom(Self, AClass);
 		}
 		
@@ -127,7 +121,7 @@ namespace PageSetup {
 		#region Nested type: PageSetupMetaclass
 		[ComVisible(false)]
 		[CLSCompliant(false)]
-		public class PageSetupMetaclass : ClassReference 
+		public class PageSetupMetaclass : _TClass 
 		{	
 			public static PageSetupMetaclass Prototype;
 
@@ -141,8 +135,7 @@ namespace PageSetup {
 			}
 			
 			public virtual object CreateInstance() {
-				var e = (object)new TPageSetup();
-				return e;
+				return new TPageSetup();
 			}
 		}
 		#endregion

@@ -24,7 +24,7 @@ namespace WinForm1
         System.Windows.Forms.MenuItem mnuEdit_Copy;
         System.Windows.Forms.MenuItem mnuEdit_Paste;
         System.Windows.Forms.MenuItem mnuFormat;
-        System.Windows.Forms.MenuItem mnuFormat_Chacacter;
+        System.Windows.Forms.MenuItem mnuFormat_Character;
         System.Windows.Forms.MenuItem mnuFormat_Paragraph;
         System.Windows.Forms.MenuItem mnuFormat_Style;
         System.Windows.Forms.MenuItem mnuLabel;
@@ -75,7 +75,7 @@ namespace WinForm1
             this.mnuEdit_Copy = new System.Windows.Forms.MenuItem();
             this.mnuEdit_Paste = new System.Windows.Forms.MenuItem();
             this.mnuFormat = new System.Windows.Forms.MenuItem();
-            this.mnuFormat_Chacacter = new System.Windows.Forms.MenuItem();
+            this.mnuFormat_Character = new System.Windows.Forms.MenuItem();
             this.mnuFormat_Paragraph = new System.Windows.Forms.MenuItem();
             this.mnuFormat_Style = new System.Windows.Forms.MenuItem();
             this.mnuLabel = new System.Windows.Forms.MenuItem();
@@ -176,14 +176,14 @@ namespace WinForm1
             // mnuFormat
             // 
             this.mnuFormat.Index = 2;
-            this.mnuFormat.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] { this.mnuFormat_Chacacter, this.mnuFormat_Paragraph, this.mnuFormat_Style });
+            this.mnuFormat.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] { this.mnuFormat_Character, this.mnuFormat_Paragraph, this.mnuFormat_Style });
             this.mnuFormat.Text = "F&ormat";
             // 
-            // mnuFormat_Chacacter
+            // mnuFormat_Character
             // 
-            this.mnuFormat_Chacacter.Index = 0;
-            this.mnuFormat_Chacacter.Text = "&Character...";
-            this.mnuFormat_Chacacter.Click += new System.EventHandler(this.mnuFormat_Chacacter_Click);
+            this.mnuFormat_Character.Index = 0;
+            this.mnuFormat_Character.Text = "&Character...";
+            this.mnuFormat_Character.Click += new System.EventHandler(this.mnuFormat_Character_Click);
             // 
             // mnuFormat_Paragraph
             // 
@@ -276,12 +276,12 @@ namespace WinForm1
             this.Menu = this.mainMenu1;
             this.Name = "TWinForm1";
             this.Text = "TX Text Control - Label Printer";
-            this.Load += new System.EventHandler(Form1_Load);
+            this.Load += new System.EventHandler(TWinForm1_Load);
             this.ResumeLayout(false);
         }
         #endregion
 
-        private void Form1_Load(object sender, System.EventArgs e)
+        private void TWinForm1_Load(object sender, System.EventArgs e)
         {
             // The bars are attached here, after InitializeComponent has created both the bars and
             // the text control.
@@ -338,7 +338,7 @@ namespace WinForm1
             TextControl1.Paste();
         }
 
-        private void mnuFormat_Chacacter_Click(object sender, System.EventArgs e)
+        private void mnuFormat_Character_Click(object sender, System.EventArgs e)
         {
             TextControl1.FontDialog();
         }
@@ -359,11 +359,10 @@ namespace WinForm1
             dlgInsertLabelGroup.PageHeight = TextControl1.PageSize.Height;
             dlgInsertLabelGroup.PageWidth = TextControl1.PageSize.Width;
             dlgInsertLabelGroup.ShowDialog();
-            int i, j;
-            for (i = 1; i <= dlgInsertLabelGroup.NoOfRows; i++)
+            for (int i = 1; i <= dlgInsertLabelGroup.NoOfRows; i++)
             {
                 
-                for (j = 1; j <= dlgInsertLabelGroup.NoOfColumns; j++)
+                for (int j = 1; j <= dlgInsertLabelGroup.NoOfColumns; j++)
                 {
                     // Positions are in millimetres, cell (1,1) at the page margins. With margin
                     // 10, label width 60 and gap 5, column 3 starts at 10 + 2 * 65 = 140 mm.
@@ -394,11 +393,9 @@ namespace WinForm1
 
         private void mnuLabel_FillIn_Click(object sender, System.EventArgs e)
         {
-            TXTextControl.TextFrame oTextFrame;
             int x = 0;
-            foreach (Object item in TextControl1.TextFrames)
+            foreach (TXTextControl.TextFrame oTextFrame in TextControl1.TextFrames)
             {
-                oTextFrame = item as TXTextControl.TextFrame;
                 // Numbering starts at 0 and follows the order in which the TextFrames collection
                 // enumerates frames, not their position on the page.
                 oTextFrame.Selection.Text = "Text Frame #" + x.ToString();
