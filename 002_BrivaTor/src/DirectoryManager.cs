@@ -17,8 +17,7 @@ public class DirectoryManager
         // The label is the last path segment, so "C:\Samples\Help" shows "Help". A trailing
         // backslash gives an empty label.
         string[] Parts = Path.Split('\\');
-        System.Windows.Forms.TreeNode dirNode;
-        dirNode = HomeDirTree.Nodes.Add(Parts[Parts.Length - 1]);
+        System.Windows.Forms.TreeNode dirNode = HomeDirTree.Nodes.Add(Parts[Parts.Length - 1]);
 
         // Name carries the full path, which RecurseDirectories reads back to list the children.
         dirNode.Name = Path;
@@ -35,7 +34,7 @@ public class DirectoryManager
     private static void RecurseDirectories(System.Windows.Forms.TreeNode RootNode)
     {
 
-        System.IO.DirectoryInfo rootInfo = new DirectoryInfo(@RootNode.Name);
+        System.IO.DirectoryInfo rootInfo = new DirectoryInfo(RootNode.Name);
         System.IO.DirectoryInfo[] myChildrenDirs;
         try
         {
@@ -50,7 +49,7 @@ public class DirectoryManager
         if (myChildrenDirs.Length > 0)
         {
 
-            foreach (System.IO.DirectoryInfo info in rootInfo.GetDirectories())
+            foreach (System.IO.DirectoryInfo info in myChildrenDirs)
             {
                 // Project folders get image 1 and are not descended into.
                 if (checkDir(info.FullName))

@@ -573,7 +573,7 @@ namespace BrivaTor
  
 		#endregion
 
-		private void pictureBox6_Click(object sender, System.EventArgs e)
+		private void pbGettingStarted_Click(object sender, System.EventArgs e)
 		{
 			OpenWebSite("http://www.obtezo.example/in/gettingstarted.htm");
 		}
@@ -680,7 +680,7 @@ namespace BrivaTor
 
 			// Draws the panel behind the sample tabs, covering x 200–686 and y 145–380. The
 			// location text at y 360 falls inside it, and the help text at y 390 falls below it.
-			DrawRoundRect(g, bPen, (float)200, (float)145, (float)486, (float)235, (float)5);
+			DrawRoundRect(g, bPen, 200, 145, 486, 235, 5);
 			
 
 			// http://www.codeproject.com/GDI-plus/SmoothingCurves.asp
@@ -689,22 +689,22 @@ namespace BrivaTor
 
 			// productversion 
 			Brush StrBrush = new SolidBrush(Color.FromArgb(27,31,71));  // Schrift  
-			using (Font font = new Font("Arial", 13)) g.DrawString(sProductVersion + sTechnology + sVersionNo, font, StrBrush, (float)10, (float)90);
+			using (Font font = new Font("Arial", 13)) g.DrawString(sProductVersion + sTechnology + sVersionNo, font, StrBrush, 10, 90);
 
 			// copyright
 			Brush StrBrush2 = new SolidBrush(Color.White);  // Schrift  
 			// The year is taken from the clock at every paint.
 			using (Font font = new Font("Arial", 6)) g.DrawString("© Copyright " + System.DateTime.Now.Year.ToString() + " , The NortaDex Europe GmbH. All rights reserved.", 
-				font, StrBrush2, (float)421, (float)450);
+				font, StrBrush2, 421, 450);
 
 				
 			// Create string 			
 			Brush StrBrush3 = new SolidBrush(Color.White);  // Schrift   
-			using (Font font = new Font("Arial", 8)) g.DrawString(sHelpText, font, StrBrush3, (float)(200 +  7), (float)390);
+			using (Font font = new Font("Arial", 8)) g.DrawString(sHelpText, font, StrBrush3, 200 + 7, 390);
 
 			// Create string 			
 			Brush StrBrush4 = new SolidBrush(Color.Black);  // Schrift   
-			using (Font font = new Font("Arial", 7, FontStyle.Bold)) g.DrawString(sLocationText, font, StrBrush4, (float)(200 + 7), (float)360);
+			using (Font font = new Font("Arial", 7, FontStyle.Bold)) g.DrawString(sLocationText, font, StrBrush4, 200 + 7, 360);
 			bPen.Dispose(); StrBrush.Dispose(); StrBrush2.Dispose(); StrBrush3.Dispose(); StrBrush4.Dispose();
 	
 	
@@ -978,7 +978,7 @@ namespace BrivaTor
 			this.pbGettingStarted.TabStop = false;
 			this.toolTip1.SetToolTip(this.pbGettingStarted, "Open the getting started tutorial on www.obtezo.example");
 			this.pbGettingStarted.MouseLeave += new System.EventHandler(this.pbGettingStarted_MouseLeave);
-			this.pbGettingStarted.Click += new System.EventHandler(this.pictureBox6_Click);
+			this.pbGettingStarted.Click += new System.EventHandler(this.pbGettingStarted_Click);
 			this.pbGettingStarted.MouseEnter += new System.EventHandler(this.pbGettingStarted_MouseEnter);
 			// 
 			// pbTitleVersion
