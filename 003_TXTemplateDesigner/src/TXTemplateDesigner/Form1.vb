@@ -1,9 +1,18 @@
+Option Strict Off
+Option Explicit On
+
 Imports System
 Imports System.Data.SqlClient
 Imports System.Data.SqlTypes
 Imports TXTextControl.DB
 Imports System.Drawing.Printing
 Imports Crownwood.Magic.Menus
+Imports System.ComponentModel
+Imports Crownwood.Magic.Common
+Imports System.Drawing.Drawing2D
+Imports TXTextControl
+Imports txTemplateDesigner.FieldProducer
+Imports ScrollBars = TXTextControl.ScrollBars
 
 Namespace TXTemplateDesigner
 Partial Public Class Form1
