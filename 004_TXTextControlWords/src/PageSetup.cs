@@ -42,7 +42,6 @@ namespace TX_Text_Control_Words
                         tx.PageMargins.Top,
                         tx.PageMargins.Bottom);
                 }
-                pd.PageSettings.Landscape = Landscape;
 
                 if (pd.ShowDialog() == DialogResult.OK)
                 {
@@ -81,7 +80,6 @@ namespace TX_Text_Control_Words
 
         private System.Drawing.Printing.PaperSize GetTxPaperSize(System.Drawing.Size DocSize, bool Landscape)
         {
-            int i;
             PrintDocument pd = new PrintDocument();
 
             int tol = 0;
@@ -94,7 +92,7 @@ namespace TX_Text_Control_Words
             PrinterSettings.PaperSizeCollection sizes = pd.PrinterSettings.PaperSizes;
             // With tol at 0 only an exact width and height match is returned; null when none
             // matches.
-            for (i = 0; i <= sizes.Count - 1; ++i)
+            for (int i = 0; i < sizes.Count; i++)
             {
                 if (System.Math.Abs(sizes[i].Height - DocSize.Height) <= tol && System.Math.Abs(sizes[i].Width - DocSize.Width) <= tol)
                     return sizes[i];

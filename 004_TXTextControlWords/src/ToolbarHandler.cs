@@ -14,9 +14,7 @@ namespace TX_Text_Control_Words
 
         public void EnableToolbarButtons()
         {
-            bool docOpen;
-
-            docOpen = MainForm.ActiveMdiChild != null ? true : false;
+            bool docOpen = MainForm.ActiveMdiChild != null;
 
 
             // These four buttons depend only on whether a document is open; the rest also follow
