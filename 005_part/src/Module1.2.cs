@@ -1,564 +1,491 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+
 partial class Module1
-{    internal static unsafe void ᜅ(ᜤ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+{
+    internal static unsafe void SetBit6(ᜤ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        // Clears bit 6 (0x40) and writes value into it, keeping all other bits. enable is always
-        // true, so value alone decides. Example: 0x41 with false gives 0x01, and 0x01 with true
+        // Clears bit 6 (0x40) and writes value into it, keeping all other bits. Example: 0x41 with false gives 0x01, and 0x01 with true
         // gives 0x41.
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x40u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 6));
+        *(int*)flags = (int)(*(uint*)flags & ~0x40u | (value ? 1u : 0u) << 6);
     }
 
     /// <summary>
     /// Same pattern as the method above, for bit 7 (0x80).
     /// </summary>
-    internal static unsafe void ᜆ(ᜤ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit7(ᜤ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x80u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 7));
+        *(int*)flags = (int)(*(uint*)flags & ~0x80u | (value ? 1u : 0u) << 7);
     }
 
     /// <summary>
-    /// Mask 5 is bits 0 and 2; true when either is set. mh clears the same two bits.
+    /// Mask 5 is bits 0 and 2; true when either is set. ClearBits0And2 clears the same two bits.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool oi(ᜤ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBits0Or2(ᜤ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 5u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 5u) != 0;
     }
 
     /// <summary>
-    /// Mask 10 is bits 1 and 3; true when either is set. oj clears the same two bits.
+    /// Mask 10 is bits 1 and 3; true when either is set. ClearBits1And3 clears the same two bits.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ok(ᜤ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBits1Or3(ᜤ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 10u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 10u) != 0;
     }
 
     /// <summary>
-    /// Mask 1312 (0x520) is bits 5, 8 and 10. Unlike op, bit 4 is not tested.
+    /// Mask 1312 (0x520) is bits 5, 8 and 10. Unlike HasBits4Or5Or8Or10, bit 4 is not tested.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool om(ᜤ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBits5Or8Or10(ᜤ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 1312u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 1312u) != 0;
     }
 
     /// <summary>
-    /// Mask 1328 (0x530) is bits 4, 5, 8 and 10, the same bits ol clears.
+    /// Mask 1328 (0x530) is bits 4, 5, 8 and 10, the same bits ClearBits4And5And8And10 clears.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool op(ᜤ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBits4Or5Or8Or10(ᜤ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 1328u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 1328u) != 0;
     }
 
     /// <summary>
-    /// Mask 704 (0x2C0) is bits 6, 7 and 9, the same bits oo clears.
+    /// Mask 704 (0x2C0) is bits 6, 7 and 9, the same bits ClearBits6And7And9 clears.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool oq(ᜤ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBits6Or7Or9(ᜤ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 704u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 704u) != 0;
     }
 
     /// <summary>
-    /// Clears bits 0 and 2, the bits oi tests.
+    /// Clears bits 0 and 2, the bits HasBits0Or2 tests.
     /// </summary>
-    internal static unsafe void mh(ᜤ* flags)
+    internal static unsafe void ClearBits0And2(ᜤ* flags)
     {
-        *(global::System.Int32*)flags = ((global::System.Int32)((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x5u))));
+        *(int*)flags = (int)(*(uint*)flags & ~0x5u);
     }
 
     /// <summary>
-    /// Clears bits 1 and 3, the bits ok tests.
+    /// Clears bits 1 and 3, the bits HasBits1Or3 tests.
     /// </summary>
-    internal static unsafe void oj(ᜤ* flags)
+    internal static unsafe void ClearBits1And3(ᜤ* flags)
     {
-        *(global::System.Int32*)flags = ((global::System.Int32)((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0xau))));
+        *(int*)flags = (int)(*(uint*)flags & ~0xau);
     }
 
     /// <summary>
-    /// Clears bits 4, 5, 8 and 10, the bits op tests.
+    /// Clears bits 4, 5, 8 and 10, the bits HasBits4Or5Or8Or10 tests.
     /// </summary>
-    internal static unsafe void ol(ᜤ* flags)
+    internal static unsafe void ClearBits4And5And8And10(ᜤ* flags)
     {
-        *(global::System.Int32*)flags = ((global::System.Int32)((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x530u))));
+        *(int*)flags = (int)(*(uint*)flags & ~0x530u);
     }
 
     /// <summary>
-    /// Clears bits 6, 7 and 9, the bits oq tests.
+    /// Clears bits 6, 7 and 9, the bits HasBits6Or7Or9 tests.
     /// </summary>
-    internal static unsafe void oo(ᜤ* flags)
+    internal static unsafe void ClearBits6And7And9(ᜤ* flags)
     {
-        *(global::System.Int32*)flags = ((global::System.Int32)((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x2c0u))));
+        *(int*)flags = (int)(*(uint*)flags & ~0x2c0u);
     }
 
     /// <summary>
     /// Copies the whole word and returns flags so calls can be chained.
     /// </summary>
-    internal static unsafe ᜤ* mj(ᜤ* flags, ᜤ* other)
+    internal static unsafe ᜤ* Assign(ᜤ* flags, ᜤ* other)
     {
-        *(global::System.Int32*)flags = *(global::System.Int32*)other;
-        ᜤ* result = flags;
-        return result;
+        *(int*)flags = *(int*)other;
+        return flags;
     }
 
-    internal static unsafe ᜤ* ni(ᜤ* flags, global::System.UInt32* value)
+    internal static unsafe ᜤ* Assign(ᜤ* flags, uint* value)
     {
-        *(global::System.Int32*)flags = *(global::System.Int32*)value;
-        ᜤ* result = flags;
-        return result;
+        *(int*)flags = *(int*)value;
+        return flags;
     }
 
     /// <summary>
     /// ANDs mask into flags in place: every bit clear in mask is cleared. Returns flags for
     /// chaining.
     /// </summary>
-    internal static unsafe ᜤ* ᜁ(ᜤ* flags, global::System.UInt32* mask)
+    internal static unsafe ᜤ* AndAssign(ᜤ* flags, uint* mask)
     {
-        *(global::System.UInt32*)flags &= *(global::System.UInt32*)mask;
-        ᜤ* result = flags;
-        return result;
+        *(uint*)flags &= *(uint*)mask;
+        return flags;
     }
 
     /// <summary>
     /// ORs other into flags in place; bits already set stay set.
     /// </summary>
-    internal static unsafe ᜤ* ᜁ(ᜤ* flags, ᜤ* other)
+    internal static unsafe ᜤ* OrAssign(ᜤ* flags, ᜤ* other)
     {
-        *(global::System.UInt32*)flags |= *(global::System.UInt32*)other;
-        ᜤ* result = flags;
-        return result;
+        *(uint*)flags |= *(uint*)other;
+        return flags;
     }
 
     /// <summary>
     /// XOR of the two words: zero means they are equal; otherwise each set bit marks a position
     /// where they differ. Example: 0x5 and 0x4 give 0x1.
     /// </summary>
-    internal static unsafe global::System.UInt32 mk(ᜤ* flags, ᜤ* other)
+    internal static unsafe uint Xor(ᜤ* flags, ᜤ* other)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags ^ *(global::System.Int32*)other);
-        return result;
+        return (uint)(*(int*)flags ^ *(int*)other);
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool nj(ᜤ* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreEqual(ᜤ* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags == *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags == *(int*)value;
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ml(ᜤ* flags, ᜤ* other)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreNotEqual(ᜤ* flags, ᜤ* other)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags != *(global::System.Int32*)other;
-        return result;
+        return *(int*)flags != *(int*)other;
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool os(ᜤ* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreNotEqual(ᜤ* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags != *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags != *(int*)value;
     }
 
     /// <summary>
     /// Reinterprets the word as unsigned, so a word with bit 31 set comes back above Int32.MaxValue
     /// instead of negative.
     /// </summary>
-    internal static unsafe global::System.UInt32 mi(ᜤ* flags)
+    internal static unsafe uint ToUInt32(ᜤ* flags)
     {
-        global::System.UInt32 value = (global::System.UInt32)*(global::System.Int32*)flags;
-        return value;
+        return *(uint*)flags;
     }
 
     /// <summary>
     /// Reads bit 2. The word is cast to unsigned before the shift.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜄ(ᜦ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit2(ᜦ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 2) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 2 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 3.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜅ(ᜦ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit3(ᜦ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 3) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 3 & 1u) != 0;
     }
 
     /// <summary>
     /// Needs bits 0 and 3 both set (mask 9). Comparing with 9 rather than with zero is what rejects
     /// a word with only one of them: 0x1 or 0x8 alone gives false, 0x9 gives true.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool mn(ᜦ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBits0And3(ᜦ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 9u) == 9u;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 9u) == 9u;
     }
 
     /// <summary>
     /// Returns the AND of the two words; neither record is written.
     /// </summary>
-    internal static unsafe global::System.UInt32 mp(ᜦ.ᜀ* flags, ᜦ.ᜀ* other)
+    internal static unsafe uint And(ᜦ.ᜀ* flags, ᜦ.ᜀ* other)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags & *(global::System.Int32*)other);
-        return result;
+        return (uint)(*(int*)flags & *(int*)other);
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool nn(ᜦ.ᜀ* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreEqual(ᜦ.ᜀ* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags == *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags == *(int*)value;
     }
 
     /// <summary>
     /// Reads bit 0.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool no(ᜦ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit0(ᜦ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 1.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜁ(ᜦ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit1(ᜦ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 1) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 1 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 2.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜂ(ᜦ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit2(ᜦ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 2) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 2 & 1u) != 0;
     }
 
     /// <summary>
     /// Writes value into bit 0 only; bits 1 and 2 read above keep their values.
     /// </summary>
-    internal static unsafe void ᜁ(ᜦ.ᜁ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit0(ᜦ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x1u))) | (global::System.UInt32)((value && enable) ? 1u : 0u));
+        *(int*)flags = (int)(*(uint*)flags & ~0x1u | (value ? 1u : 0u));
     }
 
     /// <summary>
     /// Returns flags AND mask; flags is not written.
     /// </summary>
-    internal static unsafe global::System.UInt32 mu(ᜦ.ᜁ* flags, global::System.UInt32* mask)
+    internal static unsafe uint And(ᜦ.ᜁ* flags, uint* mask)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags & *(global::System.Int32*)mask);
-        return result;
+        return (uint)(*(int*)flags & *(int*)mask);
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜁ(ᜦ.ᜁ* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreNotEqual(ᜦ.ᜁ* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags != *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags != *(int*)value;
     }
 
     /// <summary>
     /// Reads bit 0.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜃ(ᜧ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit0(ᜧ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 4.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜄ(ᜧ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit4(ᜧ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 4) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 4 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 5.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜅ(ᜧ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit5(ᜧ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 5) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 5 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 6.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜆ(ᜧ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit6(ᜧ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 6) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 6 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 7.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜇ(ᜧ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit7(ᜧ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 7) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 7 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 9.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜈ(ᜧ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit9(ᜧ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 9) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 9 & 1u) != 0;
     }
 
     /// <summary>
     /// Writes value into bit 0; same clear-then-set pattern as above.
     /// </summary>
-    internal static unsafe void ᜂ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit0(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x1u))) | (global::System.UInt32)((value && enable) ? 1u : 0u));
+        *(int*)flags = (int)(*(uint*)flags & ~0x1u | (value ? 1u : 0u));
     }
 
     /// <summary>
     /// Writes bit 1.
     /// </summary>
-    internal static unsafe void ᜃ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit1(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x2u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 1));
+        *(int*)flags = (int)(*(uint*)flags & ~0x2u | (value ? 1u : 0u) << 1);
     }
 
     /// <summary>
     /// Writes bit 3.
     /// </summary>
-    internal static unsafe void ᜄ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit3(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x8u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 3));
+        *(int*)flags = (int)(*(uint*)flags & ~0x8u | (value ? 1u : 0u) << 3);
     }
 
     /// <summary>
     /// Writes bit 4.
     /// </summary>
-    internal static unsafe void ᜅ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit4(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x10u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 4));
+        *(int*)flags = (int)(*(uint*)flags & ~0x10u | (value ? 1u : 0u) << 4);
     }
 
     /// <summary>
     /// Writes bit 5.
     /// </summary>
-    internal static unsafe void ᜆ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit5(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x20u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 5));
+        *(int*)flags = (int)(*(uint*)flags & ~0x20u | (value ? 1u : 0u) << 5);
     }
 
     /// <summary>
     /// Writes bit 6.
     /// </summary>
-    internal static unsafe void ᜇ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit6(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x40u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 6));
+        *(int*)flags = (int)(*(uint*)flags & ~0x40u | (value ? 1u : 0u) << 6);
     }
 
     /// <summary>
     /// Writes bit 7.
     /// </summary>
-    internal static unsafe void ᜈ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit7(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x80u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 7));
+        *(int*)flags = (int)(*(uint*)flags & ~0x80u | (value ? 1u : 0u) << 7);
     }
 
     /// <summary>
     /// Writes bit 9.
     /// </summary>
-    internal static unsafe void ᜉ(ᜧ.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit9(ᜧ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x200u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 9));
+        *(int*)flags = (int)(*(uint*)flags & ~0x200u | (value ? 1u : 0u) << 9);
     }
 
     /// <summary>
     /// ANDs mask into flags in place and returns flags.
     /// </summary>
-    internal static unsafe ᜧ.ᜀ* ᜁ(ᜧ.ᜀ* flags, global::System.UInt32* mask)
+    internal static unsafe ᜧ.ᜀ* AndAssign(ᜧ.ᜀ* flags, uint* mask)
     {
-        *(global::System.UInt32*)flags &= *(global::System.UInt32*)mask;
-        ᜧ.ᜀ* result = flags;
-        return result;
+        *(uint*)flags &= *(uint*)mask;
+        return flags;
     }
 
     /// <summary>
     /// Returns flags AND mask; flags is not written.
     /// </summary>
-    internal static unsafe global::System.UInt32 nq(ᜧ.ᜀ* flags, global::System.UInt32* mask)
+    internal static unsafe uint And(ᜧ.ᜀ* flags, uint* mask)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags & *(global::System.Int32*)mask);
-        return result;
+        return (uint)(*(int*)flags & *(int*)mask);
     }
 
     /// <summary>
     /// Reads bit 0.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜅ(ᜧ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit0(ᜧ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 1.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜆ(ᜧ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit1(ᜧ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 1) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 1 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 3.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜇ(ᜧ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit3(ᜧ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 3) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 3 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 4.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜈ(ᜧ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit4(ᜧ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 4) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 4 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 5.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜉ(ᜧ.ᜁ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit5(ᜧ.ᜁ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 5) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 5 & 1u) != 0;
     }
 
-    internal static unsafe ᜧ.ᜁ* ᜀ(ᜧ.ᜁ* flags, global::System.UInt32 value)
+    internal static unsafe ᜧ.ᜁ* Assign(ᜧ.ᜁ* flags, uint value)
     {
-        *(global::System.Int32*)flags = (global::System.Int32)value;
+        *(int*)flags = (int)value;
         return flags;
     }
 
-    internal static unsafe ᜧ.ᜁ* na(ᜧ.ᜁ* flags, ᜧ.ᜁ* other)
+    internal static unsafe ᜧ.ᜁ* Assign(ᜧ.ᜁ* flags, ᜧ.ᜁ* other)
     {
-        *(global::System.Int32*)flags = *(global::System.Int32*)other;
-        ᜧ.ᜁ* result = flags;
-        return result;
+        *(int*)flags = *(int*)other;
+        return flags;
     }
 
     /// <summary>
     /// ANDs mask into flags in place and returns flags.
     /// </summary>
-    internal static unsafe ᜧ.ᜁ* ᜁ(ᜧ.ᜁ* flags, global::System.UInt32* mask)
+    internal static unsafe ᜧ.ᜁ* AndAssign(ᜧ.ᜁ* flags, uint* mask)
     {
-        *(global::System.UInt32*)flags &= *(global::System.UInt32*)mask;
-        ᜧ.ᜁ* result = flags;
-        return result;
+        *(uint*)flags &= *(uint*)mask;
+        return flags;
     }
 
     /// <summary>
     /// ORs mask into flags in place and returns flags.
     /// </summary>
-    internal static unsafe ᜧ.ᜁ* ᜂ(ᜧ.ᜁ* flags, global::System.UInt32* mask)
+    internal static unsafe ᜧ.ᜁ* OrAssign(ᜧ.ᜁ* flags, uint* mask)
     {
-        *(global::System.UInt32*)flags |= *(global::System.UInt32*)mask;
-        ᜧ.ᜁ* result = flags;
-        return result;
+        *(uint*)flags |= *(uint*)mask;
+        return flags;
     }
 
     /// <summary>
     /// Returns flags AND mask; flags is not written.
     /// </summary>
-    internal static unsafe global::System.UInt32 nc(ᜧ.ᜁ* flags, global::System.UInt32* mask)
+    internal static unsafe uint And(ᜧ.ᜁ* flags, uint* mask)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags & *(global::System.Int32*)mask);
-        return result;
+        return (uint)(*(int*)flags & *(int*)mask);
     }
 
     /// <summary>
     /// Returns flags OR mask without storing it; flags is unchanged.
     /// </summary>
-    internal static unsafe global::System.UInt32 ot(ᜧ.ᜁ* flags, global::System.UInt32* mask)
+    internal static unsafe uint Or(ᜧ.ᜁ* flags, uint* mask)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags | *(global::System.Int32*)mask);
-        return result;
+        return (uint)(*(int*)flags | *(int*)mask);
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ou(ᜧ.ᜁ* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreNotEqual(ᜧ.ᜁ* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags != *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags != *(int*)value;
     }
 
     /// <summary>
@@ -569,107 +496,94 @@ partial class Module1
     {
         ᜀ(other, false);
         ᜀ(flags, other);
-        ᜦ.ᜁ* result = flags;
-        return result;
+        return flags;
     }
 
     /// <summary>
     /// Sets bit 0 of other in place before passing it on, so the caller's record changes too.
     /// </summary>
-    internal static unsafe ᜦ.ᜁ* ᜂ(ᜦ.ᜁ* flags, ᜦ.ᜁ* other)
+    internal static unsafe ᜦ.ᜁ* AssignWithBit0(ᜦ.ᜁ* flags, ᜦ.ᜁ* other)
     {
-        ᜁ(other, true);
+        SetBit0(other, true);
         ᜀ(flags, other);
-        ᜦ.ᜁ* result = flags;
-        return result;
+        return flags;
     }
 
     /// <summary>
     /// Clears bit 0 of other in place before passing it on, so the caller's record changes too.
     /// </summary>
-    internal static unsafe ᜦ.ᜁ* ᜃ(ᜦ.ᜁ* flags, ᜦ.ᜁ* other)
+    internal static unsafe ᜦ.ᜁ* AssignWithoutBit0(ᜦ.ᜁ* flags, ᜦ.ᜁ* other)
     {
-        ᜁ(other, false);
+        SetBit0(other, false);
         ᜀ(flags, other);
-        ᜦ.ᜁ* result = flags;
-        return result;
+        return flags;
     }
 
     /// <summary>
     /// Reads bit 0.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜀ(ᝄ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit0(ᝄ* flags)
     {
-        global::System.Boolean isSet = (*(global::System.Int32*)flags & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(int*)flags & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 1.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜁ(ᝄ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit1(ᝄ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 1) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 1 & 1u) != 0;
     }
 
     /// <summary>
     /// Writes value into bit 1, keeping the other bits.
     /// </summary>
-    internal static unsafe void ᜀ(ᝄ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit1(ᝄ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x2u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 1));
+        *(int*)flags = (int)(*(uint*)flags & ~0x2u | (value ? 1u : 0u) << 1);
     }
 
     /// <summary>
     /// Writes value into bit 2, keeping the other bits.
     /// </summary>
-    internal static unsafe void ᜁ(ᝄ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit2(ᝄ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x4u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 2));
+        *(int*)flags = (int)(*(uint*)flags & ~0x4u | (value ? 1u : 0u) << 2);
     }
 
     /// <summary>
     /// Clears every bit at once and returns flags for chaining.
     /// </summary>
-    internal static unsafe ᝄ* pb(ᝄ* flags)
+    internal static unsafe ᝄ* Zero(ᝄ* flags)
     {
-        *(global::System.Int32*)flags = 0;
+        *(int*)flags = 0;
         return flags;
     }
 
     /// <summary>
     /// ORs mask into flags in place and returns flags.
     /// </summary>
-    internal static unsafe ᝄ* ᜀ(ᝄ* flags, global::System.UInt32* mask)
+    internal static unsafe ᝄ* OrAssign(ᝄ* flags, uint* mask)
     {
-        *(global::System.UInt32*)flags |= *(global::System.UInt32*)mask;
-        ᝄ* result = flags;
-        return result;
+        *(uint*)flags |= *(uint*)mask;
+        return flags;
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool pc(ᝄ* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreNotEqual(ᝄ* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags != *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags != *(int*)value;
     }
 
     /// <summary>
     /// Reads bit 6.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜆ(ᜦ.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit6(ᜦ.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 6) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 6 & 1u) != 0;
     }
 
     /// <summary>
@@ -677,235 +591,227 @@ partial class Module1
     /// ignores initialSize. Returns true whenever a heap exists after the call, including one made
     /// by an earlier call.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool kz(global::System.UInt64 initialSize)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CreatePrivateHeap(ulong initialSize)
     {
-        if (ei == null)
+        if (PrivateHeap == null)
         {
-            ei = ᜀ(0u, initialSize, 0ul);
+            PrivateHeap = HeapCreate(0u, initialSize, 0ul);
         }
 
-        global::System.Boolean created = ei != null;
-        global::System.Boolean result = created;
-        return result;
+        return PrivateHeap != null;
     }
 
     /// <summary>
-    /// Destroys the heap and sets ei to null so a later kz can create a new one. Does nothing when
-    /// there is no heap, so a second call is harmless. Until kz runs again, ᜁ(void*) ignores its
-    /// block and la returns false.
+    /// Destroys the heap and sets PrivateHeap to null so a later CreatePrivateHeap can create a new
+    /// one. Does nothing when there is no heap, so a second call is harmless. Until
+    /// CreatePrivateHeap runs again, FreeFromPrivateHeap ignores its block and
+    /// ValidatePrivateHeapBlock returns false.
     /// </summary>
-    internal static unsafe void ᜀ()
+    internal static unsafe void DestroyPrivateHeap()
     {
-        if (ei != null)
+        if (PrivateHeap != null)
         {
-            ᜃ(ei);
-            ei = null;
+            HeapDestroy(PrivateHeap);
+            PrivateHeap = null;
         }
     }
 
     /// <summary>
     /// A null block or a missing heap makes this a no-op, so null may be passed.
     /// </summary>
-    internal static unsafe void ᜁ(void* block)
+    internal static unsafe void FreeFromPrivateHeap(void* block)
     {
-        if ((block != null) && (ei != null))
+        if ((block != null) && (PrivateHeap != null))
         {
-            xo(ei, 0u, block);
+            HeapFree(PrivateHeap, 0u, block);
         }
     }
 
     /// <summary>
-    /// Returns false without touching block when there is no heap; otherwise true only when ᜀ(ei,
-    /// 0, block) returns nonzero.
+    /// Returns false without touching block when there is no heap; otherwise true only when
+    /// HeapValidate(PrivateHeap, 0, block) returns nonzero.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool la(void* block)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool ValidatePrivateHeapBlock(void* block)
     {
-        global::System.Boolean succeeded = (ei != null) ? (ᜀ(ei, 0u, block) != 0) : false;
-        global::System.Boolean result = succeeded;
-        return result;
+        return PrivateHeap != null && HeapValidate(PrivateHeap, 0u, block) != 0;
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜂ(void* block, global::System.UInt64 size)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool ᜂ(void* block, ulong size)
     {
-        global::System.Boolean result = ᜁ(block, size);
-        return result;
+        return ᜁ(block, size);
     }
 
     /// <summary>
     /// Copies only the leading 32-bit word of source; anything after it in target is left as it
     /// was.
     /// </summary>
-    [global::System.Runtime.CompilerServices.SpecialName]
-    internal static unsafe ae* ᜀ(ae* target, ae* source)
+    [SpecialName]
+    internal static unsafe ae* CopyFrom(ae* target, ae* source)
     {
-        *(global::System.Int32*)target = (global::System.Int32)*(global::System.Int32*)source;
+        *(int*)target = *(int*)source;
         return target;
     }
 
-    [global::System.Runtime.CompilerServices.SpecialName]
-    internal static unsafe af* ᜀ(af* target, af* source)
+    [SpecialName]
+    internal static unsafe af* CopyFrom(af* target, af* source)
     {
-        *(global::System.Int32*)target = (global::System.Int32)*(global::System.Int32*)source;
+        *(int*)target = *(int*)source;
         return target;
     }
 
-    internal static unsafe ag.ᜀ* ᜀ(ag.ᜀ* flags)
+    internal static unsafe ag.ᜀ* Zero(ag.ᜀ* flags)
     {
-        *(global::System.Int32*)flags = 0;
+        *(int*)flags = 0;
         return flags;
     }
 
-    internal static unsafe ah.ᜀ* ᜀ(ah.ᜀ* flags)
+    internal static unsafe ah.ᜀ* Zero(ah.ᜀ* flags)
     {
-        *(global::System.Int32*)flags = 0;
+        *(int*)flags = 0;
         return flags;
     }
 
     /// <summary>
-    /// The count 32 here matches the one used by qi and ᜁ(ai*, ai*), so all three must change
-    /// together if ai changes size.
+    /// The count 32 here matches the one used by CopyFrom and MoveFrom(ai*, ai*), so all three must
+    /// change together if ai changes size.
     /// </summary>
-    internal static unsafe void ᜀ(ai* buffer)
+    internal static unsafe void Clear(ai* buffer)
     {
-        ᜀ(buffer, 0, 32ul);
+        FillMemory(buffer, 0, 32ul);
     }
 
     /// <summary>
-    /// The leading 64-bit field is read and passed to ᜁ before ᜀ(buffer) runs. Swapping the two
-    /// calls would pass whatever ᜀ(buffer) leaves in that field instead.
+    /// The leading 64-bit field is read and passed to ReleaseHandle before Clear(buffer) runs.
+    /// Swapping the two calls would pass whatever Clear(buffer) leaves in that field instead.
     /// </summary>
-    internal static unsafe void ᜁ(ai* buffer)
+    internal static unsafe void Release(ai* buffer)
     {
-        ᜁ(*(global::System.Int64*)buffer);
-        ᜀ(buffer);
+        ReleaseHandle(*(long*)buffer);
+        Clear(buffer);
     }
 
-    internal static unsafe ai* qh(ai* buffer)
+    internal static unsafe ai* Construct(ai* buffer)
     {
-        ᜀ(buffer);
+        Clear(buffer);
         return buffer;
     }
 
-    internal static unsafe void ᜂ(ai* buffer)
+    internal static unsafe void Destroy(ai* buffer)
     {
-        ᜁ(buffer);
+        Release(buffer);
     }
 
-    internal static unsafe ai* ᜀ(ai* buffer, ai* source)
+    internal static unsafe ai* Assign(ai* buffer, ai* source)
     {
-        ᜁ(buffer, source);
-        ai* result = buffer;
-        return result;
+        MoveFrom(buffer, source);
+        return buffer;
     }
 
     /// <summary>
-    /// The count 32 here matches qk and ᜁ(ak*, ak*); keep them in step.
+    /// The count 32 here matches CopyFrom and MoveFrom(ak*, ak*); keep them in step.
     /// </summary>
-    internal static unsafe void ᜀ(ak* buffer)
+    internal static unsafe void Clear(ak* buffer)
     {
-        ᜀ(buffer, 0, 32ul);
+        FillMemory(buffer, 0, 32ul);
     }
 
     /// <summary>
     /// Same order as the ai overload: the leading 64-bit field is passed on before the reset.
     /// </summary>
-    internal static unsafe void ᜁ(ak* buffer)
+    internal static unsafe void Release(ak* buffer)
     {
-        ᜁ(*(global::System.Int64*)buffer);
-        ᜀ(buffer);
+        ReleaseHandle(*(long*)buffer);
+        Clear(buffer);
     }
 
-    internal static unsafe ak* qj(ak* buffer)
+    internal static unsafe ak* Construct(ak* buffer)
     {
-        ᜀ(buffer);
+        Clear(buffer);
         return buffer;
     }
 
-    internal static unsafe void ᜂ(ak* buffer)
+    internal static unsafe void Destroy(ak* buffer)
     {
-        ᜁ(buffer);
+        Release(buffer);
     }
 
-    internal static unsafe ak* ᜀ(ak* buffer, ak* source)
+    internal static unsafe ak* Assign(ak* buffer, ak* source)
     {
-        ᜁ(buffer, source);
-        ak* result = buffer;
-        return result;
+        MoveFrom(buffer, source);
+        return buffer;
     }
 
     internal static unsafe al* ql(al* buffer, al* source)
     {
         ᜀ(buffer, source);
-        al* result = buffer;
-        return result;
+        return buffer;
     }
 
     /// <summary>
-    /// The count 36 here matches qo and ᜁ(am*, am*); keep them in step.
+    /// The count 36 here matches CopyFrom and MoveFrom(am*, am*); keep them in step.
     /// </summary>
-    internal static unsafe void ᜀ(am* buffer)
+    internal static unsafe void Clear(am* buffer)
     {
-        ᜀ(buffer, 0, 36ul);
+        FillMemory(buffer, 0, 36ul);
     }
 
     /// <summary>
     /// Same order as the ai overload: the leading 64-bit field is passed on before the reset.
     /// </summary>
-    internal static unsafe void ᜁ(am* buffer)
+    internal static unsafe void Release(am* buffer)
     {
-        ᜁ(*(global::System.Int64*)buffer);
-        ᜀ(buffer);
+        ReleaseHandle(*(long*)buffer);
+        Clear(buffer);
     }
 
-    internal static unsafe am* qn(am* buffer)
+    internal static unsafe am* Construct(am* buffer)
     {
-        ᜀ(buffer);
+        Clear(buffer);
         return buffer;
     }
 
-    internal static unsafe void ᜂ(am* buffer)
+    internal static unsafe void Destroy(am* buffer)
     {
-        ᜁ(buffer);
+        Release(buffer);
     }
 
-    internal static unsafe am* ᜀ(am* buffer, am* source)
+    internal static unsafe am* Assign(am* buffer, am* source)
     {
-        ᜁ(buffer, source);
-        am* result = buffer;
-        return result;
+        MoveFrom(buffer, source);
+        return buffer;
     }
 
-    internal static unsafe an.ᜀ* ᜀ(an.ᜀ* flags)
+    internal static unsafe an.ᜀ* Zero(an.ᜀ* flags)
     {
-        *(global::System.Int32*)flags = 0;
+        *(int*)flags = 0;
         return flags;
     }
 
     /// <summary>
     /// Copies only the leading 32-bit word; returns target for chaining.
     /// </summary>
-    [global::System.Runtime.CompilerServices.SpecialName]
-    internal static unsafe an.ᜀ* ᜀ(an.ᜀ* target, an.ᜀ* source)
+    [SpecialName]
+    internal static unsafe an.ᜀ* Assign(an.ᜀ* target, an.ᜀ* source)
     {
-        *(global::System.Int32*)target = *(global::System.Int32*)source;
+        *(int*)target = *(int*)source;
         return target;
     }
 
-    internal static unsafe void ᜀ(an* buffer)
+    internal static unsafe void Clear(an* buffer)
     {
-        ᜀ(buffer, 0, 266ul);
+        FillMemory(buffer, 0, 266ul);
     }
 
     /// <summary>
     /// Copies only the leading 32-bit word, as unsigned; returns target.
     /// </summary>
-    [global::System.Runtime.CompilerServices.SpecialName]
-    internal static unsafe ᝤ.ᜁ* ᜀ(ᝤ.ᜁ* target, ᝤ.ᜁ* source)
+    [SpecialName]
+    internal static unsafe ᝤ.ᜁ* Assign(ᝤ.ᜁ* target, ᝤ.ᜁ* source)
     {
-        *(global::System.UInt32*)target = *(global::System.UInt32*)source;
+        *(uint*)target = *(uint*)source;
         return target;
     }
 
@@ -914,26 +820,24 @@ partial class Module1
         qx(target, source, length);
     }
 
-    internal static unsafe ae* ᜀ(ae* flags, global::System.UInt32 value)
+    internal static unsafe ae* Assign(ae* flags, uint value)
     {
-        *(global::System.Int32*)flags = (global::System.Int32)value;
+        *(int*)flags = (int)value;
         return flags;
     }
 
     /// <summary>
     /// Returns flags AND mask; flags is not written.
     /// </summary>
-    internal static unsafe global::System.UInt32 ᜀ(ae* flags, global::System.UInt32* mask)
+    internal static unsafe uint And(ae* flags, uint* mask)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags & *(global::System.Int32*)mask);
-        return result;
+        return (uint)(*(int*)flags & *(int*)mask);
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool qy(ae* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreEqual(ae* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags == *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags == *(int*)value;
     }
 
     /// <summary>
@@ -941,60 +845,56 @@ partial class Module1
     /// written. When both point to the same record nothing happens, so that field is not zeroed on
     /// self-assignment.
     /// </summary>
-    internal static unsafe void qi(ai* target, ai* source)
+    internal static unsafe void CopyFrom(ai* target, ai* source)
     {
         if (target != source)
         {
-            ᜀ(target, source, 32ul);
-            *(global::System.Int64*)target = 0;
+            CopyMemory(target, source, 32ul);
+            *(long*)target = 0;
         }
     }
 
     /// <summary>
-    /// Same as qi: the target's leading 64-bit field is zeroed after the copy, and nothing happens
+    /// Same as CopyFrom(ai*, ai*): the target's leading 64-bit field is zeroed after the copy, and nothing happens
     /// when both are the same record.
     /// </summary>
-    internal static unsafe void qk(ak* target, ak* source)
+    internal static unsafe void CopyFrom(ak* target, ak* source)
     {
         if (target != source)
         {
-            ᜀ(target, source, 32ul);
-            *(global::System.Int64*)target = 0;
+            CopyMemory(target, source, 32ul);
+            *(long*)target = 0;
         }
     }
 
     /// <summary>
-    /// Same as qi but with the count 36; nothing happens when both are the same record.
+    /// Same as CopyFrom(ai*, ai*) but with the count 36; nothing happens when both are the same record.
     /// </summary>
-    internal static unsafe void qo(am* target, am* source)
+    internal static unsafe void CopyFrom(am* target, am* source)
     {
         if (target != source)
         {
-            ᜀ(target, source, 36ul);
-            *(global::System.Int64*)target = 0;
+            CopyMemory(target, source, 36ul);
+            *(long*)target = 0;
         }
     }
 
     /// <summary>
     /// Reads bit 4.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool qp(an.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit4(an.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 4) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 4 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 5.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜁ(an.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit5(an.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 5) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 5 & 1u) != 0;
     }
 
     internal static unsafe void ᜀ(ᝩ* instance)
@@ -1008,65 +908,64 @@ partial class Module1
     /// </summary>
     internal static unsafe void ᜀ(ᝩ* instance, c* source, int length)
     {
-        ᜁ(*(global::System.Int64*)instance, source, length);
+        ᜁ(*(long*)instance, source, length);
     }
 
     /// <summary>
-    /// ᜆ(instance) always runs, and runs first. Only bit 0 of options decides whether
-    /// ᜀ((void*)instance) follows; the other bits are ignored. The same pointer is returned either
+    /// Destroy(instance) always runs, and runs first. Only bit 0 of options decides whether
+    /// Free((void*)instance) follows; the other bits are ignored. The same pointer is returned either
     /// way.
     /// </summary>
-    internal static unsafe void* ᜀ(ᝤ* instance, global::System.UInt32 options)
+    internal static unsafe void* DeletingDestroy(ᝤ* instance, uint options)
     {
-        ᜆ(instance);
+        Destroy(instance);
         if ((options & 1u) != 0u)
         {
-            ᜀ((void*)instance);
+            Free((void*)instance);
         }
 
-        void* result = instance;
-        return result;
+        return instance;
     }
 
     /// <summary>
-    /// Moves source into target. The self-check matters: if target were source, ᜁ(target) would
-    /// reset the record and the copy would bring nothing back. Target goes through ᜁ first, so its
+    /// Moves source into target. The self-check matters: if target were source, Release(target) would
+    /// reset the record and the copy would bring nothing back. Target goes through Release first, so its
     /// old leading 64-bit field is passed on before the copy overwrites it. Source is reset last,
     /// so afterwards only target holds those contents.
     /// </summary>
-    internal static unsafe void ᜁ(ai* target, ai* source)
+    internal static unsafe void MoveFrom(ai* target, ai* source)
     {
         if (target != source)
         {
-            ᜁ(target);
-            ᜀ(target, source, 32ul);
-            ᜀ(source);
+            Release(target);
+            CopyMemory(target, source, 32ul);
+            Clear(source);
         }
     }
 
     /// <summary>
     /// Same steps and order as the ai overload, with the same count of 32.
     /// </summary>
-    internal static unsafe void ᜁ(ak* target, ak* source)
+    internal static unsafe void MoveFrom(ak* target, ak* source)
     {
         if (target != source)
         {
-            ᜁ(target);
-            ᜀ(target, source, 32ul);
-            ᜀ(source);
+            Release(target);
+            CopyMemory(target, source, 32ul);
+            Clear(source);
         }
     }
 
     /// <summary>
     /// Same steps and order as the ai overload, but with the count 36 used for am.
     /// </summary>
-    internal static unsafe void ᜁ(am* target, am* source)
+    internal static unsafe void MoveFrom(am* target, am* source)
     {
         if (target != source)
         {
-            ᜁ(target);
-            ᜀ(target, source, 36ul);
-            ᜀ(source);
+            Release(target);
+            CopyMemory(target, source, 36ul);
+            Clear(source);
         }
     }
 
@@ -1074,110 +973,96 @@ partial class Module1
     /// Adds one with no bounds check. Past Int32.MaxValue the count wraps to Int32.MinValue unless
     /// the build uses checked arithmetic.
     /// </summary>
-    internal static unsafe void ᜀ(ab* counter)
+    internal static unsafe void Increment(ab* counter)
     {
-        *(global::System.Int32*)counter = *(global::System.Int32*)counter + 1;
+        *(int*)counter = *(int*)counter + 1;
     }
 
     /// <summary>
     /// Reads bit 7.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜀ(ae* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit7(ae* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 7) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 7 & 1u) != 0;
     }
 
     /// <summary>
     /// Both parts must hold: bit 12 set, and at least one of bits 8 and 14 (16640 is 0x4100).
     /// Example: 0x1100 gives true; 0x1000 and 0x0100 each give false.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool rc(ae* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HasBit12AndBits8Or14(ae* flags)
     {
-        global::System.Boolean isSet = (((unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 12) & 1u) != 0) && ((*(global::System.Int32*)flags & 16640u) != 0));
-        global::System.Boolean result = isSet;
-        return result;
+        return (((*(uint*)flags >> 12 & 1u) != 0) && ((*(int*)flags & 16640u) != 0));
     }
 
-    internal static unsafe af* ᜀ(af* flags)
+    internal static unsafe af* Zero(af* flags)
     {
-        *(global::System.Int32*)flags = 0;
+        *(int*)flags = 0;
         return flags;
     }
 
-    internal static unsafe af* ᜀ(af* flags, global::System.UInt32* value)
+    internal static unsafe af* Assign(af* flags, uint* value)
     {
-        *(global::System.Int32*)flags = *(global::System.Int32*)value;
-        af* result = flags;
-        return result;
+        *(int*)flags = *(int*)value;
+        return flags;
     }
 
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool rh(af* flags, global::System.UInt32* value)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool AreEqual(af* flags, uint* value)
     {
-        global::System.Boolean result = *(global::System.Int32*)flags == *(global::System.Int32*)value;
-        return result;
+        return *(int*)flags == *(int*)value;
     }
 
     /// <summary>
     /// ORs mask into flags in place and returns flags.
     /// </summary>
-    internal static unsafe ag.ᜀ* ᜀ(ag.ᜀ* flags, global::System.UInt32* mask)
+    internal static unsafe ag.ᜀ* OrAssign(ag.ᜀ* flags, uint* mask)
     {
-        *(global::System.UInt32*)flags |= *(global::System.UInt32*)mask;
-        ag.ᜀ* result = flags;
-        return result;
+        *(uint*)flags |= *(uint*)mask;
+        return flags;
     }
 
     /// <summary>
     /// Returns flags AND mask; flags is not written.
     /// </summary>
-    internal static unsafe global::System.UInt32 rj(ag.ᜀ* flags, global::System.UInt32* mask)
+    internal static unsafe uint And(ag.ᜀ* flags, uint* mask)
     {
-        global::System.UInt32 result = (global::System.UInt32)(*(global::System.Int32*)flags & *(global::System.Int32*)mask);
-        return result;
+        return (uint)(*(int*)flags & *(int*)mask);
     }
 
     /// <summary>
     /// Reads bit 1.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜂ(an.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit1(an.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 1) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 1 & 1u) != 0;
     }
 
     /// <summary>
     /// Reads bit 3.
     /// </summary>
-    [return: global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)]
-    internal static unsafe bool ᜃ(an.ᜀ* flags)
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool GetBit3(an.ᜀ* flags)
     {
-        global::System.Boolean isSet = (unchecked((global::System.UInt32)*(global::System.Int32*)flags >> 3) & 1u) != 0;
-        global::System.Boolean result = isSet;
-        return result;
+        return (*(uint*)flags >> 3 & 1u) != 0;
     }
 
     /// <summary>
     /// Writes value into bit 1, keeping the other bits.
     /// </summary>
-    internal static unsafe void ᜀ(an.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit1(an.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x2u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 1));
+        *(int*)flags = (int)(*(uint*)flags & ~0x2u | (value ? 1u : 0u) << 1);
     }
 
     /// <summary>
     /// Writes value into bit 3, keeping the other bits.
     /// </summary>
-    internal static unsafe void ᜁ(an.ᜀ* flags, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.U1)] bool value)
+    internal static unsafe void SetBit3(an.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        global::System.Boolean enable = true;
-        *(global::System.Int32*)flags = (global::System.Int32)(((global::System.UInt32)*(global::System.Int32*)flags & unchecked((global::System.UInt32)(~0x8u))) | (global::System.UInt32)(((value && enable) ? 1u : 0u) << 3));
+        *(int*)flags = (int)(*(uint*)flags & ~0x8u | (value ? 1u : 0u) << 3);
     }
 }

@@ -6,9 +6,7 @@ internal partial class Module1 {
 	/// of 4294967293, the mask the ᝤ.ᜀ overload of SetBit1 uses. Example: 7 with false becomes 5.
 	/// </summary>
 	internal static unsafe void SetBit1(ᝤ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		// flag is always true, so value & flag is just value: true writes 1 and false writes 0.
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & -3) | (int)((value & flag ? 1U : 0U) << 1);
+		*(int*)flags = (int)(*(uint*)flags & -3) | (int)((value ? 1U : 0U) << 1);
 	}
 
 	/// <summary>
@@ -16,7 +14,7 @@ internal partial class Module1 {
 	/// together.
 	/// </summary>
 	internal static unsafe void Clear(ᜋ* flags) {
-		ᜀ(flags, 0, 134UL);
+		FillMemory(flags, 0, 134UL);
 	}
 
 	/// <summary>
@@ -40,110 +38,47 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit0(ae* flags) {
-		uint num;
-		if ((*(uint*)flags & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit1(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 1 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 1 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit2(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 2 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 2 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit3(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 3 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 3 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit5(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 5 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 5 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit8(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 8 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 8 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit14(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 14 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 14 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit16(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 16 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 16 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit17(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 17 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 17 & 1U) != 0U;
 	}
 
 	/// <summary>
@@ -152,33 +87,27 @@ internal partial class Module1 {
 	/// with true becomes 0x21.
 	/// </summary>
 	internal static unsafe void SetBit5(ae* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967263U) | (int)((value & flag ? 1U : 0U) << 5);
+		*(int*)flags = (int)(*(uint*)flags & 4294967263U) | (int)((value ? 1U : 0U) << 5);
 	}
 
 	internal static unsafe void SetBit7(ae* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967167U) | (int)((value & flag ? 1U : 0U) << 7);
+		*(int*)flags = (int)(*(uint*)flags & 4294967167U) | (int)((value ? 1U : 0U) << 7);
 	}
 
 	internal static unsafe void SetBit8(ae* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967039U) | (int)((value & flag ? 1U : 0U) << 8);
+		*(int*)flags = (int)(*(uint*)flags & 4294967039U) | (int)((value ? 1U : 0U) << 8);
 	}
 
 	internal static unsafe void SetBit10(ae* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294966271U) | (int)((value & flag ? 1U : 0U) << 10);
+		*(int*)flags = (int)(*(uint*)flags & 4294966271U) | (int)((value ? 1U : 0U) << 10);
 	}
 
 	internal static unsafe void SetBit16(ae* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294901759U) | (int)((value & flag ? 1U : 0U) << 16);
+		*(int*)flags = (int)(*(uint*)flags & 4294901759U) | (int)((value ? 1U : 0U) << 16);
 	}
 
 	internal static unsafe void SetBit17(ae* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294836223U) | (int)((value & flag ? 1U : 0U) << 17);
+		*(int*)flags = (int)(*(uint*)flags & 4294836223U) | (int)((value ? 1U : 0U) << 17);
 	}
 
 	/// <summary>
@@ -186,14 +115,7 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBits16Or17(ae* flags) {
-		uint num;
-		if ((*(uint*)flags & 196608U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 196608U) != 0U;
 	}
 
 	/// <summary>
@@ -201,14 +123,7 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBits5Or10(ae* flags) {
-		uint num;
-		if ((*(uint*)flags & 1056U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 1056U) != 0U;
 	}
 
 	/// <summary>
@@ -216,26 +131,12 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBits7Or8Or14(ae* flags) {
-		uint num;
-		if ((*(uint*)flags & 16768U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 16768U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBits8Or14(ae* flags) {
-		uint num;
-		if ((*(uint*)flags & 16640U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 16640U) != 0U;
 	}
 
 	/// <summary>
@@ -271,14 +172,7 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBit11AndBits8Or14(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 11 & 1U) != 0U && (*(uint*)flags & 16640U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 11 & 1U) != 0U && (*(uint*)flags & 16640U) != 0U;
 	}
 
 	internal static unsafe ae* Zero(ae* flags) {
@@ -292,32 +186,27 @@ internal partial class Module1 {
 	/// </summary>
 	internal static unsafe ae* Assign(ae* flags, ae* other) {
 		*(int*)flags = *(int*)other;
-		ae* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ae* Assign(ae* flags, uint* value) {
 		*(int*)flags = (int)(*value);
-		ae* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ae* AndAssign(ae* flags, uint* value) {
 		*(int*)flags = (int)(*(uint*)flags & *value);
-		ae* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ae* OrAssign(ae* flags, ae* other) {
 		*(int*)flags |= *(int*)other;
-		ae* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ae* OrAssign(ae* flags, uint* value) {
 		*(int*)flags = (int)(*(uint*)flags | *value);
-		ae* result = flags;
-		return result;
+		return flags;
 	}
 
 	/// <summary>
@@ -325,18 +214,15 @@ internal partial class Module1 {
 	/// 32 bits. Neither operand is modified.
 	/// </summary>
 	internal static unsafe uint And(ae* flags, ae* other) {
-		uint result = (uint)((int)(*(uint*)flags) & *(int*)other);
-		return result;
+		return (uint)(*(int*)flags & *(int*)other);
 	}
 
 	internal static unsafe uint Or(ae* flags, ae* other) {
-		uint result = (uint)((int)(*(uint*)flags) | *(int*)other);
-		return result;
+		return (uint)(*(int*)flags | *(int*)other);
 	}
 
 	internal static unsafe uint Xor(ae* flags, ae* other) {
-		uint result = (uint)((int)(*(uint*)flags) ^ *(int*)other);
-		return result;
+		return (uint)(*(int*)flags ^ *(int*)other);
 	}
 
 	/// <summary>
@@ -344,14 +230,7 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool AreNotEqual(ae* flags, ae* other) {
-		int num;
-		if (*(int*)flags != *(int*)other) {
-			num = 1;
-		} else {
-			num = 0;
-		}
-		bool result = num != 0;
-		return result;
+		return *(int*)flags != *(int*)other;
 	}
 
 	/// <summary>
@@ -360,19 +239,11 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool AreNotEqual(ae* flags, uint* value) {
-		int num;
-		if (*(uint*)flags != *value) {
-			num = 1;
-		} else {
-			num = 0;
-		}
-		bool result = num != 0;
-		return result;
+		return *(uint*)flags != *value;
 	}
 
 	internal static unsafe uint ToUInt32(ae* flags) {
-		uint result = *(uint*)flags;
-		return result;
+		return *(uint*)flags;
 	}
 
 	internal static unsafe af* Assign(af* flags, uint value) {
@@ -382,55 +253,42 @@ internal partial class Module1 {
 
 	internal static unsafe ag.ᜀ* Assign(ag.ᜀ* flags, uint* value) {
 		*(int*)flags = (int)(*value);
-		ag.ᜀ* result = flags;
-		return result;
+		return flags;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit2(ah.ᜀ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 2 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 2 & 1U) != 0U;
 	}
 
 	internal static unsafe void SetBit0(ah.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value & flag ? 1 : 0);
+		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value ? 1 : 0);
 	}
 
 	internal static unsafe void SetBit2(ah.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967291U) | (int)((value & flag ? 1U : 0U) << 2);
+		*(int*)flags = (int)(*(uint*)flags & 4294967291U) | (int)((value ? 1U : 0U) << 2);
 	}
 
 	internal static unsafe ah.ᜀ* OrAssign(ah.ᜀ* flags, uint* value) {
 		*(int*)flags |= *(int*)value;
-		ah.ᜀ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe uint And(ah.ᜀ* flags, uint* value) {
-		uint result = (uint)((int)(*(uint*)flags) & *(int*)value);
-		return result;
+		return (uint)(*(int*)flags & *(int*)value);
 	}
 
 	internal static unsafe void SetBit0(an.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value & flag ? 1 : 0);
+		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value ? 1 : 0);
 	}
 
 	/// <summary>
-	/// ld is called only when the first 8 bytes are nonzero, so a zero handle skips it. ᜀ(handle)
-	/// runs in both cases.
+	/// ReleaseHandle is called only when the first 8 bytes are nonzero, so a zero handle skips it.
+	/// ᜀ(handle) runs in both cases.
 	/// </summary>
 	internal static unsafe void Release(ao* handle) {
 		if (*(long*)handle != 0L) {
-			ld(*(long*)handle);
+			ReleaseHandle(*(long*)handle);
 		}
 		ᜀ(handle);
 	}
@@ -444,7 +302,7 @@ internal partial class Module1 {
 	}
 
 	/// <summary>
-	/// Has exactly the effect of Release, including skipping ld for a zero handle.
+	/// Has exactly the effect of Release, including skipping ReleaseHandle for a zero handle.
 	/// </summary>
 	internal static unsafe void Destroy(ao* handle) {
 		Release(handle);
@@ -455,7 +313,7 @@ internal partial class Module1 {
 	/// uses 36.
 	/// </summary>
 	internal static unsafe void Clear(ᝡ* data) {
-		ᜀ(data, 0, 40UL);
+		FillMemory(data, 0, 40UL);
 	}
 
 	internal static unsafe ᝡ* Construct(ᝡ* data) {
@@ -475,7 +333,7 @@ internal partial class Module1 {
 	}
 
 	internal static unsafe void Clear(ᝣ* data) {
-		ᜀ(data, 0, 120UL);
+		FillMemory(data, 0, 120UL);
 	}
 
 	internal static unsafe ᝣ* Construct(ᝣ* data) {
@@ -503,107 +361,63 @@ internal partial class Module1 {
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit2(ᝤ.ᜀ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 2 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 2 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit3(ᝤ.ᜀ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 3 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 3 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit6(ᝤ.ᜀ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 6 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 6 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit9(ᝤ.ᜀ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 9 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 9 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit14(ᝤ.ᜀ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 14 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 14 & 1U) != 0U;
 	}
 
 	internal static unsafe void SetBit0(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value & flag ? 1 : 0);
+		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value ? 1 : 0);
 	}
 
 	internal static unsafe void SetBit1(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967293U) | (int)((value & flag ? 1U : 0U) << 1);
+		*(int*)flags = (int)(*(uint*)flags & 4294967293U) | (int)((value ? 1U : 0U) << 1);
 	}
 
 	internal static unsafe void SetBit2(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967291U) | (int)((value & flag ? 1U : 0U) << 2);
+		*(int*)flags = (int)(*(uint*)flags & 4294967291U) | (int)((value ? 1U : 0U) << 2);
 	}
 
 	internal static unsafe void SetBit3(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967287U) | (int)((value & flag ? 1U : 0U) << 3);
+		*(int*)flags = (int)(*(uint*)flags & 4294967287U) | (int)((value ? 1U : 0U) << 3);
 	}
 
 	internal static unsafe void SetBit6(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967231U) | (int)((value & flag ? 1U : 0U) << 6);
+		*(int*)flags = (int)(*(uint*)flags & 4294967231U) | (int)((value ? 1U : 0U) << 6);
 	}
 
 	internal static unsafe void SetBit7(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967167U) | (int)((value & flag ? 1U : 0U) << 7);
+		*(int*)flags = (int)(*(uint*)flags & 4294967167U) | (int)((value ? 1U : 0U) << 7);
 	}
 
 	internal static unsafe void SetBit8(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967039U) | (int)((value & flag ? 1U : 0U) << 8);
+		*(int*)flags = (int)(*(uint*)flags & 4294967039U) | (int)((value ? 1U : 0U) << 8);
 	}
 
 	internal static unsafe void SetBit9(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294966783U) | (int)((value & flag ? 1U : 0U) << 9);
+		*(int*)flags = (int)(*(uint*)flags & 4294966783U) | (int)((value ? 1U : 0U) << 9);
 	}
 
 	internal static unsafe void SetBit14(ᝤ.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294950911U) | (int)((value & flag ? 1U : 0U) << 14);
+		*(int*)flags = (int)(*(uint*)flags & 4294950911U) | (int)((value ? 1U : 0U) << 14);
 	}
 
 	/// <summary>
@@ -621,146 +435,81 @@ internal partial class Module1 {
 
 	internal static unsafe ᝤ.ᜀ* Assign(ᝤ.ᜀ* flags, uint* value) {
 		*(int*)flags = (int)(*value);
-		ᝤ.ᜀ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ᝤ.ᜀ* AndAssign(ᝤ.ᜀ* flags, uint* value) {
 		*(int*)flags = (int)(*(uint*)flags & *value);
-		ᝤ.ᜀ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ᝤ.ᜀ* OrAssign(ᝤ.ᜀ* flags, uint* value) {
 		*(int*)flags = (int)(*(uint*)flags | *value);
-		ᝤ.ᜀ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe uint And(ᝤ.ᜀ* flags, uint* value) {
-		uint result = (uint)((int)(*(uint*)flags) & *value);
-		return result;
+		return (uint)(*(int*)flags & *value);
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit0(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit1(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 1 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 1 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit2(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 2 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 2 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit3(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 3 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 3 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit4(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 4 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 4 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit5(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 5 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 5 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit6(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 6 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 6 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit7(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 7 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 7 & 1U) != 0U;
 	}
 
 	internal static unsafe void SetBit0(ᝤ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value & flag ? 1 : 0);
+		*(int*)flags = (int)(*(uint*)flags & 4294967294U) | (value ? 1 : 0);
 	}
 
 	internal static unsafe void SetBit3(ᝤ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967287U) | (int)((value & flag ? 1U : 0U) << 3);
+		*(int*)flags = (int)(*(uint*)flags & 4294967287U) | (int)((value ? 1U : 0U) << 3);
 	}
 
 	internal static unsafe void SetBit4(ᝤ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967279U) | (int)((value & flag ? 1U : 0U) << 4);
+		*(int*)flags = (int)(*(uint*)flags & 4294967279U) | (int)((value ? 1U : 0U) << 4);
 	}
 
 	internal static unsafe void SetBit6(ᝤ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967231U) | (int)((value & flag ? 1U : 0U) << 6);
+		*(int*)flags = (int)(*(uint*)flags & 4294967231U) | (int)((value ? 1U : 0U) << 6);
 	}
 
 	internal static unsafe void SetBit7(ᝤ.ᜁ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967167U) | (int)((value & flag ? 1U : 0U) << 7);
+		*(int*)flags = (int)(*(uint*)flags & 4294967167U) | (int)((value ? 1U : 0U) << 7);
 	}
 
 	/// <summary>
@@ -773,14 +522,7 @@ internal partial class Module1 {
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBits2Or3(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags & 12U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 12U) != 0U;
 	}
 
 	/// <summary>
@@ -792,14 +534,7 @@ internal partial class Module1 {
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool HasBits2To5(ᝤ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags & 60U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 60U) != 0U;
 	}
 
 	/// <summary>
@@ -828,14 +563,12 @@ internal partial class Module1 {
 
 	internal static unsafe ᝤ.ᜁ* Assign(ᝤ.ᜁ* flags, uint* value) {
 		*(int*)flags = (int)(*value);
-		ᝤ.ᜁ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe ᝤ.ᜁ* OrAssign(ᝤ.ᜁ* flags, ᝤ.ᜁ* other) {
 		*(int*)flags |= *(int*)other;
-		ᝤ.ᜁ* result = flags;
-		return result;
+		return flags;
 	}
 
 	/// <summary>
@@ -843,13 +576,11 @@ internal partial class Module1 {
 	/// </summary>
 	internal static unsafe ᝤ.ᜁ* OrAssign(ᝤ.ᜁ* flags, uint* value) {
 		*(int*)flags |= *(int*)value;
-		ᝤ.ᜁ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe uint And(ᝤ.ᜁ* flags, uint* value) {
-		uint result = (uint)((int)(*(uint*)flags) & *(int*)value);
-		return result;
+		return (uint)(*(int*)flags & *(int*)value);
 	}
 
 	/// <summary>
@@ -857,92 +588,43 @@ internal partial class Module1 {
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool AreEqual(ᝤ.ᜁ* flags, uint* value) {
-		int num;
-		if (*(uint*)flags == *value) {
-			num = 1;
-		} else {
-			num = 0;
-		}
-		bool result = num != 0;
-		return result;
+		return *(uint*)flags == *value;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool AreNotEqual(ᝤ.ᜁ* flags, uint* value) {
-		int num;
-		if (*(uint*)flags != *value) {
-			num = 1;
-		} else {
-			num = 0;
-		}
-		bool result = num != 0;
-		return result;
+		return *(uint*)flags != *value;
 	}
 
 	/// <summary>
-	/// Only bit 15 (32768) of the value from xg(17) is tested, and the lower bits are ignored.
+	/// Only bit 15 (32768) of the value from GetKeyState(17) is tested, and the lower bits are ignored.
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static bool IsControlKeyDown() {
-		uint num;
-		if ((xg(17) & 32768U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (GetKeyState(17) & 32768U) != 0U;
 	}
 
 	/// <summary>
-	/// Same test as IsControlKeyDown, applied to xg(16).
+	/// Same test as IsControlKeyDown, applied to GetKeyState(16).
 	/// </summary>
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static bool IsShiftKeyDown() {
-		uint num;
-		if ((xg(16) & 32768U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (GetKeyState(16) & 32768U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit4(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 4 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 4 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit6(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 6 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 6 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit13(ae* flags) {
-		uint num;
-		if ((*(uint*)flags >> 13 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 13 & 1U) != 0U;
 	}
 
 	/// <summary>
@@ -950,18 +632,15 @@ internal partial class Module1 {
 	/// </summary>
 	internal static unsafe af* Assign(af* flags, af* other) {
 		*(int*)flags = *(int*)other;
-		af* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe void SetBit1(ah.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967293U) | (int)((value & flag ? 1U : 0U) << 1);
+		*(int*)flags = (int)(*(uint*)flags & 4294967293U) | (int)((value ? 1U : 0U) << 1);
 	}
 
 	internal static unsafe void SetBit2(an.ᜀ* flags, [MarshalAs(UnmanagedType.U1)] bool value) {
-		bool flag = true;
-		*(int*)flags = (int)(*(uint*)flags & 4294967291U) | (int)((value & flag ? 1U : 0U) << 2);
+		*(int*)flags = (int)(*(uint*)flags & 4294967291U) | (int)((value ? 1U : 0U) << 2);
 	}
 
 	/// <summary>
@@ -970,12 +649,11 @@ internal partial class Module1 {
 	/// </summary>
 	internal static unsafe an.ᜀ* AndAssign(an.ᜀ* flags, uint* value) {
 		*(int*)flags &= *(int*)value;
-		an.ᜀ* result = flags;
-		return result;
+		return flags;
 	}
 
 	internal static unsafe void Clear(ᝠ* data) {
-		ᜀ(data, 0, 36UL);
+		FillMemory(data, 0, 36UL);
 	}
 
 	internal static unsafe ᝠ* Construct(ᝠ* data) {
@@ -988,37 +666,16 @@ internal partial class Module1 {
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit0(ᝢ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit1(ᝢ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 1 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 1 & 1U) != 0U;
 	}
 
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal static unsafe bool GetBit2(ᝢ.ᜁ* flags) {
-		uint num;
-		if ((*(uint*)flags >> 2 & 1U) != 0U) {
-			num = 1U;
-		} else {
-			num = 0U;
-		}
-		bool result = num != 0U;
-		return result;
+		return (*(uint*)flags >> 2 & 1U) != 0U;
 	}
 }
