@@ -20,8 +20,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				Type Result = FAliasType;
-				return Result;
+				return FAliasType;
 			}
 		}
 		static TAliasTypeAttribute()
@@ -54,8 +53,7 @@ namespace Borland.Delphi
 			/// </summary>
 			public virtual object Create(Type AAliasType)
 			{
-				object Result = new TAliasTypeAttribute(AAliasType);
-				return Result;
+				return new TAliasTypeAttribute(AAliasType);
 			}
 		}
 	}
@@ -143,8 +141,7 @@ namespace Borland.Delphi
 			}
 			public virtual object Create()
 			{
-				object Result = new TAliasTypeBase();
-				return Result;
+				return new TAliasTypeBase();
 			}
 		}
 	}
@@ -180,8 +177,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				Type Result = FHelperFor;
-				return Result;
+				return FHelperFor;
 			}
 		}
 		[System.ComponentModel.Browsable(false)]
@@ -189,8 +185,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				Type Result = FHelperIntf;
-				return Result;
+				return FHelperIntf;
 			}
 		}
 		static TClassHelperAttribute()
@@ -212,13 +207,11 @@ namespace Borland.Delphi
 			}
 			public virtual object Create(Type AHelperFor)
 			{
-				object Result = new TClassHelperAttribute(AHelperFor);
-				return Result;
+				return new TClassHelperAttribute(AHelperFor);
 			}
 			public virtual object Create(Type AHelperFor, Type AHelperIntf)
 			{
-				object Result = new TClassHelperAttribute(AHelperFor, AHelperIntf);
-				return Result;
+				return new TClassHelperAttribute(AHelperFor, AHelperIntf);
 			}
 		}
 	}
@@ -253,8 +246,7 @@ namespace Borland.Delphi
 			}
 			public virtual object Create()
 			{
-				object Result = new TClassHelperBase();
-				return Result;
+				return new TClassHelperBase();
 			}
 		}
 	}
@@ -280,8 +272,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				uint Result = FValue;
-				return Result;
+				return FValue;
 			}
 		}
 		static TMethodAttribute()
@@ -303,8 +294,7 @@ namespace Borland.Delphi
 			}
 			public virtual object Create(uint AValue)
 			{
-				object Result = new TMethodAttribute(AValue);
-				return Result;
+				return new TMethodAttribute(AValue);
 			}
 		}
 	}
@@ -323,8 +313,7 @@ namespace Borland.Delphi
 			// A Hashtable returns null for a missing key, so an unmapped message number yields
 			// null here rather than throwing. Keys are boxed ints from MessageMethodAttribute.ID,
 			// and lookups by int match them.
-			System.Reflection.MethodInfo Result = (System.Reflection.MethodInfo)FMethods[Index];
-			return Result;
+			return (System.Reflection.MethodInfo)FMethods[Index];
 		}
 		/// <summary>
 		/// Builds the message-number-to-method table for one type. Only methods declared on
@@ -355,7 +344,7 @@ namespace Borland.Delphi
 			// public and declared on this type. If several public overloads named DefaultHandler
 			// exist, GetMethod throws AmbiguousMatchException and the constructor fails.
 			FDefault = ClassType.GetMethod("DefaultHandler", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.DeclaredOnly);
-			if ((object)FDefault != null)
+			if (FDefault != null)
 			{
 				System.Reflection.ParameterInfo[] DefaultParams = FDefault.GetParameters();
 				// A DefaultHandler that does not take exactly one parameter is dropped, so Default
@@ -375,8 +364,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				System.Reflection.MethodInfo Result = GetItems(Index);
-				return Result;
+				return GetItems(Index);
 			}
 		}
 		[System.ComponentModel.Browsable(false)]
@@ -384,8 +372,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				System.Reflection.MethodInfo Result = FDefault;
-				return Result;
+				return FDefault;
 			}
 		}
 		public void Free()
@@ -463,8 +450,7 @@ namespace Borland.Delphi
 			/// </summary>
 			public virtual object Create(Type ClassType)
 			{
-				object Result = new TMethodMap(ClassType);
-				return Result;
+				return new TMethodMap(ClassType);
 			}
 		}
 	}
@@ -495,8 +481,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				int Result = FID;
-				return Result;
+				return FID;
 			}
 		}
 		static MessageMethodAttribute()
@@ -518,8 +503,7 @@ namespace Borland.Delphi
 			}
 			public virtual object Create(int AID)
 			{
-				object Result = new MessageMethodAttribute(AID);
-				return Result;
+				return new MessageMethodAttribute(AID);
 			}
 		}
 	}
@@ -609,8 +593,7 @@ namespace Borland.Delphi
 			}
 			public virtual object Create()
 			{
-				object Result = new TFinalObject();
-				return Result;
+				return new TFinalObject();
 			}
 		}
 	}
@@ -640,8 +623,7 @@ namespace Borland.Delphi
 		{
 			get
 			{
-				string Result = FUnitName;
-				return Result;
+				return FUnitName;
 			}
 		}
 		static TUnitNameAttribute()
@@ -663,8 +645,7 @@ namespace Borland.Delphi
 			}
 			public virtual object Create(string AName)
 			{
-				object Result = new TUnitNameAttribute(AName);
-				return Result;
+				return new TUnitNameAttribute(AName);
 			}
 		}
 	}
