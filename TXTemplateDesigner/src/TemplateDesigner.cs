@@ -718,7 +718,7 @@ class TemplateDesigner : Form {
 	/// control zoom percentage are applied. Example: tw 1440, zoomFactor 96, zoom 150 gives 96 * 1
 	/// * 1.5 = 144. Returns int.MinValue when no editor is open, so callers must check for it.
 	/// </summary>
-	internal static int TwipsModWidthToWordProcessorModWidth(int tw, float zoomFactor)
+	internal static int Twips2Pixels(int tw, float zoomFactor)
 	{
 		DocumentHandle cte = TemplateDesigner.Instance.CurrentEditor;
 
@@ -737,7 +737,7 @@ class TemplateDesigner : Form {
 	/// scaled by the current zoom percentage. Example: tw 96, oldZoomFactor 96, zoom 150 gives 1 *
 	/// 1440 * 1.5 = 2160. Returns int.MinValue without an editor.
 	/// </summary>
-	internal static int OldTwipsModWidthToWordProcessorModWidth(
+	internal static int Pixels2Twips(
 		int tw, float oldZoomFactor)
 	{
 		DocumentHandle cte = TemplateDesigner.Instance.CurrentEditor;

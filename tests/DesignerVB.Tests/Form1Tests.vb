@@ -54,7 +54,7 @@ Public Class Form1Tests
         Dim file As String = Temp(".txd")
         tx.Text = "template text"
         Answer(FileName(file))
-        Menu(form, "mnu_files_saveas")
+        Menu(form, "mnu_file_saveas")
         Assert.True(IO.File.Exists(file))
         Assert.Equal(file, FileHandler.DocumentFileName)
 
@@ -267,7 +267,7 @@ Public Class Form1Tests
     ''' <summary>File › Save As to the file; returns the file's item among the recent files.</summary>
     Private Function SaveAsRecent(ByVal file As String) As MenuItem
         Answer(FileName(file))
-        Menu(form, "mnu_files_saveas")
+        Menu(form, "mnu_file_saveas")
         Dim fileMenu As MenuItem = CType(GetMember(form, "mnu_file"), MenuItem)
         Return fileMenu.MenuItems.Cast(Of MenuItem)().Skip(13).First(Function(m) m.Text.EndsWith(file.Substring(file.Length - 20)))
     End Function
@@ -292,7 +292,7 @@ Public Class Form1Tests
         tx.Select(5, 0)
         tx.TextFields.Add(New TextField("[Name]"))
         Answer(FileName(file))
-        Menu(form, "mnu_files_saveas")
+        Menu(form, "mnu_file_saveas")
         Answer(FileName(file))
         Menu(form, "mnu_file_open")
         tx.Select(0, 0)

@@ -46,7 +46,7 @@ Public Class PanelTests
         tx.TextFields.Add(New TextField("[City]"))
         ' Save As cancelled on the new template leaves its field selectable.
         Answer(Result(DialogResult.Cancel))
-        Menu(form, "mnu_files_saveas")
+        Menu(form, "mnu_file_saveas")
         Dim fields As TreeView = Control(Of TreeView)("tvFields")
         fields.SelectedNode = fields.Nodes(0).Nodes(0)
         Dim grid As PropertyGrid = Control(Of PropertyGrid)("pgFields")
@@ -144,7 +144,7 @@ Public Class PanelTests
 
         Dim file As String = Path.Combine(folder, "t.txd")
         Answer(FileName(file))
-        Menu(form, "mnu_files_saveas")
+        Menu(form, "mnu_file_saveas")
         Dim id As Integer = field.ID
         FileHandler(form).DocumentDirty = False
         Answer(FileName(file))

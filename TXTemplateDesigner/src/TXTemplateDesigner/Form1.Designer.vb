@@ -21,7 +21,7 @@ Partial Public Class Form1
         Me.mnu_file_close = New System.Windows.Forms.MenuItem
         Me.MenuItem5 = New System.Windows.Forms.MenuItem
         Me.mnu_file_save = New System.Windows.Forms.MenuItem
-        Me.mnu_files_saveas = New System.Windows.Forms.MenuItem
+        Me.mnu_file_saveas = New System.Windows.Forms.MenuItem
         Me.MenuItem8 = New System.Windows.Forms.MenuItem
         Me.mnu_file_print = New System.Windows.Forms.MenuItem
         Me.mnu_file_page_setup = New System.Windows.Forms.MenuItem
@@ -239,7 +239,7 @@ Partial Public Class Form1
         'mnu_file
         '
         Me.mnu_file.Index = 0
-        Me.mnu_file.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnu_file_new, Me.mnu_file_open, Me.mnu_file_close, Me.MenuItem5, Me.mnu_file_save, Me.mnu_files_saveas, Me.MenuItem8, Me.mnu_file_print, Me.mnu_file_page_setup, Me.mnu_file_print_preview, Me.MenuItem11, Me.mnu_file_exit, Me.MenuItem9})
+        Me.mnu_file.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnu_file_new, Me.mnu_file_open, Me.mnu_file_close, Me.MenuItem5, Me.mnu_file_save, Me.mnu_file_saveas, Me.MenuItem8, Me.mnu_file_print, Me.mnu_file_page_setup, Me.mnu_file_print_preview, Me.MenuItem11, Me.mnu_file_exit, Me.MenuItem9})
         Me.mnu_file.Text = "File"
         '
         'mnu_file_new
@@ -271,10 +271,10 @@ Partial Public Class Form1
         Me.mnu_file_save.Shortcut = System.Windows.Forms.Shortcut.CtrlS
         Me.mnu_file_save.Text = "Save"
         '
-        'mnu_files_saveas
+        'mnu_file_saveas
         '
-        Me.mnu_files_saveas.Index = 5
-        Me.mnu_files_saveas.Text = "Save As..."
+        Me.mnu_file_saveas.Index = 5
+        Me.mnu_file_saveas.Text = "Save As..."
         '
         'MenuItem8
         '

@@ -701,7 +701,7 @@ Partial Public Class Form1
     Private Sub mnu_file_save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_file_save.Click
         Save()
     End Sub
-    Private Sub mnu_files_saveas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_files_saveas.Click
+    Private Sub mnu_file_saveas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_file_saveas.Click
         SaveAs()
     End Sub
 

@@ -145,7 +145,7 @@ Partial Public Class Form1
     Friend WithEvents mnu_file_print As System.Windows.Forms.MenuItem
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents mnu_file_exit As System.Windows.Forms.MenuItem
-    Friend WithEvents mnu_files_saveas As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_file_saveas As System.Windows.Forms.MenuItem
     Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
     Friend WithEvents mnu_file_save As System.Windows.Forms.MenuItem
     Friend WithEvents mnu_file_close As System.Windows.Forms.MenuItem
