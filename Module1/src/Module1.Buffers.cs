@@ -5,8 +5,8 @@ partial class Module1
 {
     internal static unsafe void SetBit6(ᜤ* flags, [MarshalAs(UnmanagedType.U1)] bool value)
     {
-        // Clears bit 6 (0x40) and writes value into it, keeping all other bits. Example: 0x41 with false gives 0x01, and 0x01 with true
-        // gives 0x41.
+        // Clears bit 6 (0x40) and writes value into it, keeping all other bits. Example: 0x41 with
+        // false gives 0x01, and 0x01 with true gives 0x41.
         *(int*)flags = (int)(*(uint*)flags & ~0x40u | (value ? 1u : 0u) << 6);
     }
 
